@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# Builds everything: the native stand-ins, the three programs, the stubs and the tests, and puts the
+# native stand-ins and tool wrappers next to each program. "bash build.sh test" also runs the tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+mkdir -p stubs/native/out
+gcc -shared -fPIC -O2 -o stubs/native/out/libwinapi.so stubs/native/winapi.c
+gcc -O2 -o stubs/native/out/ZenvitorAudioRepeater.dll stubs/native/repeater.c
+dotnet build tests/Tests.vbproj -nologo -v q -clp:NoSummary
+for out in 001_EvneTia/src/bin/Debug/net48 002_GarvoVia/src/bin/Debug/net48 003_VideoDownloadCapture/src/bin/Debug/net48 tests/bin/Debug/net48; do
+  [ -d "$out" ] || continue
+  cp stubs/native/out/* "$out"/
+  [ -d stubs/tools ] && cp stubs/tools/* "$out"/ && chmod +x "$out"/*.dll 2>/dev/null || true
+done
+if [ "${1:-}" = test ]; then
+  cd tests/bin/Debug/net48
+  export MONO_IOMAP=all HOME="$(mktemp -d)"
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe Tests.dll -noshadow -parallel none
+fi
