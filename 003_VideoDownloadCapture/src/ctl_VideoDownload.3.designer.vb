@@ -1,4 +1,0 @@
-Partial Class ctl_VideoDownload
-    Inherits System.Windows.Forms.UserControl
-
-End Class
