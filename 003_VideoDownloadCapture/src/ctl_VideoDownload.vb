@@ -1460,4 +1460,305 @@ Partial Public Class ctl_VideoDownload
 
 #End Region  'Methods
 
+#Region "Add to download"
+    ''' <summary>
+    ''' Channel and playlist URLs open the channel browser and add the videos checked there. A URL
+    ''' already in the list is refused.
+    ''' </summary>
+    Public Sub Add2Download(ByVal from As GarvoVia.FromType, ByVal title As String, ByVal url As String, ByVal isRecorded As Boolean)
+        Try
+            url = url.Trim
+            If url = "" Then Exit Sub
+            If Not url.Contains("://") AndAlso Not url.StartsWith("rtmpdump") Then url = "http://" & url
+            If GarvoVia.GarvoVia.isVideoChannelUrl(url) Then
+                Dim frm As New frmVideoChannel(url)
+                If frm.ShowDialog() = DialogResult.OK AndAlso frm.videoEntrys IsNot Nothing Then
+                    _dontShowDuplicateUrl = True
+                    For Each entry As KeyValuePair(Of String, String) In frm.videoEntrys
+                        Add2Download(from, entry.Value, entry.Key, False)
+                    Next
+                    _dontShowDuplicateUrl = False
+                End If
+                Exit Sub
+            End If
+            If urlsMap Is Nothing Then urlsMap = New Hashtable
+            If urlsMap.ContainsKey(url) Then
+                If Not _dontShowDuplicateUrl Then Tools.MsgBox.Show(Lang.downloadUrlExists, MsgboxType.Information, False)
+                Exit Sub
+            End If
+            urlsMap.Add(url, url)
+            Dim dic As New SortedList
+            dic.Add("URL", url)
+            dic.Add("isRecorded", isRecorded)
+            dic.Add("FileName", title)
+            dic.Add("keepTitle", title <> "")
+            dic.Add("Referer", "")
+            dic.Add("Cookie", "")
+            dic.Add("UserAgent", "")
+            dic.Add("Origin", "")
+            Me.Invoke(DoSomething, "add_record_item_into_lvDownload", dic)
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+        End Try
+    End Sub
+
+    Private Sub AddSearchToDownload(ByVal title As String, ByVal link As String)
+        Add2Download(GarvoVia.FromType.Search, title, link, False)
+    End Sub
+
+    Private Sub btnAddToDownload_MyClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddToDownload.MyClick
+        Add2Download(GarvoVia.FromType.Download, "", txtUrl.Text, False)
+    End Sub
+
+    Private Sub txtUrl_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtUrl.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            Add2Download(GarvoVia.FromType.Download, "", txtUrl.Text, False)
+        End If
+    End Sub
+
+    Private Sub txtUrl_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles txtUrl.DoubleClick
+        txtUrl.SelectAll()
+    End Sub
+
+    Private Sub lvDownload_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvDownload.DragEnter
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Copy Else e.Effect = DragDropEffects.None
+    End Sub
+
+    Private Sub lvDownload_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvDownload.DragDrop
+        For Each line As String In e.Data.GetData(DataFormats.Text).ToString.Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Add2Download(GarvoVia.FromType.Download, "", line, False)
+        Next
+    End Sub
+#End Region
+
+#Region "Download list actions"
+    Private Function SelectedDownloadItems() As List(Of ctl_download_item)
+        Dim items As New List(Of ctl_download_item)
+        For Each item As ctl_download_item In lvDownload.SelectedItems
+            items.Add(item)
+        Next
+        Return items
+    End Function
+
+    Private Function CompletedFiles(ByVal items As List(Of ctl_download_item)) As String()
+        Dim files As New List(Of String)
+        For Each item In items
+            If item.Status = DownloadStatus.Complete AndAlso File.Exists(item.FullName) Then files.Add(item.FullName)
+        Next
+        Return files.ToArray
+    End Function
+
+    Private Sub UpdateDownloadMenus(ByVal sender As Object, ByVal e As EventArgs) Handles cmsDownload.Opening, lvDownload.SelectedIndexChanged
+        Dim items = SelectedDownloadItems()
+        Dim canStart, canPause As Boolean
+        For Each item In items
+            If item.Status = DownloadStatus.Paused OrElse item.Status = DownloadStatus.Error OrElse item.Status = DownloadStatus.Waitting Then canStart = True
+            If item.Status = DownloadStatus.Downloading OrElse item.Status = DownloadStatus.Requesting OrElse item.Status = DownloadStatus.Waitting Then canPause = True
+        Next
+        Dim files = CompletedFiles(items)
+        menuStart.Enabled = canStart
+        menuPause.Enabled = canPause
+        menuRemove.Enabled = items.Count > 0
+        menuDelete.Enabled = items.Count > 0
+        menuRename.Enabled = items.Count = 1
+        menuShowlog.Enabled = items.Count = 1
+        menuPlay.Enabled = files.Length = 1
+        btnPlay.Enabled = files.Length = 1
+        menuFileInformation.Enabled = files.Length = 1
+        menuConvert.Enabled = files.Length > 0
+        menuITunes.Enabled = files.Length > 0
+        menuAddToMobile.Enabled = files.Length > 0
+        menuOpenFolder.Enabled = items.Count > 0
+    End Sub
+
+    Private Sub menuStart_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuStart.Click
+        For Each item In SelectedDownloadItems()
+            If item.Status = DownloadStatus.Paused OrElse item.Status = DownloadStatus.Error OrElse item.Status = DownloadStatus.Waitting Then
+                If canStartDownloading() Then item.StartDownload() Else item.Status = DownloadStatus.Waitting
+            End If
+        Next
+    End Sub
+
+    Private Sub menuPause_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuPause.Click
+        For Each item In SelectedDownloadItems()
+            If item.Status = DownloadStatus.Downloading OrElse item.Status = DownloadStatus.Requesting OrElse item.Status = DownloadStatus.Waitting Then item.StopDownload()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected tasks from the list and keeps their files on disk.
+    ''' </summary>
+    Private Sub menuRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuRemove.Click
+        RemoveDownloadItems(SelectedDownloadItems())
+    End Sub
+
+    Private Sub menuClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuClear.Click
+        Dim items As New List(Of ctl_download_item)
+        For Each item As ctl_download_item In lvDownload.Items
+            If item.Status = DownloadStatus.Complete Then items.Add(item)
+        Next
+        RemoveDownloadItems(items)
+    End Sub
+
+    Private Sub RemoveDownloadItems(ByVal items As List(Of ctl_download_item))
+        lvDownload.BeginUpdate()
+        For Each item In items
+            If item.Status <> DownloadStatus.Complete Then item.StopDownload(True)
+            If urlsMap IsNot Nothing Then urlsMap.Remove(item.URL)
+            lvDownload.Items.Remove(item)
+        Next
+        lvDownload.EndUpdate()
+        SaveDownloadTask(True)
+    End Sub
+
+    Private Sub PlaySelected(ByVal sender As Object, ByVal e As EventArgs) Handles menuPlay.Click, btnPlay.MyClick, lvDownload.DoubleClick
+        Dim files = CompletedFiles(SelectedDownloadItems())
+        If files.Length = 1 Then Process.Start(files(0))
+    End Sub
+
+    Private Sub menuConvert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuConvert.Click
+        Dim files = CompletedFiles(SelectedDownloadItems())
+        If files.Length > 0 Then RaiseEvent Add2Convert(files)
+    End Sub
+
+    Private Sub menuITunes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuITunes.Click, menuAddToMobile.Click
+        Dim files = CompletedFiles(SelectedDownloadItems())
+        If files.Length = 0 Then Exit Sub
+        With frmiTunes
+            .Owner = frmMain
+            .Show()
+        End With
+        For Each f In files
+            frmiTunes.AddFiles(f)
+        Next
+    End Sub
+
+    Private Sub menuOpenFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuOpenFolder.Click
+        Dim items = SelectedDownloadItems()
+        If items.Count > 0 AndAlso items(0).FullName <> "" Then
+            Tools.OpenFolder(Path.GetDirectoryName(items(0).FullName))
+        Else
+            Tools.OpenFolder(Config.DownloadPath)
+        End If
+    End Sub
+
+    Private Sub btnOpenFolder_MyClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpenFolder.MyClick
+        Tools.OpenFolder(Config.DownloadPath)
+    End Sub
+
+    Private Sub menuShowlog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuShowlog.Click
+        Dim items = SelectedDownloadItems()
+        If items.Count = 1 Then
+            Dim frm As New frmAppLog(items(0).DownloadLog.ToString)
+            frm.ShowDialog()
+        End If
+    End Sub
+
+    Private Sub menuFileInformation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileInformation.Click
+        Dim files = CompletedFiles(SelectedDownloadItems())
+        If files.Length = 1 Then Tools.ShowFileInformation(files(0))
+    End Sub
+
+    Private Sub lvDownload_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lvDownload.KeyDown
+        If e.KeyCode = Keys.Delete Then
+            menuRemove_Click(sender, e)
+        ElseIf e.Control AndAlso e.KeyCode = Keys.A Then
+            For Each item As ListViewItem In lvDownload.Items
+                item.Selected = True
+            Next
+        End If
+    End Sub
+
+    Private Sub ctl_VideoDownload_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize, lvDownload.Resize
+        If lvDownload IsNot Nothing AndAlso lvDownload.Columns.Count = 8 Then AutoAjustListviewColumeWidth()
+    End Sub
+#End Region
+
+#Region "Search panel and recorder links"
+    Public Sub ChangeToExitSearchStatus()
+        isSearching = False
+        picSearchLoading.Visible = False
+        btnSearch.Enabled = True
+    End Sub
+
+    Private Sub btnSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.Click
+        Dim key As String = txtKeywords.Text.Trim
+        If isSearching OrElse key = "" OrElse key = Lang.downloadEnterKeywords Then Exit Sub
+        isSearching = True
+        picSearchLoading.Visible = True
+        btnSearch.Enabled = False
+        Dim th As New Thread(Sub()
+                                 Dim si As SearchInfo = Nothing
+                                 Try
+                                     si = New VideoSearch().GetSearchResult(SearchInfo.SearchFrom.YouTube, key, 1, "")
+                                 Catch ex As Exception
+                                     Tools.log(ex.ToString, True)
+                                 End Try
+                                 Me.Invoke(DoSomething, "add_search_videos_into_panel", si)
+                                 Me.Invoke(New MethodInvoker(AddressOf ChangeToExitSearchStatus))
+                             End Sub)
+        th.IsBackground = True
+        th.Start()
+    End Sub
+
+    Private Sub btnSearch_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.MouseEnter, btnSearch.MouseUp
+        btnSearch.Image = My.Resources.btnSearch2
+    End Sub
+
+    Private Sub btnSearch_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.MouseLeave, btnSearch.MouseDown
+        btnSearch.Image = My.Resources.btnSearch
+    End Sub
+
+    Private Sub txtKeywords_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtKeywords.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            btnSearch_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub txtKeywords_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles txtKeywords.MouseDown
+        If txtKeywords.Text = Lang.downloadEnterKeywords Then txtKeywords.Text = ""
+    End Sub
+
+    Private Sub ctlSearchDuration_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ctlSearchDuration.SelectedIndexChanged
+        Config.SearchDuration = ctlSearchDuration.VideoDuration
+    End Sub
+
+    Private Sub cmbRecommendVideoChannel_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbRecommendVideoChannel.SelectedIndexChanged
+        If isInit Then Exit Sub
+        For Each c As VideoChannels.clsChannels In VideoChannels.Channels
+            If c.title = cmbRecommendVideoChannel.Text Then Add2Download(GarvoVia.FromType.Search, "", c.url, False)
+        Next
+    End Sub
+
+    Private Sub btnCollapseExpandSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCollapseExpandSearch.Click
+        sc.Panel2Collapsed = Not sc.Panel2Collapsed
+        Config.SearchShowPanel = Not sc.Panel2Collapsed
+        btnCollapseExpandSearch_MouseLeave(sender, e)
+    End Sub
+
+    Private Sub btnCollapseExpandSearch_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles btnCollapseExpandSearch.MouseEnter
+        btnCollapseExpandSearch.Image = If(sc.Panel2Collapsed, My.Resources.collapse_hover, My.Resources.expand_hover)
+    End Sub
+
+    Private Sub btnCollapseExpandSearch_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles btnCollapseExpandSearch.MouseLeave
+        btnCollapseExpandSearch.Image = If(sc.Panel2Collapsed, My.Resources.collapse, My.Resources.expand)
+    End Sub
+
+    Private Sub sc_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles sc.SplitterMoved
+        If Not isInit Then Config.SearchPaenlHeight = sc.Height - sc.SplitterDistance
+    End Sub
+
+    Private Sub llRecordOnOff_LinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles llRecordOnOff.LinkClicked, picRecordingStatus.Click
+        If isCapturing Then StopRecord() Else StartRecord()
+    End Sub
+
+    Private Sub llAdvancedRecorder_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles llAdvancedRecorder.LinkClicked
+        If frmMain.frmBrowser Is Nothing Then frmMain.frmBrowser = New frmWebbrowser
+        frmMain.frmBrowser.Show()
+        frmMain.frmBrowser.Activate()
+    End Sub
+#End Region
+
 End Class
