@@ -1,0 +1,38 @@
+Imports GarvoVia
+
+''' <summary>
+''' The duration filter of the search panel: a drop-down of GarvoVia.SearchVideoDuration.
+''' </summary>
+Public Class ctl_search_duration
+    Inherits System.Windows.Forms.UserControl
+
+    Public Event SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private WithEvents cmbDuration As New ComboBox
+
+    Public Sub New()
+        cmbDuration.DropDownStyle = ComboBoxStyle.DropDownList
+        cmbDuration.Dock = DockStyle.Fill
+        Me.Controls.Add(cmbDuration)
+        ChangeLanguageText()
+    End Sub
+
+    Public Sub ChangeLanguageText()
+        Dim index As Integer = cmbDuration.SelectedIndex
+        cmbDuration.Items.Clear()
+        cmbDuration.Items.AddRange(New Object() {SearchVideoDuration.Any, SearchVideoDuration.Short, SearchVideoDuration.Medium, SearchVideoDuration.Long})
+        cmbDuration.SelectedIndex = Math.Max(index, 0)
+    End Sub
+
+    Public Property VideoDuration As SearchVideoDuration
+        Get
+            Return CType(cmbDuration.SelectedIndex, SearchVideoDuration)
+        End Get
+        Set(ByVal value As SearchVideoDuration)
+            cmbDuration.SelectedIndex = CInt(value)
+        End Set
+    End Property
+
+    Private Sub cmbDuration_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDuration.SelectedIndexChanged
+        RaiseEvent SelectedIndexChanged(Me, e)
+    End Sub
+End Class
