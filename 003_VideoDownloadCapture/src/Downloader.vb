@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.Net
-Imports System.Threading
-Imports GarvoVia
-
 ''' <summary>
 ''' The download engine of one list item. It raises no events: it reports by writing the item's
 ''' properties, and whatever the list shows (status, title, size) is written on the UI thread.
@@ -15,8 +10,8 @@ Public Class Downloader
     Private _title As String
     Private _isRecorded As Boolean
     Private _stop As Boolean = False
-    Private _worker As Thread = Nothing
-    Private _request As HttpWebRequest = Nothing
+    Private _worker As Threading.Thread = Nothing
+    Private _request As Net.HttpWebRequest = Nothing
     Private _process As Process = Nothing
 
     Public Sub New(ByVal type As DownloadType, ByVal item As ctl_download_item, ByVal url As String, ByVal title As String, ByVal isRecorded As Boolean)
@@ -29,9 +24,9 @@ Public Class Downloader
 
     Public Sub StartDownload()
         _stop = False
-        _worker = Thread.CurrentThread
+        _worker = Threading.Thread.CurrentThread
         Try
-            Directory.CreateDirectory(Config.DownloadTempPath)
+            IO.Directory.CreateDirectory(Config.DownloadTempPath)
             Select Case _type
                 Case DownloadType.HTTP
                     DownloadHTTP()
@@ -56,13 +51,13 @@ Public Class Downloader
             If _process IsNot Nothing AndAlso Not _process.HasExited Then _process.Kill()
         Catch ex As Exception
         End Try
-        If _worker IsNot Nothing AndAlso _worker IsNot Thread.CurrentThread Then _worker.Join(5000)
+        If _worker IsNot Nothing AndAlso _worker IsNot Threading.Thread.CurrentThread Then _worker.Join(5000)
         UI(Sub() _item.Status = DownloadStatus.Paused, True)
     End Sub
 
 #Region "HTTP"
     Private Sub DownloadHTTP()
-        Dim vi As VideoInfo
+        Dim vi As GarvoVia.VideoInfo
         If _isRecorded Then
             vi = Func.AV.GetInfoFromRecordedURL(_url)
         Else
@@ -77,12 +72,12 @@ Public Class Downloader
             If _item.Cookie = "" Then _item.Cookie = vi.cookies
             If _item.UserAgent = "" Then _item.UserAgent = vi.userAgent
             ext = vi.ExtName
-            Dim seg As VideoInfo.VideoSegments = Nothing
+            Dim seg As GarvoVia.VideoInfo.VideoSegments = Nothing
             If vi.SegmentVideoUrls IsNot Nothing AndAlso vi.SegmentVideoUrls.Length > 0 Then
                 If vi.host.Contains("youku") Then
-                    seg = VideoQualityURL.getYouKuVideoInfo(vi, _item.YoukuVideoFormat)
+                    seg = GarvoVia.VideoQualityURL.getYouKuVideoInfo(vi, _item.YoukuVideoFormat)
                 ElseIf vi.host.Contains("cntv") Then
-                    seg = VideoQualityURL.getCNTVVideoInfo(vi)
+                    seg = GarvoVia.VideoQualityURL.getCNTVVideoInfo(vi)
                 Else
                     seg = vi.SegmentVideoUrls(0)
                 End If
@@ -91,14 +86,14 @@ Public Class Downloader
                 DownloadSegments(seg, If(seg.format <> "" AndAlso seg.format.Length <= 4, seg.format, ext))
                 Exit Sub
             ElseIf vi.YouTubeVideoUrls IsNot Nothing Then
-                realUrl = VideoQualityURL.getYouTubeVideoUrl(vi, _item.YouTubeVideoFormat, _item.YouTubeVideoResolution)
+                realUrl = GarvoVia.VideoQualityURL.getYouTubeVideoUrl(vi, _item.YouTubeVideoFormat, _item.YouTubeVideoResolution)
                 If DownloadYouTubeDash(vi.YouTubeVideoUrls, realUrl) Then Exit Sub
             ElseIf vi.DailymotionVideoUrls IsNot Nothing Then
-                realUrl = VideoQualityURL.getDailymotionVideoUrl(vi, _item.DailymotionVideoFormat)
+                realUrl = GarvoVia.VideoQualityURL.getDailymotionVideoUrl(vi, _item.DailymotionVideoFormat)
             ElseIf vi.VimeoVideoUrls IsNot Nothing Then
-                realUrl = VideoQualityURL.getVimeoVideoUrl(vi, _item.VimeoVideoFormat)
+                realUrl = GarvoVia.VideoQualityURL.getVimeoVideoUrl(vi, _item.VimeoVideoFormat)
             ElseIf vi.VevoVideoUrls IsNot Nothing Then
-                realUrl = VideoQualityURL.getVevoVideoUrl(vi, _item.VevoVideoFormat)
+                realUrl = GarvoVia.VideoQualityURL.getVevoVideoUrl(vi, _item.VevoVideoFormat)
             ElseIf vi.urlVideo <> "" Then
                 realUrl = vi.urlVideo
             End If
@@ -107,8 +102,8 @@ Public Class Downloader
         Log("Info=> " & realUrl)
         If Not Fetch(realUrl, Nothing, 0, ext) Then Exit Sub
         If _item.Range Then
-            If File.Exists(_item.FullName) Then File.Delete(_item.FullName)
-            File.Move(_item.TempName, _item.FullName)
+            If IO.File.Exists(_item.FullName) Then IO.File.Delete(_item.FullName)
+            IO.File.Move(_item.TempName, _item.FullName)
         End If
         Complete()
     End Sub
@@ -122,23 +117,23 @@ Public Class Downloader
     Private Function Fetch(ByVal url As String, ByVal file As String, ByVal done As Long, ByVal ext As String) As Boolean
         Dim start As Long = 0
         Dim partFile As String = If(file, _item.TempName)
-        If partFile <> "" AndAlso IO.File.Exists(partFile) Then start = New FileInfo(partFile).Length
-        Dim req = CType(WebRequest.Create(url), HttpWebRequest)
+        If partFile <> "" AndAlso IO.File.Exists(partFile) Then start = New IO.FileInfo(partFile).Length
+        Dim req = CType(Net.WebRequest.Create(url), Net.HttpWebRequest)
         req.UserAgent = If(_item.UserAgent <> "", _item.UserAgent, GarvoVia.GarvoVia.UserAgent)
         If _item.Referer <> "" Then req.Referer = _item.Referer
-        If _item.Cookie <> "" Then req.Headers(HttpRequestHeader.Cookie) = _item.Cookie
+        If _item.Cookie <> "" Then req.Headers(Net.HttpRequestHeader.Cookie) = _item.Cookie
         If _item.Origin <> "" Then req.Headers("Origin") = _item.Origin
         If start > 0 Then req.AddRange(start)
         _request = req
-        Dim resp As HttpWebResponse
+        Dim resp As Net.HttpWebResponse
         Try
-            resp = CType(req.GetResponse(), HttpWebResponse)
-        Catch ex As WebException When start > 0 AndAlso ex.Response IsNot Nothing AndAlso CType(ex.Response, HttpWebResponse).StatusCode = 416
+            resp = CType(req.GetResponse(), Net.HttpWebResponse)
+        Catch ex As Net.WebException When start > 0 AndAlso ex.Response IsNot Nothing AndAlso CType(ex.Response, Net.HttpWebResponse).StatusCode = 416
             Return True
         End Try
         Using resp
             If resp.ContentType.StartsWith("text/html") Then Throw New Exception("No video found at " & url)
-            Dim ranged As Boolean = resp.StatusCode = HttpStatusCode.PartialContent
+            Dim ranged As Boolean = resp.StatusCode = Net.HttpStatusCode.PartialContent
             If Not ranged Then start = 0
             If file Is Nothing Then
                 Dim t As String = GarvoVia.GarvoVia.GetExtname(resp.ContentType, url)
@@ -153,7 +148,7 @@ Public Class Downloader
                    If length > 0 Then _item.TotalBytes = done + start + length
                    If _item.Status <> DownloadStatus.Downloading Then _item.Status = DownloadStatus.Downloading
                End Sub)
-            Using input = resp.GetResponseStream(), output As New FileStream(file, If(start > 0, FileMode.Append, FileMode.Create), FileAccess.Write)
+            Using input = resp.GetResponseStream(), output As New IO.FileStream(file, If(start > 0, IO.FileMode.Append, IO.FileMode.Create), IO.FileAccess.Write)
                 Dim buffer(65535) As Byte
                 Dim n As Integer = input.Read(buffer, 0, buffer.Length)
                 While n > 0
@@ -181,18 +176,18 @@ Public Class Downloader
             Dim folder As String = Tools.CheckFolderPath(Config.DownloadPath)
             Dim full As String = String.Format("{0}{1}.{2}", folder, name, ext)
             Dim i As Integer = 1
-            While File.Exists(full)
+            While IO.File.Exists(full)
                 full = String.Format("{0}{1} ({2}).{3}", folder, name, i, ext)
                 i += 1
             End While
             _item.FullName = full
         End If
-        Dim title As String = Path.GetFileNameWithoutExtension(_item.FullName)
+        Dim title As String = IO.Path.GetFileNameWithoutExtension(_item.FullName)
         If Not _item.Renamed Then UI(Sub() _item.Title = title)
     End Sub
 
     Private Sub Complete()
-        Dim size As Long = New FileInfo(_item.FullName).Length
+        Dim size As Long = New IO.FileInfo(_item.FullName).Length
         UI(Sub()
                _item.DownloadBytes = size
                _item.TotalBytes = size
@@ -203,7 +198,7 @@ Public Class Downloader
 #End Region
 
 #Region "Segments and YouTube DASH parts, joined by ffmpeg"
-    Private Sub DownloadSegments(ByVal seg As VideoInfo.VideoSegments, ByVal ext As String)
+    Private Sub DownloadSegments(ByVal seg As GarvoVia.VideoInfo.VideoSegments, ByVal ext As String)
         SetFullName(ext)
         With _item
             If .SegmentDownloadedCompletedSegs Is Nothing Then .SegmentDownloadedCompletedSegs = New Hashtable
@@ -221,21 +216,21 @@ Public Class Downloader
                 _item.SegmentDownloadedUnCompletedSegs.Remove(i)
                 _item.SegmentDownloadedCompletedSegs(i) = f
             End If
-            done += New FileInfo(f).Length
+            done += New IO.FileInfo(f).Length
         Next
         Dim list As String = _item.TempName & ".txt"
-        File.WriteAllLines(list, files.ConvertAll(Function(f) "file '" & Path.GetFullPath(f).Replace("'", "'\''") & "'"))
+        IO.File.WriteAllLines(list, files.ConvertAll(Function(f) "file '" & IO.Path.GetFullPath(f).Replace("'", "'\''") & "'"))
         Merge(String.Format("-f concat -safe 0 -i ""{0}""", list), files)
-        File.Delete(list)
+        IO.File.Delete(list)
     End Sub
 
     ''' <summary>
     ''' A chosen URL that is one of the DASH video streams is fetched with the matching audio
     ''' stream, then both are merged. Returns False when the URL holds video and audio together.
     ''' </summary>
-    Private Function DownloadYouTubeDash(ByVal urls As VideoInfo.YouTube, ByVal videoUrl As String) As Boolean
+    Private Function DownloadYouTubeDash(ByVal urls As GarvoVia.VideoInfo.YouTube, ByVal videoUrl As String) As Boolean
         Dim stream As Reflection.PropertyInfo = Nothing
-        For Each p In GetType(VideoInfo.YouTube).GetProperties()
+        For Each p In GetType(GarvoVia.VideoInfo.YouTube).GetProperties()
             If p.Name.StartsWith("dash_") AndAlso Not p.Name.EndsWith("_Audio") AndAlso videoUrl <> "" AndAlso CStr(p.GetValue(urls, Nothing)) = videoUrl Then stream = p
         Next
         If stream Is Nothing Then Return False
@@ -256,14 +251,14 @@ Public Class Downloader
         Dim done As Long = 0
         For Each part In {New String() {_item.YouTubeDashVideoURL, _item.YouTubeDashVideoTempFile, _item.YouTubeDashVideoFile},
                           New String() {_item.YouTubeDashAudioURL, _item.YouTubeDashAudioTempFile, _item.YouTubeDashAudioFile}}
-            If Not File.Exists(part(2)) Then
+            If Not IO.File.Exists(part(2)) Then
                 If Not Fetch(part(0), part(1), done, ext) Then Return True
-                File.Move(part(1), part(2))
+                IO.File.Move(part(1), part(2))
             End If
-            done += New FileInfo(part(2)).Length
+            done += New IO.FileInfo(part(2)).Length
         Next
-        _item.YouTubeDashVideoLength = New FileInfo(_item.YouTubeDashVideoFile).Length
-        _item.YouTubeDashAudioLength = New FileInfo(_item.YouTubeDashAudioFile).Length
+        _item.YouTubeDashVideoLength = New IO.FileInfo(_item.YouTubeDashVideoFile).Length
+        _item.YouTubeDashAudioLength = New IO.FileInfo(_item.YouTubeDashAudioFile).Length
         Merge(String.Format("-i ""{0}"" -i ""{1}""", _item.YouTubeDashVideoFile, _item.YouTubeDashAudioFile), New List(Of String) From {_item.YouTubeDashVideoFile, _item.YouTubeDashAudioFile})
         Return True
     End Function
@@ -277,7 +272,7 @@ Public Class Downloader
         UI(Sub() _item.Status = DownloadStatus.Converting)
         Dim p As New Process
         With p.StartInfo
-            .FileName = Path.Combine(Application.StartupPath, Func.FFMpegName)
+            .FileName = IO.Path.Combine(Application.StartupPath, Func.FFMpegName)
             .Arguments = String.Format("{0} -c copy -y ""{1}""", inputs, _item.FullName)
             .UseShellExecute = False
             .CreateNoWindow = True
@@ -303,7 +298,7 @@ Public Class Downloader
         If _stop Then Exit Sub
         If p.ExitCode <> 0 Then Throw New Exception("ffmpeg exit code " & p.ExitCode)
         For Each f In parts
-            File.Delete(f)
+            IO.File.Delete(f)
         Next
         Complete()
     End Sub

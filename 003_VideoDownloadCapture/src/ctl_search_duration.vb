@@ -1,5 +1,3 @@
-Imports GarvoVia
-
 ''' <summary>
 ''' The duration filter of the search panel: a drop-down of GarvoVia.SearchVideoDuration.
 ''' </summary>
@@ -19,15 +17,15 @@ Public Class ctl_search_duration
     Public Sub ChangeLanguageText()
         Dim index As Integer = cmbDuration.SelectedIndex
         cmbDuration.Items.Clear()
-        cmbDuration.Items.AddRange(New Object() {SearchVideoDuration.Any, SearchVideoDuration.Short, SearchVideoDuration.Medium, SearchVideoDuration.Long})
+        cmbDuration.Items.AddRange(New Object() {GarvoVia.SearchVideoDuration.Any, GarvoVia.SearchVideoDuration.Short, GarvoVia.SearchVideoDuration.Medium, GarvoVia.SearchVideoDuration.Long})
         cmbDuration.SelectedIndex = Math.Max(index, 0)
     End Sub
 
-    Public Property VideoDuration As SearchVideoDuration
+    Public Property VideoDuration As GarvoVia.SearchVideoDuration
         Get
-            Return CType(cmbDuration.SelectedIndex, SearchVideoDuration)
+            Return CType(cmbDuration.SelectedIndex, GarvoVia.SearchVideoDuration)
         End Get
-        Set(ByVal value As SearchVideoDuration)
+        Set(ByVal value As GarvoVia.SearchVideoDuration)
             cmbDuration.SelectedIndex = CInt(value)
         End Set
     End Property

@@ -1,5 +1,3 @@
-Imports GarvoVia
-
 ''' <summary>
 ''' Asks for the video quality of one website: the quality tiles of that site, one of them
 ''' selected, written to Config on OK. Ticking "don't show again" turns Config.VideoFormatConfirm
@@ -36,7 +34,7 @@ Public Class frmDownloadFormat
         Select Case website
             Case VideoFormatWebsites.YouTube
                 picLogo.Image = My.Resources.youtube_logo
-                For Each f In New YouTubeVideoFormat() {YouTubeVideoFormat.y_MP4, YouTubeVideoFormat.y_M4A, YouTubeVideoFormat.y_WebM, YouTubeVideoFormat.y_FLV, YouTubeVideoFormat.y_3GP, YouTubeVideoFormat.y_3D, YouTubeVideoFormat.y_4K}
+                For Each f In New GarvoVia.YouTubeVideoFormat() {GarvoVia.YouTubeVideoFormat.y_MP4, GarvoVia.YouTubeVideoFormat.y_M4A, GarvoVia.YouTubeVideoFormat.y_WebM, GarvoVia.YouTubeVideoFormat.y_FLV, GarvoVia.YouTubeVideoFormat.y_3GP, GarvoVia.YouTubeVideoFormat.y_3D, GarvoVia.YouTubeVideoFormat.y_4K}
                     Dim tile As New ctl_video_quality_item_youtube
                     tile.VideoFormat = f
                     AddTile(tile, f = Config.YouTubeVideoFormat)
@@ -45,7 +43,7 @@ Public Class frmDownloadFormat
                 Next
             Case VideoFormatWebsites.Dailymotion
                 picLogo.Image = My.Resources.dailymotion_logo
-                For Each f In New DailymotionVideoFormat() {DailymotionVideoFormat._1080p, DailymotionVideoFormat._720p, DailymotionVideoFormat.HQ, DailymotionVideoFormat.SD, DailymotionVideoFormat.LD}
+                For Each f In New GarvoVia.DailymotionVideoFormat() {GarvoVia.DailymotionVideoFormat._1080p, GarvoVia.DailymotionVideoFormat._720p, GarvoVia.DailymotionVideoFormat.HQ, GarvoVia.DailymotionVideoFormat.SD, GarvoVia.DailymotionVideoFormat.LD}
                     Dim tile As New ctl_video_quality_item_dailymotion
                     tile.VideoFormat = f
                     AddTile(tile, f = Config.DailymotionVideoFormat)
@@ -53,7 +51,7 @@ Public Class frmDownloadFormat
                 Next
             Case VideoFormatWebsites.Vimeo
                 picLogo.Image = My.Resources.vimeo_logo
-                For Each f In New VimeoVideoFormat() {VimeoVideoFormat.HD720p, VimeoVideoFormat.SD640360, VimeoVideoFormat.LD}
+                For Each f In New GarvoVia.VimeoVideoFormat() {GarvoVia.VimeoVideoFormat.HD720p, GarvoVia.VimeoVideoFormat.SD640360, GarvoVia.VimeoVideoFormat.LD}
                     Dim tile As New ctl_video_quality_item_vimeo
                     tile.VideoFormat = f
                     AddTile(tile, f = Config.VimeoVideoFormat)
@@ -61,12 +59,12 @@ Public Class frmDownloadFormat
                 Next
             Case VideoFormatWebsites.Youku
                 picLogo.Image = My.Resources.youku_logo
-                For Each f As YoukuVideoFromat In New YoukuVideoFromat() {YoukuVideoFromat.videoHD, YoukuVideoFromat.videoSD, YoukuVideoFromat.videoLD, YoukuVideoFromat.videoMP4, YoukuVideoFromat.videoFLV}
+                For Each f As GarvoVia.YoukuVideoFromat In New GarvoVia.YoukuVideoFromat() {GarvoVia.YoukuVideoFromat.videoHD, GarvoVia.YoukuVideoFromat.videoSD, GarvoVia.YoukuVideoFromat.videoLD, GarvoVia.YoukuVideoFromat.videoMP4, GarvoVia.YoukuVideoFromat.videoFLV}
                     AddChoice(f.ToString.Substring(5), f, f = Config.YoukuVideoFormat)
                 Next
             Case VideoFormatWebsites.Vevo
                 picLogo.Image = My.Resources.vevo_logo
-                For Each f As VevoVideoFromat In New VevoVideoFromat() {VevoVideoFromat.videoHD, VevoVideoFromat.videoSD, VevoVideoFromat.videoLD, VevoVideoFromat.videoMOBILE}
+                For Each f As GarvoVia.VevoVideoFromat In New GarvoVia.VevoVideoFromat() {GarvoVia.VevoVideoFromat.videoHD, GarvoVia.VevoVideoFromat.videoSD, GarvoVia.VevoVideoFromat.videoLD, GarvoVia.VevoVideoFromat.videoMOBILE}
                     AddChoice(f.ToString.Substring(5), f, f = Config.VevoVideoFormat)
                 Next
         End Select
@@ -112,13 +110,13 @@ Public Class frmDownloadFormat
         panelTiles.Controls.Add(rb)
     End Sub
 
-    Private Function YouTubeResolution(ByVal f As YouTubeVideoFormat) As String
+    Private Function YouTubeResolution(ByVal f As GarvoVia.YouTubeVideoFormat) As String
         Select Case f
-            Case YouTubeVideoFormat.MP4HD : Return Config.YouTubeHDResolution
-            Case YouTubeVideoFormat.WEBM : Return Config.YouTubeWEBMResolution
-            Case YouTubeVideoFormat.FLV : Return Config.YouTubeFLVResolution
-            Case YouTubeVideoFormat._3GP : Return Config.YouTube3GPResolution
-            Case YouTubeVideoFormat._3D : Return Config.YouTube3DResolution
+            Case GarvoVia.YouTubeVideoFormat.MP4HD : Return Config.YouTubeHDResolution
+            Case GarvoVia.YouTubeVideoFormat.WEBM : Return Config.YouTubeWEBMResolution
+            Case GarvoVia.YouTubeVideoFormat.FLV : Return Config.YouTubeFLVResolution
+            Case GarvoVia.YouTubeVideoFormat._3GP : Return Config.YouTube3GPResolution
+            Case GarvoVia.YouTubeVideoFormat._3D : Return Config.YouTube3DResolution
         End Select
         Return ""
     End Function
@@ -137,7 +135,7 @@ Public Class frmDownloadFormat
         For Each c As Control In panelTiles.Controls
             If TypeOf c Is RadioButton Then
                 If CType(c, RadioButton).Checked Then
-                    If _website = VideoFormatWebsites.Youku Then Config.YoukuVideoFormat = CType(c.Tag, YoukuVideoFromat) Else Config.VevoVideoFormat = CType(c.Tag, VevoVideoFromat)
+                    If _website = VideoFormatWebsites.Youku Then Config.YoukuVideoFormat = CType(c.Tag, GarvoVia.YoukuVideoFromat) Else Config.VevoVideoFormat = CType(c.Tag, GarvoVia.VevoVideoFromat)
                 End If
             ElseIf CBool(CallByName(c, "Selected", CallType.Get)) Then
                 Select Case _website
@@ -145,11 +143,11 @@ Public Class frmDownloadFormat
                         Dim tile = CType(c, ctl_video_quality_item_youtube)
                         Config.YouTubeVideoFormat = tile.VideoFormat
                         Select Case tile.VideoFormat
-                            Case YouTubeVideoFormat.MP4HD : Config.YouTubeHDResolution = tile.VideoResolution
-                            Case YouTubeVideoFormat.WEBM : Config.YouTubeWEBMResolution = tile.VideoResolution
-                            Case YouTubeVideoFormat.FLV : Config.YouTubeFLVResolution = tile.VideoResolution
-                            Case YouTubeVideoFormat._3GP : Config.YouTube3GPResolution = tile.VideoResolution
-                            Case YouTubeVideoFormat._3D : Config.YouTube3DResolution = tile.VideoResolution
+                            Case GarvoVia.YouTubeVideoFormat.MP4HD : Config.YouTubeHDResolution = tile.VideoResolution
+                            Case GarvoVia.YouTubeVideoFormat.WEBM : Config.YouTubeWEBMResolution = tile.VideoResolution
+                            Case GarvoVia.YouTubeVideoFormat.FLV : Config.YouTubeFLVResolution = tile.VideoResolution
+                            Case GarvoVia.YouTubeVideoFormat._3GP : Config.YouTube3GPResolution = tile.VideoResolution
+                            Case GarvoVia.YouTubeVideoFormat._3D : Config.YouTube3DResolution = tile.VideoResolution
                         End Select
                     Case VideoFormatWebsites.Dailymotion
                         Config.DailymotionVideoFormat = CType(c, ctl_video_quality_item_dailymotion).VideoFormat

@@ -1,0 +1,183 @@
+''' <summary>
+''' The download tab's jobs, run through VideoDownloadCapture.ctl_VideoDownload as frmMain hosts it, against a media file
+''' served on 127.0.0.1 (with Range support). Every other HTTP request goes to the same server
+''' through the default proxy and gets a 404.
+''' </summary>
+Public Class DownloadTests
+    Implements IDisposable
+
+    Private ReadOnly media As Byte() = New Byte(599999) {}
+    Private ReadOnly listener As New Net.HttpListener
+    Private ReadOnly ranges As New List(Of String)
+    Private ReadOnly root As String = IO.Path.Combine(IO.Path.GetTempPath(), "dl" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly host As New Form
+    Private baseUrl As String
+    Private slow As Boolean = True
+    Private tab As VideoDownloadCapture.ctl_VideoDownload
+
+    Public Sub New()
+        Call New Random(1).NextBytes(media)
+        Dim port As Integer = 18000 + New Random().Next(2000)
+        baseUrl = String.Format("http://127.0.0.1:{0}/", port)
+        listener.Prefixes.Add(baseUrl)
+        listener.Start()
+        Dim t As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
+        t.Start()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy(baseUrl, True)
+        VideoDownloadCapture.Config.DownloadPath = IO.Path.Combine(root, "Download")
+        VideoDownloadCapture.Config.DownloadTempPath = IO.Path.Combine(root, "Temp")
+        VideoDownloadCapture.Config.fileCacheDownload = IO.Path.Combine(root, "tasks.xml")
+        VideoDownloadCapture.Config.RecordAutoStart = False
+        VideoDownloadCapture.Config.DownloadMaxCount = 3
+        If VideoDownloadCapture.Func.AV Is Nothing Then VideoDownloadCapture.Func.AV = New GarvoVia.GarvoVia
+        tab = NewTab()
+    End Sub
+
+    Private Function NewTab() As VideoDownloadCapture.ctl_VideoDownload
+        host.Controls.Clear()
+        Dim t As New VideoDownloadCapture.ctl_VideoDownload With {.Dock = DockStyle.Fill}
+        host.Size = New Size(900, 600)
+        host.Controls.Add(t)
+        host.Show()
+        t.Init()
+        Return t
+    End Function
+
+    Private Sub Serve()
+        While listener.IsListening
+            Dim ctx As Net.HttpListenerContext
+            Try
+                ctx = listener.GetContext()
+            Catch ex As Exception
+                Exit Sub
+            End Try
+            Threading.ThreadPool.QueueUserWorkItem(Sub() Answer(ctx))
+        End While
+    End Sub
+
+    Private Sub Answer(ByVal ctx As Net.HttpListenerContext)
+        Try
+            Dim res = ctx.Response
+            If Not ctx.Request.Url.AbsolutePath.EndsWith(".mp4") Then
+                res.StatusCode = 404
+                res.Close()
+                Exit Sub
+            End If
+            Dim start As Integer = 0
+            Dim range As String = ctx.Request.Headers("Range")
+            SyncLock ranges
+                ranges.Add(range)
+            End SyncLock
+            If range IsNot Nothing Then
+                start = CInt(range.Substring(6).TrimEnd("-"c))
+                res.StatusCode = 206
+                res.AddHeader("Content-Range", String.Format("bytes {0}-{1}/{2}", start, media.Length - 1, media.Length))
+            End If
+            res.ContentType = "video/mp4"
+            res.AddHeader("Accept-Ranges", "bytes")
+            res.ContentLength64 = media.Length - start
+            For i As Integer = start To media.Length - 1 Step 20000
+                res.OutputStream.Write(media, i, Math.Min(20000, media.Length - i))
+                If slow Then Threading.Thread.Sleep(50)
+            Next
+            res.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Function WaitFor(ByVal condition As VideoDownloadCapture.Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim till As DateTime = Now.AddSeconds(seconds)
+        While Not condition() AndAlso Now < till
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    Private Function Items() As List(Of VideoDownloadCapture.ctl_download_item)
+        Return tab.lvDownload.Items.Cast(Of VideoDownloadCapture.ctl_download_item).ToList
+    End Function
+
+    Private Function Add(ByVal name As String) As VideoDownloadCapture.ctl_download_item
+        tab.Add2Download(GarvoVia.FromType.Record, "", baseUrl & name, True)
+        Return Items.Last
+    End Function
+
+    <Fact>
+    Public Sub Url_downloads_to_complete_file_and_task_list_returns_after_restart()
+        slow = False
+        Dim item = Add("clip.mp4")
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Complete), item.DownloadLog.ToString)
+        Assert.Equal(media, IO.File.ReadAllBytes(item.FullName))
+        Assert.False(IO.File.Exists(item.TempName))
+
+        tab.SaveDownloadTask(False)
+        tab = NewTab()
+        Dim back = Items.Single
+        Assert.Equal(item.URL, back.URL)
+        Assert.Equal(item.FullName, back.FullName)
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Complete, back.Status)
+    End Sub
+
+    <Fact>
+    Public Sub Pause_and_resume_continue_the_same_temp_file()
+        Dim item = Add("slow.mp4")
+        Assert.True(WaitFor(Function() item.DownloadBytes > 100000))
+        item.StopDownload()
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Paused, item.Status)
+        Dim kept As Long = New FileInfo(item.TempName).Length
+        Assert.True(kept > 0 AndAlso kept < media.Length)
+
+        slow = False
+        item.StartDownload()
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Complete), item.DownloadLog.ToString)
+        Assert.Contains("bytes=" & kept & "-", ranges)
+        Assert.Equal(media, IO.File.ReadAllBytes(item.FullName))
+    End Sub
+
+    <Fact>
+    Public Sub Duplicate_url_is_refused_and_over_the_limit_items_wait_then_start()
+        VideoDownloadCapture.Config.DownloadMaxCount = 1
+        Dim first = Add("a.mp4")
+        Dim second = Add("b.mp4")
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Waitting, second.Status)
+        ' The refusal shows a message box; close it as soon as it is up.
+        Dim closer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                        If f IsNot host Then f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        tab.Add2Download(GarvoVia.FromType.Download, "", baseUrl & "a.mp4", True)
+        closer.Stop()
+        Assert.Equal(2, Items.Count)
+        slow = False
+        Assert.True(WaitFor(Function() second.Status = VideoDownloadCapture.DownloadStatus.Complete))
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Complete, first.Status)
+    End Sub
+
+    <Fact>
+    Public Sub Removing_an_item_stops_it_and_frees_its_url()
+        Dim item = Add("c.mp4")
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Downloading))
+        item.Selected = True
+        tab.menuRemove.PerformClick()
+        Assert.Empty(Items)
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Paused, item.Status)
+        Add("c.mp4")
+        Assert.Single(Items)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each item In Items()
+            If item.Status <> VideoDownloadCapture.DownloadStatus.Complete Then item.StopDownload(True)
+        Next
+        host.Close()
+        listener.Close()
+        Try
+            IO.Directory.Delete(root, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+End Class
