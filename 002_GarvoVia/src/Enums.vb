@@ -10,6 +10,8 @@ Public Enum FromType
     RTSP
     M3U8
     F4M
+    OnlineVideo
+    VideoWebiste
 End Enum
 
 Public Enum YouTubeVideoFormat
@@ -20,24 +22,51 @@ Public Enum YouTubeVideoFormat
     video3GP
     video3D
     video4K
+    videoHD3072p
+    MP3
+    y_M4A
+    ' The names the application uses.
+    MP4HD = videoHD
+    MP4 = videoMP4
+    WEBM = videoWEBM
+    FLV = videoFLV
+    _3GP = video3GP
+    _3D = video3D
+    y_MP4 = videoMP4
+    y_WebM = videoWEBM
+    y_FLV = videoFLV
+    y_3GP = video3GP
+    y_3D = video3D
+    y_4K = video4K
 End Enum
 
 Public Enum VimeoVideoFormat
     videoHD
     videoSD
     videoLD
+    HD720p = videoHD
+    SD640360 = videoSD
+    LD = videoLD
+    MP4 = videoSD
 End Enum
 
 Public Enum YoukuVideoFromat
     videoHD
     videoSD
     videoLD
+    videoMP4
+    videoFLV
+    MP4 = videoMP4
 End Enum
 
 Public Enum VevoVideoFromat
     videoHD
     videoSD
     videoLD
+    videoMOBILE
+    ' Below 0, so a check of format >= 0 reads it as no format.
+    none = -1
+    MP4 = videoHD
 End Enum
 
 Public Enum DailymotionVideoFormat
@@ -46,6 +75,12 @@ Public Enum DailymotionVideoFormat
     video480P
     video380P
     video240P
+    _1080p = video1080P
+    _720p = video720P
+    HQ = video480P
+    SD = video380P
+    LD = video240P
+    MP4_480 = video480P
 End Enum
 
 ''' <summary>
@@ -70,4 +105,5 @@ Public Enum SearchVideoDuration
     [Short]
     Medium
     [Long]
+    Undefined = Any
 End Enum

@@ -6,26 +6,26 @@ Public Class flvdotcn
     Public Shared Function getInfo(ByVal url As String) As VideoInfo
         Dim info As New VideoInfo
         Try
-            Dim b64url As String = GarvoVia.Tools.Base64.Encoder(url)
-            Dim apistr = String.Format("https://www.flvxz.com/getFlv.php?url={0}&_=1422065193351", b64url, GarvoVia.Tools.GetAutoNameFromTime(False).Replace("-", ""))
+            Dim b64url As String = Tools.Base64.Encoder(url)
+            Dim apistr = String.Format("https://www.flvxz.com/getFlv.php?url={0}&_=1422065193351", b64url, Tools.GetAutoNameFromTime(False).Replace("-", ""))
             Dim jsonreferer = "http://flv.cn/?url=" & b64url
             Dim jsonStr = EasyHttp.Send(apistr, jsonreferer)
             If jsonStr.StartsWith("Exception") Then
                 info.errInfo = jsonStr
                 Return info
             End If
-            Dim fileInfos As ArrayList = GarvoVia.Tools.regGetAll(jsonStr, "flvout\('.*?'\)")
+            Dim fileInfos As ArrayList = Tools.regGetAll(jsonStr, "flvout\('.*?'\)")
             Dim webpage = EasyHttp.Send(url, "", EasyHttp.HTTPMethod.GET, "", Nothing, "", "", "application/x-www-form-urlencoded")
-            Dim title = GarvoVia.Tools.getTitle(webpage)
+            Dim title = Tools.getTitle(webpage)
             info.Title = title
             ' Preference order, best first. The outer loop walks this list, so the first listed
             ' quality found among the service's entries wins.
             Dim qualities As String() = New String() {"单段_高清_MP4", "单段_高清_FLV", "单段_标清_MP4", "分段_超清_MP4", "分段_高清_MP4", "分段_高清_FLV", "分段_标清_MP4", "分段_标清_FLV", "单段_高清_M3U8", "单段_标清_M3U8"}
             For Each itm In qualities
                 For Each fileInfo As String In fileInfos
-                    Dim quality As String = GarvoVia.Tools.regGet(fileInfo, "<span class=""quality"">.*?</span>", True)
+                    Dim quality As String = Tools.regGet(fileInfo, "<span class=""quality"">.*?</span>", True)
                     If quality.Contains(itm) Then
-                        Dim itms As ArrayList = GarvoVia.Tools.regGetAll(fileInfo, "<a class=""furl"".*?</a>")
+                        Dim itms As ArrayList = Tools.regGetAll(fileInfo, "<a class=""furl"".*?</a>")
                         Dim i As Integer = 0
                         Dim segs() As VideoInfo.VideoSegments = Nothing
                         ' segs always has exactly one element, and i stays 0.
@@ -33,7 +33,7 @@ Public Class flvdotcn
                         segs(i) = New VideoInfo.VideoSegments
                         Dim urls As New ArrayList
                         For Each ii As String In itms
-                            Dim uurl As String = GarvoVia.Tools.regGet(ii, """http.*?""", True).Replace("""", "").Trim
+                            Dim uurl As String = Tools.regGet(ii, """http.*?""", True).Replace("""", "").Trim
                             urls.Add(uurl)
                         Next
                         segs(i).videoUrls = urls
@@ -152,7 +152,7 @@ Public Class FLVCDHelper
             Dim vQuality As String = Tools.RemoveHtmlTags(Tools.regGet(flvcdInfo, "<QX>.*", True))
             info.addLogs("quality: " & vQuality)
             ' Each <N>...<&> block is one segment. With no blocks the video counts as unparsed.
-            Dim segmentItems As ArrayList = GarvoVia.Tools.regGetAll(flvcdInfo, "<N>[\s\S]+?<&>")
+            Dim segmentItems As ArrayList = Tools.regGetAll(flvcdInfo, "<N>[\s\S]+?<&>")
             If segmentItems.Count > 0 Then
                 Dim i As Int16 = 0
                 Dim segs() As VideoInfo.VideoSegments = Nothing
@@ -311,7 +311,7 @@ Public Class FLVCDHelper
             Dim uri As New Uri(content)
             Return uri.ToString
         Catch ex As Exception
-            content = GarvoVia.Tools.Base64.Decoder(content)
+            content = Tools.Base64.Decoder(content)
             Try
                 Dim uri As New Uri(content)
                 Return uri.ToString

@@ -774,6 +774,7 @@ Public Class GarvoVia
     Private Shared _videoListVersionID As Integer = 0
     Private Shared isInitEvent As Boolean = False
     Public Sub New()
+        ZenvitorAccounts.LoadAccounts()
         InitSupportVideoList()
         YouTubeDLHelper.Update()
     End Sub
@@ -1217,92 +1218,20 @@ Public Class GarvoVia
                 vi = mademan_com.getInfo(url)
             Case "lynda.com"
                 vi = lynda.getInfo(url)
-            Case "video.mediaset.it"
-                vi = video_mediaset_it.GetInfo(url)
-            Case "videa.hu"
-                vi = videa_hu.getInfo(url)
             Case "v.ifeng.com"
-                vi = ign_com.getInfo(url)
+                vi = v_ifeng_com.getInfo(url)
             Case "ign.com"
                 vi = ign_com.getInfo(url)
             Case "animefreak.tv"
                 vi = animefreak.getInfo(url, "", "")
             Case "liveleak.com"
                 vi = liveleak_com.getInfo(url)
-            Case "videobash.com"
-                vi = videobash_com.getInfo(url)
-            Case "4tube.com"
-                vi = _4tube_com.GetInfo(url)
             Case "euronews.net"
                 vi = euronews_net.getInfo(url)
-            Case "redtube.com"
-                vi = RedTube.getInfo(url)
-            Case "porntube.com"
-                vi = porntube_com.getInfo(url)
             Case "metatube.com"
                 vi = Metatube.getInfo(url)
             Case "aniboom.com"
                 vi = aniBoom.getInfo(url)
-            Case "koostube.com"
-                vi = KoosTube.getInfo(url)
-            Case "extremetube.com"
-                vi = ExtremeTube.GetInfo(url)
-            Case "xburro.com"
-                vi = xBurro.getInfo(url)
-            Case "bangbros.com"
-                vi = Bangbros.GetInfo(url)
-            Case "empflix.com"
-                vi = Empflix.GetInfo(url)
-            Case "gaytube.com"
-                vi = GayTube.getInfo(url)
-            Case "jizzhut.com"
-                vi = jizzhut.getInfo(url)
-            Case "lubetube.com"
-                vi = LubeTube.getInfo(url)
-            Case "mofosex.com"
-                vi = mofosex.GetInfo(url)
-            Case "moviesand.com"
-                vi = MoviesAnd.GetInfo(url)
-            Case "porncor.com"
-                vi = PornCor.GetInfo(url)
-            Case "pornfish.com"
-                vi = Pornfish.GetInfo(url)
-            Case "pornotube.com"
-                vi = PornoTube.getInfo(url)
-            Case "pornrabbit.com"
-                vi = PornRabbit.GetInfo(url)
-            Case "sextube.com"
-                vi = SexTube.getInfo(url)
-            Case "shufuni.com"
-                vi = Shufuni.GetInfo(url)
-            Case "timtube.com"
-                vi = TimTube.getInfo(url)
-            Case "tnaflix.com"
-                vi = TnAflix.getInfo(url)
-            Case "vid2c.com"
-                vi = vid2c_com.GetInfo(url)
-            Case "xhamster.com"
-                vi = Xhamster.getInfo(url)
-            Case "xnxx.com"
-                vi = Xvideos_XNXX.getInfo(url)
-            Case "xvideos.com"
-                vi = Xvideos_XNXX.getInfo(url)
-            Case "avhere.com"
-                vi = AVHere.GetInfo(url)
-            Case "xtube.com"
-                vi = XTube.getInfo(url)
-            Case "xvideohost.com"
-                vi = XVideohost.GetInfo(url)
-            Case "xxxstash.com"
-                vi = XXXStash.GetInfo(url)
-            Case "youjizz.com"
-                vi = YouJizz.GetInfo(url)
-            Case "youporn.com"
-                vi = Youporn.getInfo(url)
-            Case "yourporntube.com"
-                vi = YourPornTube.GetInfo(url)
-            Case "yuvutu.com"
-                vi = yuvutu.getInfo(url)
             Case "bofunk.com"
                 vi = Bofunk.GetInfo(url)
             Case "boreme.com"
@@ -1358,7 +1287,7 @@ Public Class GarvoVia
             Case "abcnews.go.com"
                 vi = ABCNews.GetInfo(url)
             Case "abum.com"
-                vi = Narutoget.GetInfo(url)
+                vi = aBum.GetInfo(url)
             Case "blip.tv"
                 vi = Blip.getInfo(url)
             Case "break.com"
@@ -1415,12 +1344,6 @@ Public Class GarvoVia
                 vi = Toppeo.GetInfo(url)
             Case "veoh.com"
                 vi = Veoh.getInfo(url)
-            Case "123video.nl"
-                vi = video123.getInfo(url)
-            Case "2video.nl"
-                vi = video2.getInfo(url)
-            Case "vimby.com"
-                vi = vimby.GetInfo(url)
             Case "vimeo.com"
                 vi = Vimeo.getInfo(url)
             Case "wat.tv"
@@ -1431,22 +1354,6 @@ Public Class GarvoVia
                 vi = Yahoo.getInfo(url)
             Case "youtube.com", "youtu.be"
                 vi = YouTube.GetInfo(url)
-            Case "drtuber.com"
-                vi = drtuber.GetInfo(url)
-            Case "spankwire.com"
-                vi = spankwire.GetInfo(url)
-            Case "pornerbros.com"
-                vi = pornerbros.GetInfo(url)
-            Case "beeg.com"
-                vi = beeg.GetInfo(url)
-            Case "xxxbunker.com"
-                vi = xxxbunker.GetInfo(url)
-            Case "xxxtube.fr"
-                vi = xxxtube.GetInfo(url)
-            Case "porn.com"
-                vi = porn.GetInfo(url)
-            Case "sunporno.com"
-                vi = sunporno.GetInfo(url)
             Case "facebook.com"
                 vi = FaceBook.GetInfo(url)
             Case "narutoget.com"
@@ -1459,8 +1366,6 @@ Public Class GarvoVia
                 vi = webinarwithjohn.getInfo(url)
             Case "udemy.com"
                 vi = udemy.GetInfo(url)
-            Case "pbs.org"
-                vi = pbs_org.getInfo(url)
             Case "english.cntv.cn"
                 vi = cntv_cn.getInfo(url)
             Case "travelchannel.com"
@@ -1473,8 +1378,6 @@ Public Class GarvoVia
                 vi = cspanVideo.getInfo(url)
             Case "edition.cnn.com"
                 vi = CNN.getInfo(url)
-            Case "cliphunter.com"
-                vi = cliphunter.getInfo(url)
             Case "liveleak.com"
                 vi = liveleak.GetInfo(url)
             Case "tinypic.com"
@@ -1497,8 +1400,6 @@ Public Class GarvoVia
                 vi = tvnrkno.getInfo(url)
             Case "up.b9dm.com"
                 vi = b9dm.getInfo(url)
-            Case "video.tt"
-                vi = videott.getInfo(url)
             Case "sweflix.com"
                 vi = sweflix.GetInfo(url)
             Case "guygowan.com"

@@ -11,7 +11,7 @@ Public Class YouTubeDLHelper
     Private Shared commFileVersion As UInteger = 0
     Private Shared appFileVersion As UInteger = 0
 
-    Private Shared ReadOnly Property YouTubeDLFile() As String
+    Friend Shared ReadOnly Property YouTubeDLFile() As String
         Get
             Dim localPortableFile As String = System.IO.Path.Combine(Application.StartupPath, "GarvoViaHelper.dll")
             If File.Exists(commDirFile) Then

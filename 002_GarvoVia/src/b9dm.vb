@@ -46,8 +46,8 @@ Public Class b9dm
 
 
             ElseIf videoUrlTxt.Contains("video.tt") Then
-                info = videott.getInfo(videoUrlTxt)
-                ' The title from this page replaces whatever the video.tt parser returned.
+                info = YouTubeDLHelper.GetInfo(videoUrlTxt)
+                ' The title from this page replaces whatever the helper returned.
                 info.Title = title
             ElseIf videoUrlTxt.Contains("56.com") Then
                 Dim vid As String = Tools.regGet(videoUrlTxt, "open_\w+", True).Replace("open_", "").Trim

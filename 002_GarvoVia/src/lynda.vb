@@ -3,12 +3,19 @@ Imports System.Web
 Public Class lynda
     Public Shared Event needLogin(ByVal url As String)
     ''' <summary>
-    ''' Returns a new VideoInfo without setting any field, so callers get no title, address or
-    ''' error text from it.
+    ''' Takes the preferred file that the course list kept for this lesson; without one, and when
+    ''' not logged in, raises needLogin.
     ''' </summary>
     Public Shared Function getInfo(ByVal url As String) As VideoInfo
         Dim vi As New VideoInfo
-
+        vi.Title = Tools.getTitle(info.getHtmlFromHashTable(url))
+        Dim lf As SearchInfo.LyndaVideoFormat = info.getPreferredFormat(info.getVideoFormatsFromHashTable(url), True, vi)
+        If lf IsNot Nothing Then
+            vi.urlVideo = lf.FileUrl
+            vi.ExtName = lf.Extension
+        ElseIf Not info.isLoggedIn Then
+            RaiseEvent needLogin(url)
+        End If
         Return vi
     End Function
 
