@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Imports System.Security.Cryptography
 
 
-Friend Class Tools
+Public Class Tools
 
     ''' <summary>
     ''' The resource name is the namespace plus the file name, so "logo.png" looks up

@@ -88,7 +88,7 @@ Public Class ctl_itunes_item
         Me.DurationTotal = CType(Me.MI.General(0).PlayTime / 1000, Integer)
         ' Unregistered copies convert a third of anything over 60 seconds, capped at 60: 150 s
         ' gives 50, 600 s gives 60, and 45 s converts whole.
-        If Zenvitor.CommUtilities.Reg.Registered = False Then
+        If Reg.Registered = False Then
             If (Me.DurationTotal > 60) Then
                 Me.DurationTrim = CType(Me.DurationTotal / 3, Int32)
                 If (Me.DurationTrim > 60) Then
