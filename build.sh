@@ -10,10 +10,14 @@ dotnet build tests/Tests.vbproj -nologo -v q -clp:NoSummary
 for out in 001_EvneTia/src/bin/Debug/net48 002_GarvoVia/src/bin/Debug/net48 003_VideoDownloadCapture/src/bin/Debug/net48 tests/bin/Debug/net48; do
   [ -d "$out" ] || continue
   cp stubs/native/out/* "$out"/
+  for c in */src/bin/Debug/net48/*.exe.config; do cp -n "$c" "$out"/ 2>/dev/null || true; done
   [ -d stubs/tools ] && cp stubs/tools/* "$out"/ && chmod +x "$out"/*.dll 2>/dev/null || true
 done
 if [ "${1:-}" = test ]; then
+  runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
   cd tests/bin/Debug/net48
   export MONO_IOMAP=all HOME="$(mktemp -d)"
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe Tests.dll -noshadow -parallel none
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -parallel none -xml results.xml || status=$?
+  grep -o 'passed="[0-9]*" failed="[0-9]*"' results.xml | head -1 | sed 's/passed="\([0-9]*\)" failed="\([0-9]*\)"/\1 passed, \2 failed/'
+  exit "${status:-0}"
 fi

@@ -96,7 +96,7 @@ Namespace AudioSoundRecorder
 
         Friend ReadOnly Render As New List(Of String())
         Friend ReadOnly Inputs As New List(Of String())
-        Private capture As Process
+        Private ffmpeg As Process
 
         Public Event VUMeterValueChange(ByVal sender As Object, ByVal e As VUMeterValueChangeEventArgs)
 
@@ -210,19 +210,19 @@ Namespace AudioSoundRecorder
             Try
                 Dim psi As New ProcessStartInfo("ffmpeg", "-loglevel error -re " & input & " " & output) With {
                     .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True, .CreateNoWindow = True}
-                capture = Process.Start(psi)
+                ffmpeg = Process.Start(psi)
             Catch ex As Exception
                 Return enumErrorCodes.ERR_GENERIC
             End Try
-            Dim p As Process = capture
+            Dim p As Process = ffmpeg
             Dim reader As New Threading.Thread(Sub() ReadLevels(p)) With {.IsBackground = True}
             reader.Start()
             Return enumErrorCodes.ERR_NOERROR
         End Function
 
         Public Function [Stop]() As enumErrorCodes
-            Dim p As Process = capture
-            capture = Nothing
+            Dim p As Process = ffmpeg
+            ffmpeg = Nothing
             If p IsNot Nothing Then
                 Try
                     p.StandardInput.Write("q")
@@ -251,7 +251,7 @@ Namespace AudioSoundRecorder
                         e.nPeakRight = Math.Max(e.nPeakRight, CShort(Math.Min(32767, Math.Abs(CInt(BitConverter.ToInt16(buffer, i + 2))))))
                     Next
                     If IsHandleCreated AndAlso Not IsDisposed Then BeginInvoke(Sub() RaiseEvent VUMeterValueChange(Me, e))
-                Loop While capture Is p
+                Loop While ffmpeg Is p
             Catch
             End Try
         End Sub
