@@ -34,6 +34,7 @@ Public Class SearchInfo
         Public Property Website As SearchFrom = SearchFrom.YouTube
         Public Property Image As Image = Nothing
         Public Property Statistics As VideoStatistics = Nothing
+        Public Property Description As String = ""
     End Class
 
     Public Class VideoStatistics

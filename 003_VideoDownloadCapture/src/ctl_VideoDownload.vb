@@ -1622,18 +1622,6 @@ Partial Public Class ctl_VideoDownload
         If files.Length > 0 Then RaiseEvent Add2Convert(files)
     End Sub
 
-    Private Sub menuITunes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuITunes.Click, menuAddToMobile.Click
-        Dim files = CompletedFiles(SelectedDownloadItems())
-        If files.Length = 0 Then Exit Sub
-        With frmiTunes
-            .Owner = frmMain
-            .Show()
-        End With
-        For Each f In files
-            frmiTunes.AddFiles(f)
-        Next
-    End Sub
-
     Private Sub menuOpenFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuOpenFolder.Click
         Dim items = SelectedDownloadItems()
         If items.Count > 0 AndAlso items(0).FullName <> "" Then
@@ -1761,4 +1749,34 @@ Partial Public Class ctl_VideoDownload
     End Sub
 #End Region
 
+
+#Region "Recorder (issue H)"
+    Public Sub StopRecord()
+        Try
+            If Fiddler.FiddlerApplication.IsStarted Then
+                RemoveHandler Fiddler.FiddlerApplication.ResponseHeadersAvailable, AddressOf Me.FiddlerApplication_ResponseHeadersAvailable
+                RemoveHandler Fiddler.FiddlerApplication.BeforeReturningError, AddressOf Me.FiddlerApplication_BeforeReturningError
+                RemoveHandler Fiddler.FiddlerApplication.AfterSessionComplete, AddressOf Me.FiddlerApplication_AfterSessionComplete
+                Fiddler.FiddlerApplication.Shutdown()
+            End If
+            Me.llRecordOnOff.Text = Lang.downloadEnableRecorder
+            Lang.Layout(Me.llRecordOnOff, Me.llAdvancedRecorder, Nothing, Nothing, Nothing, Nothing)
+            Me.llRecordOnOff.LinkColor = Color.Red
+            Me.picRecordingStatus.Image = My.Resources.scan_stop
+            Me.isCapturing = False
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+        End Try
+    End Sub
+
+    ' The detector's response checks come with issue H.
+    Private Sub FiddlerApplication_ResponseHeadersAvailable(ByVal oSession As Fiddler.Session)
+    End Sub
+
+    Private Sub FiddlerApplication_BeforeReturningError(ByVal oSession As Fiddler.Session)
+    End Sub
+
+    Private Sub FiddlerApplication_AfterSessionComplete(ByVal oSession As Fiddler.Session)
+    End Sub
+#End Region
 End Class

@@ -25,8 +25,8 @@ Partial Class frmMain
         If frmBrowser IsNot Nothing Then frmBrowser.Close()
     End Sub
 
-    Private Sub tabDownload_Add2Convert(ByVal fullName As String) Handles tabDownload.Add2Convert
-        Tools.log("Add to convert: " & fullName, True)
+    Private Sub tabDownload_Add2Convert(ByVal fullName As String()) Handles tabDownload.Add2Convert
+        Tools.log("Add to convert: " & String.Join(", ", fullName), True)
     End Sub
 
 End Class

@@ -200,5 +200,9 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
 
+        ' Download tab (issue E): the duplicate-URL refusal and the tip under the video-format button.
+        Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
+        Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
+
     End Class
 End Namespace
