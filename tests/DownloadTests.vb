@@ -85,7 +85,7 @@ Public Class DownloadTests
         End Try
     End Sub
 
-    Private Function WaitFor(ByVal condition As VideoDownloadCapture.Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+    Private Function WaitFor(ByVal condition As System.Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
         Dim till As DateTime = Now.AddSeconds(seconds)
         While Not condition() AndAlso Now < till
             Application.DoEvents()
@@ -125,7 +125,7 @@ Public Class DownloadTests
         Assert.True(WaitFor(Function() item.DownloadBytes > 100000))
         item.StopDownload()
         Assert.Equal(VideoDownloadCapture.DownloadStatus.Paused, item.Status)
-        Dim kept As Long = New FileInfo(item.TempName).Length
+        Dim kept As Long = New IO.FileInfo(item.TempName).Length
         Assert.True(kept > 0 AndAlso kept < media.Length)
 
         slow = False
