@@ -24,7 +24,7 @@ Public Class frmAddBatchUrls
         Me.Text = App.Name
         Me.Icon = My.Resources.logo
         Me.FormBorderStyle = FormBorderStyle.None
-        Me.StartPosition = FormStartPosition.CenterParent
+        Me.StartPosition = FormStartPosition.CenterScreen
         Me.BackColor = Color.FromArgb(195, 227, 239)
         Me.Font = New Font("Tahoma", 8.25!)
         Me.ClientSize = New Size(520, 330)
