@@ -169,6 +169,21 @@ Public Class DownloadTests
         Assert.Single(Items)
     End Sub
 
+    <Fact>
+    Public Sub Quality_dialog_keeps_one_tile_selected_and_writes_it_to_Config()
+        Dim frm As New VideoDownloadCapture.frmDownloadFormat(VideoDownloadCapture.VideoFormatWebsites.Dailymotion)
+        frm.Show()
+        Dim tiles = frm.Controls.OfType(Of FlowLayoutPanel).Single.Controls.Cast(Of VideoDownloadCapture.ctl_video_quality_item_dailymotion).ToList
+        tiles.Last.Selected = True
+        Assert.Single(tiles.Where(Function(t) t.Selected))
+        frm.chkDontShow.Checked = True
+        frm.btnOK.PerformClick()
+        Assert.Equal(GarvoVia.DailymotionVideoFormat.LD, VideoDownloadCapture.Config.DailymotionVideoFormat)
+        Assert.False(VideoDownloadCapture.Config.VideoFormatConfirm)
+        VideoDownloadCapture.Config.VideoFormatConfirm = True
+        frm.Close()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each item In Items()
             If item.Status <> VideoDownloadCapture.DownloadStatus.Complete Then item.StopDownload(True)
