@@ -12,12 +12,6 @@ Public Class frmMain
         Try
             Config.Load()
             Tools.log(App.ReportAppName & " " & App.Version & " starts", True)
-            If Not SingleInstance.CreateMutex() Then
-                Tools.log("Another instance is running", True)
-                m_exiting = True
-                Me.Close()
-                Return
-            End If
             Reg.Init()
             Func.AV = New GarvoVia.GarvoVia()
             Func.ASR = Me.AudioSoundRecorder1
@@ -90,7 +84,6 @@ Public Class frmMain
         Try
             SaveDownloadTab()
             Config.Save()
-            SingleInstance.ReleaseMutex()
             Tools.log(App.ReportAppName & " exits", True)
             If m_shutdown Then SystemOperation.ShutDown()
         Catch ex As Exception
