@@ -95,7 +95,7 @@ Public Class frmReg
             Tools.log(ex.ToString, True)
         End Try
     End Sub
-    Private Sub llsupportEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub llsupportEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llsupportEmail.LinkClicked
         Try
             Tools.OpenWebsite("mailto:" + App.SupportEmail)
         Catch ex As Exception

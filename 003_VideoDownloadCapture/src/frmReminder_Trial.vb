@@ -8,6 +8,9 @@ Public Class frmReminder_Trial
     ''' </summary>
     Public Sub New(ByVal enableCountDown As Boolean)
         InitializeComponent()
+        ' The designer gives Evaluate the Cancel result (it is also the CancelButton), which closed
+        ' the reminder even while the button is locked; its click handler sets the result instead.
+        btnEvaluate.DialogResult = DialogResult.None
 
         countdownSeconds = 5
         countdownEnabled = enableCountDown
@@ -38,6 +41,9 @@ Public Class frmReminder_Trial
                 GroupBoxLimit.Text = Lang.trialExpired
 
                 lblExpireDesc.Text = Lang.trialExpiredDesc.Replace("[#AppName#]", App.Name)
+                ' No countdown once expired: the button closes the reminder at once.
+                timerCountdown.Enabled = False
+                btnEvaluate.Enabled = True
                 btnEvaluate.Title = Lang.btnClose
 
             End If
@@ -85,8 +91,9 @@ Public Class frmReminder_Trial
 
     Private Sub btnEvaluate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEvaluate.MyClick
         Try
-            ' Setting DialogResult closes a form shown with ShowDialog.
-            Me.DialogResult = DialogResult.OK
+            ' Setting DialogResult closes a form shown with ShowDialog; an expired trial closes
+            ' with Cancel, so the caller does not go on.
+            Me.DialogResult = If(Reg.DaysLeft > 0, DialogResult.OK, DialogResult.Cancel)
         Catch ex As Exception
             log(ex.ToString, True)
         End Try

@@ -2,7 +2,10 @@
  * Built with gcc into libwinapi.so and mapped by <dllmap> in each exe's .config under Mono.
  * user32: no Win32 windows exist on X, so window look-ups answer "none" and mouse capture is
  * a no-op; a test may name a fake "Error" dialog text in ZV_FAKE_ERROR_DIALOG.
- * kernel32: Get/WritePrivateProfileStringA do real INI-file reading and writing. */
+ * kernel32: Get/WritePrivateProfileStringA do real INI-file reading and writing.
+ * Shut-down (advapi32 token calls, user32 ExitWindowsEx): nothing acts on the machine; the request
+ * is only recorded as a line "ExitWindowsEx <flags> <reason>" in the file named by ZV_SYSTEM_LOG
+ * (else on stderr). */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -111,5 +114,19 @@ int WritePrivateProfileStringA(const char *sec, const char *key, const char *val
     FILE *f = fopen(file, "wb");
     if (!f) { free(res); free(text); return 0; }
     fputs(res, f); fclose(f); free(res); free(text);
+    return 1;
+}
+
+/* ---- shut-down request: recorded only ---- */
+void *GetCurrentProcess(void) { return (void *)-1; }
+int OpenProcessToken(void *proc, int access, void **token) { (void)proc; (void)access; *token = (void *)1; return 1; }
+int LookupPrivilegeValue(const char *host, const char *name, long long *luid) { (void)host; (void)name; *luid = 0; return 1; }
+int AdjustTokenPrivileges(void *t, int d, void *n, int l, void *p, void *r) { (void)t; (void)d; (void)n; (void)l; (void)p; (void)r; return 1; }
+int ExitWindowsEx(int flags, int reason) {
+    const char *log = getenv("ZV_SYSTEM_LOG");
+    FILE *f = log ? fopen(log, "a") : stderr;
+    if (!f) return 0;
+    fprintf(f, "ExitWindowsEx %d %d\n", flags, reason);
+    if (f != stderr) fclose(f);
     return 1;
 }

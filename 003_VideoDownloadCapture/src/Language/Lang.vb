@@ -170,7 +170,7 @@ Namespace Language
         Public Shared Property trialExpired As String = "Trial Expired"
         Public Shared Property trialExpiredDesc As String = "Your [#AppName#] has expired and you will no longer be able to use it."
         Public Shared Property trialLimitation2 As String = "Output video will be limited to 30% with trial version"
-        Public Shared Property trialLimitation3 As String = "Only 3 files can be added to iTunes with trial version"
+        Public Shared Property trialLimitation3 As String = "The trial version transfers only a third of each file (at most 60 seconds) to iTunes"
         Public Shared Property trialLimitation5 As String = "You can use the trial version for [#Number#] more days."
         Public Shared Property trialLimitedOfTrialVersion As String = "Limited of trial version"
         Public Shared Property trialTitle As String = "Trial Version Reminder"
