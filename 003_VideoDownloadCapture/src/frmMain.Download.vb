@@ -11,8 +11,9 @@ Partial Class frmMain
     Private Sub InitDownloadTab()
         tabDownload = New ctl_VideoDownload With {.Dock = DockStyle.Fill}
         pnlContent.Controls.Add(tabDownload)
-        tabDownload.ChangeLanguageText()
+        ' Init adds the list's columns, which ChangeLanguageText names.
         tabDownload.Init()
+        tabDownload.ChangeLanguageText()
     End Sub
 
     Private Sub ShowDownloadTab(ByVal visible As Boolean)
