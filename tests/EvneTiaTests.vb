@@ -18,7 +18,12 @@ Public Class EvneTiaTests
         CoreAudio.AudioRepeater.killProcess()
     End Sub
 
-    Private Shared Function Repeaters() As Integer
+    ' The number of repeaters running, once a killed one has left the process list.
+    Private Shared Function Repeaters(ByVal expected As Integer) As Integer
+        Dim deadline As Date = Now.AddSeconds(5)
+        While Process.GetProcessesByName("ZenvitorAudioRepeater.dll").Length <> expected AndAlso Now < deadline
+            Threading.Thread.Sleep(50)
+        End While
         Return Process.GetProcessesByName("ZenvitorAudioRepeater.dll").Length
     End Function
 
@@ -59,7 +64,7 @@ Public Class EvneTiaTests
         form.cbRecordFromSystemSound.Checked = True
         form.Button1.PerformClick()
         Dim asr = form.AudioSoundRecorder1
-        Assert.Equal(2, Repeaters())
+        Assert.Equal(2, Repeaters(2))
         Assert.Equal("Role_Multimedia:1", asr.CoreAudioDevices.DefaultSetCalls.Last())
         Dim log As String = IO.File.ReadAllText(repeaterLog)
         Assert.Contains("/Input:Zenvitor_AudioDevice (Zenvitor_ /Output:Speakers (Realtek High Definiti /", log)
@@ -75,7 +80,7 @@ Public Class EvneTiaTests
         Assert.True(asr.GraphicBarsManager.GetValue(bars(0).Handle) > 0)
 
         form.Close()
-        Assert.Equal(0, Repeaters())
+        Assert.Equal(0, Repeaters(0))
         Assert.Equal("Role_Multimedia:0", asr.CoreAudioDevices.DefaultSetCalls.Last())
         asr.Stop()
     End Sub
@@ -85,7 +90,7 @@ Public Class EvneTiaTests
         form.Show()
         form.cbRecordFromMicrophone.Checked = True
         form.Button1.PerformClick()
-        Assert.Equal(0, Repeaters())
+        Assert.Equal(0, Repeaters(0))
         Assert.DoesNotContain("Role_Multimedia:1", form.AudioSoundRecorder1.CoreAudioDevices.DefaultSetCalls)
         form.AudioSoundRecorder1.Stop()
     End Sub
@@ -100,10 +105,10 @@ Public Class EvneTiaTests
         Assert.Equal(first, Process.GetProcessesByName("ZenvitorAudioRepeater.dll")(0).Id)
         aca.AudioRepeaterArgs.BufferMs = 500
         Assert.True(aca.Start(RecordFrom.SystemSound))
-        Assert.Equal(1, Repeaters())
+        Assert.Equal(1, Repeaters(1))
         Assert.NotEqual(first, Process.GetProcessesByName("ZenvitorAudioRepeater.dll")(0).Id)
         Assert.True(aca.Start(RecordFrom.DeviceSound))
-        Assert.Equal(0, Repeaters())
+        Assert.Equal(0, Repeaters(0))
     End Sub
 
     <Fact>
@@ -113,7 +118,7 @@ Public Class EvneTiaTests
         Environment.SetEnvironmentVariable("ZV_FAKE_ERROR_DIALOG", "Invalid input device")
         Assert.False(aca.Start(RecordFrom.SystemSound))
         Assert.Equal("Invalid input device", CoreAudio.AudioRepeater.LastError)
-        Assert.Equal(0, Repeaters())
+        Assert.Equal(0, Repeaters(0))
         Assert.Equal("Role_Multimedia:0", form.AudioSoundRecorder1.CoreAudioDevices.DefaultSetCalls.Last())
         Environment.SetEnvironmentVariable("ZV_FAKE_ERROR_DIALOG", Nothing)
     End Sub
