@@ -96,7 +96,7 @@ Public Class Config
                     End Try
                 Next
             End If
-            For Each folder In {UserAppDataPath, dirTemp, DownloadPath, DownloadTempPath, ConvertPath, Recording_OutputFolder}
+            For Each folder In {UserAppDataPath, dirTemp, dirWebResource, DownloadPath, DownloadTempPath, ConvertPath, Recording_OutputFolder}
                 IO.Directory.CreateDirectory(folder)
             Next
         Catch ex As Exception
@@ -116,5 +116,11 @@ Public Class Config
             Tools.log(ex.ToString, True)
         End Try
     End Sub
+
+#Region " Video detector filter (issue H; the same names as the Options dialog's, issue I) "
+    Public Shared Property RecordSizeKB As Integer = 500
+    Public Shared Property RecordExcludeFileTypeEnable As Boolean = False
+    Public Shared Property RecordExcludeFileType As String = "swf"
+#End Region
 
 End Class

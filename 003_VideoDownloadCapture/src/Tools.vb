@@ -93,11 +93,24 @@ Partial Public Module Tools
     End Class
 
     Public Class Proxy
-        ''' <summary>Logs the proxy that web requests take now (the video detector checks it is the local one).</summary>
+        ''' <summary>Logs the proxy that web requests take now (the video detector checks it is the local one). A
+        ''' Firefox profile that sets its own proxy (network.proxy.type other than 5, "use system proxy settings")
+        ''' bypasses the detector, so the Firefox instructions are shown.</summary>
         Public Shared Sub CheckProxySetting()
             Try
                 Dim probe As New Uri("http://www.example.com/")
                 log("Proxy for web requests: " & Net.WebRequest.DefaultWebProxy.GetProxy(probe).ToString, True)
+                For Each profiles In {IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Mozilla", "Firefox", "Profiles"),
+                                      IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mozilla", "firefox")}
+                    If Not IO.Directory.Exists(profiles) Then Continue For
+                    For Each prefs In IO.Directory.GetDirectories(profiles).Select(Function(d) IO.Path.Combine(d, "prefs.js")).Where(AddressOf IO.File.Exists)
+                        Dim type = Text.RegularExpressions.Regex.Match(IO.File.ReadAllText(prefs), "user_pref\(""network\.proxy\.type"",\s*(\d+)\)")
+                        If type.Success AndAlso type.Groups(1).Value <> "5" Then
+                            frmFirefoxConfigurationInstructions.Show()
+                            Exit Sub
+                        End If
+                    Next
+                Next
             Catch ex As Exception
                 log(ex.Message, True)
             End Try

@@ -1,4 +1,4 @@
-Imports Fiddler
+﻿Imports Fiddler
 Imports Microsoft.Win32
 Imports System.Windows.Forms
 Imports System.Security
@@ -1769,14 +1769,59 @@ Partial Public Class ctl_VideoDownload
         End Try
     End Sub
 
-    ' The detector's response checks come with issue H.
+    ' The proxy raises these on its own threads. A media response (by type, extension and size, see
+    ' GarvoVia.CheckCanRecordContentType) is added as a recorded item with the request's headers.
     Private Sub FiddlerApplication_ResponseHeadersAvailable(ByVal oSession As Fiddler.Session)
+        Try
+            With oSession.oResponse.headers
+                If GarvoVia.GarvoVia.CheckCanRecordContentType(oSession.fullUrl, .Item("Content-Type"), .Item("Content-Length"), Config.RecordSizeKB, Config.RecordExcludeFileTypeEnable, Config.RecordExcludeFileType) Then
+                    AddRecordedMedia(oSession.fullUrl, oSession)
+                End If
+            End With
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+        End Try
     End Sub
 
     Private Sub FiddlerApplication_BeforeReturningError(ByVal oSession As Fiddler.Session)
+        Tools.log(String.Format("Proxy error {0} for {1}", oSession.responseCode, oSession.fullUrl), True)
     End Sub
 
+    ' Some sites name the media only in the body of an answer (JSON with the stream address).
     Private Sub FiddlerApplication_AfterSessionComplete(ByVal oSession As Fiddler.Session)
+        Try
+            Dim headers As New Hashtable
+            For Each h As Fiddler.HTTPHeaderItem In oSession.oResponse.headers
+                If Not headers.ContainsKey(h.Name) Then headers.Add(h.Name, h.Value)
+            Next
+            If GarvoVia.GarvoVia.CheckCanRecordContentTypeAfterSessionComplete(oSession.fullUrl, headers) Then
+                Dim videoUrl As String = GarvoVia.GarvoVia.GetVideoURLAfterSessionComplete(oSession.fullUrl, oSession.responseBodyBytes)
+                If videoUrl <> "" Then AddRecordedMedia(videoUrl, oSession)
+            End If
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+        End Try
+    End Sub
+
+    ' A URL already in the list (a player asks for the same file again, or in ranges) is not added twice.
+    Private Sub AddRecordedMedia(ByVal url As String, ByVal oSession As Fiddler.Session)
+        Dim dic As New SortedList
+        dic.Add("URL", url)
+        dic.Add("isRecorded", True)
+        dic.Add("FileName", "")
+        dic.Add("keepTitle", False)
+        dic.Add("Referer", oSession.oRequest.headers("Referer"))
+        dic.Add("Cookie", oSession.oRequest.headers("Cookie"))
+        dic.Add("UserAgent", oSession.oRequest.headers("User-Agent"))
+        dic.Add("Origin", oSession.oRequest.headers("Origin"))
+        Me.Invoke(New MethodInvoker(Sub()
+                                        If urlsMap Is Nothing Then urlsMap = New Hashtable
+                                        If urlsMap.ContainsKey(url) Then Exit Sub
+                                        urlsMap.Add(url, url)
+                                        Tools.log("Found media " & url, True)
+                                        Do_Something("add_record_item_into_lvDownload", dic)
+                                        If Config.RecordShowNotice Then Do_Something("show_found_media_file_notice", url)
+                                    End Sub))
     End Sub
 #End Region
 End Class

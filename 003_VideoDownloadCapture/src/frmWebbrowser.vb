@@ -100,7 +100,7 @@ Public Class frmWebbrowser
             Me.Icon = My.Resources.logo
             Me.Text = App.Name
 
-            Dim helpFilePath = Config.dirWebResource & "\help.html"
+            Dim helpFilePath = IO.Path.Combine(Config.dirWebResource, "help.html")
             quick_start_url = GetURLFromFilePath(helpFilePath)
             Dim strHtmlHelpGet As String = GetStringFromStream(GetResource("html_help.txt"))
             Dim imgPath = GetURLFromFilePath(Config.dirWebResource)
@@ -135,7 +135,7 @@ Public Class frmWebbrowser
             RtmpProcess = New Process
             With RtmpProcess
                 With .StartInfo
-                    .FileName = Application.StartupPath & "\ZenvitorSrv.dll"
+                    .FileName = IO.Path.Combine(Application.StartupPath, Func.RTMPSrv)
                     .UseShellExecute = False
                     .RedirectStandardOutput = True
                     .CreateNoWindow = True
