@@ -24,15 +24,15 @@ Public Enum YouTubeVideoFormat
     video4K
     videoHD3072p
     MP3
-    y_M4A
-    ' The names the application uses.
+    ' The names the application uses: its HD tile is y_MP4, its MP4 tile y_M4A.
     MP4HD = videoHD
     MP4 = videoMP4
     WEBM = videoWEBM
     FLV = videoFLV
     _3GP = video3GP
     _3D = video3D
-    y_MP4 = videoMP4
+    y_MP4 = videoHD
+    y_M4A = videoMP4
     y_WebM = videoWEBM
     y_FLV = videoFLV
     y_3GP = video3GP
