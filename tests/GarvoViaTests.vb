@@ -27,7 +27,7 @@ Public Class GarvoViaTests
         Environment.SetEnvironmentVariable("http_proxy", proxy)
         ' The helper is looked up beside the program, here the test runner; its second place is two levels above UserAppDataPath.
         Dim helperDir As String = IO.Directory.GetParent(IO.Directory.GetParent(Application.UserAppDataPath).ToString()).ToString()
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GarvoViaHelper.dll"), IO.Path.Combine(helperDir, "GarvoViaHelper.dll"), True)
+        If Not IO.File.Exists(IO.Path.Combine(helperDir, "GarvoViaHelper.dll")) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GarvoViaHelper.dll"), IO.Path.Combine(helperDir, "GarvoViaHelper.dll"))
         av = New GarvoVia.GarvoVia()
     End Sub
 
