@@ -117,4 +117,39 @@ Public Class Config
         End Try
     End Sub
 
+#Region " Options dialog (frmOptions): settings its controls hold "
+    Public Shared Property ConfirmBeforeExiting As Boolean = True
+    Public Shared Property DownloadAuto As Boolean = True
+    Public Shared Property DownloadStopConfirm As Boolean = True
+    Public Shared Property DownloadDeleteConfirm As Boolean = True
+    Public Shared Property ConvertStopConfirm As Boolean = True
+    Public Shared Property ConvertDeleteConfirm As Boolean = True
+    Public Shared Property ConvertFinishedPrompt As Boolean = True
+    Public Shared Property ConvertOpenFolder As Boolean = True
+    ''' <summary>0 lets the converter use every core.</summary>
+    Public Shared Property ConvertCpuCoreNumber As Integer = 0
+    Public Shared Property RecordSizeKB As Integer = 500
+    Public Shared Property RecordExcludeFileTypeEnable As Boolean = False
+    Public Shared Property RecordExcludeFileType As String = "swf"
+    Public Shared Property Recording_ShowBoundary As Boolean = True
+    Public Shared Property Recording_AutoGenerateFileName As Boolean = True
+    Public Shared Property Recording_MouseCursor As Boolean = True
+    Public Shared Property Recording_MinimizeWhenRecording As Boolean = True
+    Public Shared Property Recording_VideoCodec As String = "H.264"
+    Public Shared Property Recording_VideoBitrate As Integer = 15000
+    Public Shared Property Recording_VideoFPS As Decimal = 15D
+    Public Shared Property Recording_AudioCodec As String = "MP3"
+    Public Shared Property Recording_AudioFormat As String = ""
+    Public Shared Property Recording_AudioSplitEnable As Boolean = False
+    Public Shared Property Recording_AudioSplitMilliseconds As Integer = 3000
+    Public Shared Property Recording_SkipSilence As Boolean = False
+    ''' <summary>The list texts of the chosen devices ("" = the system's default speakers / first microphone).</summary>
+    Public Shared Property Recording_PlaybackDevice As String = ""
+    Public Shared Property Recording_RecordingDevice As String = ""
+    Public Shared Property HotkeyStart As String = "F6"
+    Public Shared Property HotkeyBoss As String = "Ctrl+F12"
+    Public Shared Property AudioRepeater_BufferMs As Integer = 300
+    Public Shared Property AudioRepeater_Priority As EvneTia.EvneTia.AudioRepeaterArgs.Priority = EvneTia.EvneTia.AudioRepeaterArgs.Priority.Normal
+#End Region
+
 End Class

@@ -15,6 +15,7 @@ Public Class frmMain
             Reg.Init()
             Func.AV = New GarvoVia.GarvoVia()
             Func.ASR = Me.AudioSoundRecorder1
+            Func.ASR.InitRecordingSystem()
             Func.ACA = New EvneTia.EvneTia.CoreAudio(Func.ASR)
 
             Me.Icon = My.Resources.logo

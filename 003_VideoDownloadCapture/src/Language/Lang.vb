@@ -200,5 +200,10 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
 
+        ' Options dialog (frmOptions)
+        Public Shared Property optHotkeyConflict As String = "The same key is set for two hotkeys: [#Key#]"
+        Public Shared Property optInvalidNumber As String = "Please enter a number: [#Value#]"
+        Public Shared Property optBosskeyHelp As String = "The boss key minimizes the program window at once; press it again to bring the window back."
+
     End Class
 End Namespace
