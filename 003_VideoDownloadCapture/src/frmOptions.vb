@@ -576,6 +576,7 @@ Partial Public Class frmOptions
         playback_device_array.Clear()
         recording_device_array.Clear()
         If Func.ACA Is Nothing Then Return
+        asr.InitRecordingSystem()
         If Func.ACA.PlaybackDevice.Devices IsNot Nothing Then
             For Each d As EvneTia.EvneTia.PlaybackDeviceInfo In Func.ACA.PlaybackDevice.Devices
                 If d.DeviceType = EvneTia.EvneTia.DeviceType.Playback_ZenvitorDevice Then Continue For

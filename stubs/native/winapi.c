@@ -30,8 +30,15 @@ int SendMessage(void *hwnd, int msg, int wparam, int lparam) { (void)hwnd; (void
 int SendMessageA(void *hwnd, int msg, int wparam, int lparam) { return SendMessage(hwnd, msg, wparam, lparam); }
 
 /* ---- kernel32 INI files ---- */
+/* Windows takes "\\" as a folder separator in a file name too. */
+static const char *unix_path(const char *path) {
+    static __thread char buf[4096];
+    snprintf(buf, sizeof buf, "%s", path);
+    for (char *c = buf; *c; c++) if (*c == '\\') *c = '/';
+    return buf;
+}
 static char *read_all(const char *path) {
-    FILE *f = fopen(path, "rb");
+    FILE *f = fopen(unix_path(path), "rb");
     if (!f) return NULL;
     fseek(f, 0, SEEK_END); long n = ftell(f); fseek(f, 0, SEEK_SET);
     char *s = malloc(n + 1);
@@ -108,7 +115,7 @@ int WritePrivateProfileStringA(const char *sec, const char *key, const char *val
         }
         if (!done) { strcat(res, key); strcat(res, "="); strcat(res, val); strcat(res, "\r\n"); }
     }
-    FILE *f = fopen(file, "wb");
+    FILE *f = fopen(unix_path(file), "wb");
     if (!f) { free(res); free(text); return 0; }
     fputs(res, f); fclose(f); free(res); free(text);
     return 1;
