@@ -117,4 +117,9 @@ Public Class Config
         End Try
     End Sub
 
+#Region " Convert (the chosen profile and preset) "
+    Public Shared Property ConvertProfileFormat As String = "MP4"
+    Public Shared Property ConvertPresetName As String = "Same as source"
+#End Region
+
 End Class

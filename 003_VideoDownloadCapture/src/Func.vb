@@ -71,7 +71,7 @@ Module Func
 	''' </summary>
 	Public extNameAll() As String = {".mp4", ".m4b", ".m4v", ".mp4v", ".3gp", ".3g2", ".mov", ".qt", ".ogm", ".ogg", ".flv", ".avi", ".mp3", ".wma", ".wav", ".aac", ".m4a", ".m4p", ".mpeg", ".mpg", ".dat", ".wmv", ".asf", ".vob", ".psp", ".vcd", ".mkv", ".swf", ".rmvb", ".dpg", ".ts"}
 	Public extNameAudio() As String = {".mp3", ".wav", ".wma", ".amr", ".flac", ".m4p", ".aac", ".aiff"}
-	Public extNameVideo() As String = {".mp4", ".m4b", ".m4v", ".mp4v", ".3gp", ".3g2", ".mov", ".qt", ".ogm", ".ogg", ".flv", ".avi", ".mpeg", ".mpg", ".dat", ".wmv", ".asf", "vob", "psp", ".vcd", ".mkv", ".swf", ".rmvb", ".dpg"}
+	Public extNameVideo() As String = {".mp4", ".m4b", ".m4v", ".mp4v", ".3gp", ".3g2", ".mov", ".qt", ".ogm", ".ogg", ".flv", ".avi", ".mpeg", ".mpg", ".dat", ".wmv", ".asf", ".vob", ".psp", ".vcd", ".mkv", ".swf", ".rmvb", ".dpg"}
 	Public MaoHao As String = ":"
 	''' <summary>
 	''' Splitting on commas gives entries such as "320x240   (Standard)", with the size first

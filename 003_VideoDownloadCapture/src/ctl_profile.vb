@@ -209,6 +209,7 @@ Public Class ctl_profile
             Next
 
             sender.Profile.Preset = _newPresets
+            Converter.Profile.SaveCustomPreset()
         End With
 
     End Sub
@@ -242,6 +243,7 @@ Public Class ctl_profile
                 ReDim Preserve CurrentProfileInfo.Preset(oldLenght)
                 CurrentProfileInfo.Preset(oldLenght) = New Converter.Profile.Preset
                 CurrentProfileInfo.Preset(oldLenght) = newPreset
+                Converter.Profile.SaveCustomPreset()
                 ' Rebuilds the right panel so the new preset's card appears.
                 profileleft_MouseHovered(CurrentProfileLeft, CurrentProfileInfo)
             End If

@@ -30,7 +30,7 @@ Partial Public Class ctl_trimbar
     Public Sub ChangeValue(ByVal value As Integer)
         canMove_Mark = True
         _value = value
-        Pos2Value()
+        Value2Pos()
         RaiseEvent ValueChanged(value)
         canMove_Mark = False
 

@@ -27,7 +27,7 @@ Partial Class frmMain
     End Sub
 
     Private Sub tabDownload_Add2Convert(ByVal fullName As String()) Handles tabDownload.Add2Convert
-        Tools.log("Add to convert: " & String.Join(", ", fullName), True)
+        Add2Convert(fullName)
     End Sub
 
 End Class

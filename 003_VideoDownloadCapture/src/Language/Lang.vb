@@ -204,5 +204,10 @@ Namespace Language
         Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
         Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
 
+        ' Convert tab
+        Public Shared Property convertTrim As String = "Trim"
+        Public Shared Property convertMerge As String = "Merge into one file"
+        Public Shared Property convertEditPreset As String = "Edit preset..."
+
     End Class
 End Namespace
