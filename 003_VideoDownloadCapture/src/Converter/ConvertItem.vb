@@ -71,15 +71,15 @@ Namespace Converter
             Dim args As String = ""
             If Trim.Enabled Then args = " -ss " & Trim.StartTime
             args &= String.Format(" -i ""{0}""", FullName)
-            If Trim.Enabled Then args &= " -t " & (Trim.EndTime - Trim.StartTime)
-            If limitSeconds > 0 Then args &= " -t " & limitSeconds.ToString(Globalization.CultureInfo.InvariantCulture)
+            Dim t As Double = If(limitSeconds > 0, limitSeconds, If(Trim.Enabled, Trim.EndTime - Trim.StartTime, 0))
+            If t > 0 Then args &= " -t " & t.ToString(Globalization.CultureInfo.InvariantCulture)
             Return args & PresetArguments(profile, preset) & String.Format(" -y ""{0}""", OutputFullName)
         End Function
 
         ''' <summary>Seconds of output this file gives: its length, or the trimmed part.</summary>
         Public ReadOnly Property OutputDuration As Double
             Get
-                Return If(Trim.Enabled, Trim.EndTime - Trim.StartTime, Duration)
+                Return If(Trim.Enabled, Math.Min(Trim.EndTime, Duration) - Trim.StartTime, Duration)
             End Get
         End Property
 
