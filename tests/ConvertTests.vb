@@ -40,9 +40,9 @@ Public Class ConvertTests
         f.GetType().GetMethod("btnOK_Click", Flags).Invoke(f, {Nothing, EventArgs.Empty})
     End Sub
 
-    Private Function Clip(ByVal name As String, ByVal size As String) As String
+    Private Function Clip(ByVal name As String, ByVal size As String, Optional ByVal rate As Integer = 25) As String
         Dim f = IO.Path.Combine(dir, name)
-        Dim args = String.Format("-v error -y -f lavfi -i testsrc=size={0}:rate=25:d=6 -f lavfi -i sine=d=6 -c:v libx264 -pix_fmt yuv420p -c:a aac -shortest ""{1}""", size, f)
+        Dim args = String.Format("-v error -y -f lavfi -i testsrc=size={0}:rate={2}:d=6 -f lavfi -i sine=d=6 -c:v libx264 -pix_fmt yuv420p -c:a aac -shortest ""{1}""", size, f, rate)
         Using p = Process.Start(New ProcessStartInfo("ffmpeg", args) With {.UseShellExecute = False})
             p.WaitForExit()
         End Using
@@ -86,8 +86,6 @@ Public Class ConvertTests
                 Assert.Equal({"AVC", "640", "360", "AAC"}, {mi.Video(0).Format, mi.Video(0).Width, mi.Video(0).Height, mi.Audio(0).Format})
                 Assert.InRange(CInt(mi.General(0).PlayTime), 1500, 2100)
             Next
-            main.lvConvert.Items.Clear()
-            main.Add2Convert(files)
             For Each item In Convert(main, "Audio", "MP3")
                 Dim mi = Info(item.OutputFullName)
                 Assert.Equal(".mp3", IO.Path.GetExtension(item.OutputFullName))
@@ -121,10 +119,10 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
-    Public Sub Merge_TwoFilesOfOtherSizesGiveOneFileOfTheFirstSize()
+    Public Sub Merge_TwoFilesOfOtherSizesAndRatesGiveOneFileOfTheFirstSize()
         Dim main = StartMain()
         Try
-            main.Add2Convert({Clip("d.mp4", "640x480"), Clip("e.mp4", "320x240")})
+            main.Add2Convert({Clip("d.mp4", "640x480", 25), Clip("e.mp4", "320x240", 30)})
             main.cbConvertMerge.Checked = True
             Dim items = Convert(main, "MP4", "Same as source")
             Dim mi = Info(items(0).OutputFullName)
@@ -203,7 +201,7 @@ Public Class ConvertTests
 
         Dim merge As New VideoDownloadCapture.VDC.VideoMergeInfo With {.Profile = mp4, .Preset = mp4.Preset(1)}
         merge.FullName.AddRange({"a.mp4", "b.mp4"})
-        Assert.Contains("-filter_complex ""[0:v]scale=1280:720,setsar=1[v0];[1:v]scale=1280:720,setsar=1[v1];[v0][0:a][v1][1:a]concat=n=2:v=1:a=1[v][a]"" -map ""[v]"" -map ""[a]""", VideoDownloadCapture.Converter.ConvertItem.MergeArguments(merge, "m.mp4", 0))
+        Assert.Contains("-filter_complex ""[0:v]scale=1280:720,setsar=1,fps=25[v0];[1:v]scale=1280:720,setsar=1,fps=25[v1];[v0][0:a][v1][1:a]concat=n=2:v=1:a=1[v][a]"" -map ""[v]"" -map ""[a]""", VideoDownloadCapture.Converter.ConvertItem.MergeArguments(merge, "m.mp4", 0))
     End Sub
 
 End Class

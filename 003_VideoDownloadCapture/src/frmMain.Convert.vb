@@ -46,7 +46,7 @@ Partial Class frmMain
 
         Dim bottom As New Panel With {.Dock = DockStyle.Bottom, .Height = 56}
         convertProfileCombobox = New ctl_profile_combobox With {.Location = New Point(10, 18)}
-        llEditPreset = New LinkLabel With {.Text = Lang.convertEditPreset, .AutoSize = True, .Location = New Point(412, 21), .Enabled = False}
+        llEditPreset = New LinkLabel With {.Text = Lang.convertEditPreset, .Size = New Size(120, 16), .Location = New Point(convertProfileCombobox.Right + 8, 21), .Enabled = False}
         btnConvertStart = New UC_StartStopButton With {.Title = Lang.btnStart, .Anchor = AnchorStyles.Right Or AnchorStyles.Top}
         bottom.Controls.AddRange({convertProfileCombobox, llEditPreset, btnConvertStart})
         btnConvertStart.Location = New Point(bottom.Width - btnConvertStart.Width - 10, 6)
@@ -136,6 +136,7 @@ Partial Class frmMain
 
 #Region "Profile and preset"
     Private Sub convertProfileCombobox_SelectedIndexChanged() Handles convertProfileCombobox.SelectedIndexChanged
+        convertProfile.Height = Math.Min(convertProfile.Height, convertProfileCombobox.Parent.Top)
         convertProfile.Top = convertProfileCombobox.Parent.Top - convertProfile.Height
         convertProfile.Visible = Not convertProfile.Visible
         convertProfile.Showed = convertProfile.Visible
@@ -180,7 +181,7 @@ Partial Class frmMain
         StartConvert(Not Reg.Registered)
     End Sub
 
-    ''' <summary>Converts the list's files that are not complete with the chosen preset, or merges them all.</summary>
+    ''' <summary>Converts every file of the list with the chosen preset, or merges them all into one.</summary>
     Public Sub StartConvert(ByVal trial As Boolean)
         Dim profile = convertProfileCombobox.Profile, preset = convertProfileCombobox.Preset
         Dim ext As String = If(String.IsNullOrEmpty(preset.Extension), profile.Extension, preset.Extension)
@@ -201,7 +202,7 @@ Partial Class frmMain
                     items(0).OutputFullName = Converter.ConvertItem.GetOutputName(Config.ConvertPath, items(0).FullName, ext)
                     items(0).Convert(Converter.ConvertItem.MergeArguments(info, items(0).OutputFullName, If(trial, total * part, 0)), total * part)
                 Else
-                    For Each it In items.Where(Function(x) x.Status <> ConvertStatus.Complete)
+                    For Each it In items
                         If convertStopped Then Exit For
                         convertCurrent = it
                         it.OutputFullName = Converter.ConvertItem.GetOutputName(Config.ConvertPath, it.FullName, ext)

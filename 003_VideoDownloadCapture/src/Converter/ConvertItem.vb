@@ -85,7 +85,7 @@ Namespace Converter
 
         ''' <summary>
         ''' Merges the files of info into one output: each input is scaled to the preset's size (the
-        ''' first file's when the preset keeps the size) and joined by ffmpeg's concat filter; each file
+        ''' first file's when the preset keeps the size) at one frame rate and joined by ffmpeg's concat filter; each file
         ''' must have a sound track.
         ''' </summary>
         Public Shared Function MergeArguments(ByVal info As VDC.VideoMergeInfo, ByVal output As String, ByVal limitSeconds As Double) As String
@@ -96,10 +96,12 @@ Namespace Converter
                 Dim mi As New MediaInfoWrapper.MediaInfo(info.FullName(0).ToString)
                 w = CInt(Val(mi.Video(0).Width)) : h = CInt(Val(mi.Video(0).Height))
             End If
+            ' The files' frame rates may differ: they are joined at the preset's rate, or 25 when it has none.
+            Dim rate As String = If(IsNumeric(info.Preset.VideoFrameRate), info.Preset.VideoFrameRate, "25")
             For i As Integer = 0 To n - 1
                 args &= String.Format(" -i ""{0}""", info.FullName(i))
                 If Not audioOnly Then
-                    filter &= String.Format("[{0}:v]scale={1}:{2},setsar=1[v{0}];", i, w, h)
+                    filter &= String.Format("[{0}:v]scale={1}:{2},setsar=1,fps={3}[v{0}];", i, w, h, rate)
                 End If
             Next
             For i As Integer = 0 To n - 1
