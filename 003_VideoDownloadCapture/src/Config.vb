@@ -152,4 +152,9 @@ Public Class Config
     Public Shared Property AudioRepeater_Priority As EvneTia.EvneTia.AudioRepeaterArgs.Priority = EvneTia.EvneTia.AudioRepeaterArgs.Priority.Normal
 #End Region
 
+#Region " Convert (the chosen profile and preset) "
+    Public Shared Property ConvertProfileFormat As String = "MP4"
+    Public Shared Property ConvertPresetName As String = "Same as source"
+#End Region
+
 End Class
