@@ -1,8 +1,8 @@
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>
-''' Search results and the video lists of channel, playlist and course pages. The lists are read
-''' by the video helper (youtube-dl); YouTube Data API answers are parsed by ParseYouTubeDataJson.
+''' Search results (YouTube's results page) and the video lists of channel, playlist and course pages,
+''' read by the video helper (youtube-dl); YouTube Data API answers are parsed by ParseYouTubeDataJson.
 ''' </summary>
 Public Class VideoSearch
     Public Shared Event onVevoPlaylistGetting(ByVal title As String, ByVal totalCount As Integer, ByVal currentIndex As Integer)
@@ -27,15 +27,56 @@ Public Class VideoSearch
         Return html
     End Function
 
+    ''' <summary>The length filter of GetSearchResult.</summary>
+    Public Property Duration As SearchVideoDuration = SearchVideoDuration.Any
+
+    ''' <summary>
+    ''' Reads YouTube's results page (page 2 on with "page="): the videos of its ytInitialData, with the
+    ''' category added to the keywords and Duration as the page's length filter.
+    ''' </summary>
     Public Function GetSearchResult(ByVal from As SearchInfo.SearchFrom, ByVal key As String, ByVal page As Integer, ByVal category As String) As SearchInfo
         If from <> SearchInfo.SearchFrom.YouTube Then
             Return New SearchInfo With {.ErrorMessage = "Search is not available for " & from.ToString}
         End If
-        Dim perPage As Integer = 20
-        Dim si As SearchInfo = readList(String.Format("ytsearch{0}:{1} {2}", page * perPage, key, category), True)
-        If si.Entrys IsNot Nothing AndAlso si.Entrys.Length > perPage Then
-            si.Entrys = si.Entrys.Skip(si.Entrys.Length - perPage).ToArray
-        End If
+        Dim filters() As String = {"", "EgIYAQ%253D%253D", "EgIYAw%253D%253D", "EgIYAg%253D%253D"}
+        Dim url As String = "http://www.youtube.com/results?search_query=" & Tools.UrlEncode((key & " " & category).Trim)
+        If Duration <> SearchVideoDuration.Any Then url &= "&sp=" & filters(Duration)
+        If page > 1 Then url &= "&page=" & page
+        Dim html As String = EasyHttp.Send(url)
+        Dim si As SearchInfo = ParseYouTubeResultsPage(html)
+        si.FeedTitle = key
+        If si.Entrys Is Nothing AndAlso si.ErrorMessage = "" Then si.ErrorMessage = If(html.StartsWith("Exception"), html, "No videos found")
+        Return si
+    End Function
+
+    ''' <summary>
+    ''' The videoRenderer items of a YouTube page's ytInitialData, in page order.
+    ''' </summary>
+    Public Shared Function ParseYouTubeResultsPage(ByVal html As String) As SearchInfo
+        Dim si As New SearchInfo
+        Dim json As String = Tools.regGet(html, "(?<=ytInitialData\s*=\s*)\{.+?\}(?=;\s*</script>)")
+        If json = "" Then Return si
+        Try
+            Dim list As New List(Of SearchInfo.VideoEntry)
+            For Each p As JProperty In JObject.Parse(json).Descendants.OfType(Of JProperty).Where(Function(x) x.Name = "videoRenderer")
+                Dim v As JToken = p.Value
+                Dim e As New SearchInfo.VideoEntry
+                e.VideoID = CStr(v("videoId"))
+                e.Title = CStr(v.SelectToken("title.runs[0].text"))
+                e.Duration = If(CStr(v.SelectToken("lengthText.simpleText")), "")
+                e.Seconds = Tools.FormatTimeFromString(e.Duration)
+                e.ImageURL = If(CStr(v.SelectToken("thumbnail.thumbnails[0].url")), "")
+                e.Pubdate = If(CStr(v.SelectToken("publishedTimeText.simpleText")), "")
+                e.AuthorName = If(CStr(v.SelectToken("ownerText.runs[0].text")), "")
+                e.Statistics = New SearchInfo.VideoStatistics With {.viewCount = If(CStr(v.SelectToken("viewCountText.simpleText")), "")}
+                e.Link = "http://www.youtube.com/watch?v=" & e.VideoID
+                list.Add(e)
+            Next
+            If list.Count > 0 Then si.Entrys = list.ToArray
+            si.TotalResults = list.Count
+        Catch ex As Exception
+            si.ErrorMessage = ex.Message
+        End Try
         Return si
     End Function
 
@@ -93,7 +134,7 @@ Public Class VideoSearch
     End Function
 
     Public Shared Function BuildYouTubeRelatedUrl(ByVal videoID As String) As String
-        Return "https://www.googleapis.com/youtube/v3/search?part=snippet&type=video&maxResults=20&relatedToVideoId=" & Tools.UrlEncode(videoID)
+        Return "http://www.googleapis.com/youtube/v3/search?part=snippet&type=video&maxResults=20&relatedToVideoId=" & Tools.UrlEncode(videoID)
     End Function
 
     ''' <summary>

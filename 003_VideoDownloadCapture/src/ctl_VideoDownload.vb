@@ -1679,7 +1679,7 @@ Partial Public Class ctl_VideoDownload
         Dim th As New Thread(Sub()
                                  Dim si As SearchInfo = Nothing
                                  Try
-                                     si = New VideoSearch().GetSearchResult(SearchInfo.SearchFrom.YouTube, key, 1, "")
+                                     si = (New VideoSearch With {.Duration = Config.SearchDuration}).GetSearchResult(SearchInfo.SearchFrom.YouTube, key, 1, "")
                                  Catch ex As Exception
                                      Tools.log(ex.ToString, True)
                                  End Try

@@ -172,7 +172,7 @@ Public Class frmVideoPreview
 
                     ' A new randomly named file is written on each load, so earlier players are
                     ' not overwritten.
-                    Dim tmpPlayerPath As String = Config.dirTemp & "\" & Path.GetRandomFileName & ".html"
+                    Dim tmpPlayerPath As String = Path.Combine(Config.dirTemp, Path.GetRandomFileName & ".html")
 
                     File.WriteAllText(tmpPlayerPath, tmpSearchHTML)
                     wb.Navigate(tmpPlayerPath)
