@@ -251,9 +251,11 @@ Public Class Tools
             ' Any failure, such as a bad URL, a network error or data that is not an image,
             ' returns Nothing.
             Dim request = DirectCast(System.Net.WebRequest.Create(url), Net.HttpWebRequest)
-            Dim response = DirectCast(request.GetResponse(), Net.HttpWebResponse)
-            Dim image = System.Drawing.Image.FromStream(response.GetResponseStream())
-            Return image
+            ' The response is closed (the image keeps a copy), so later images get a connection.
+            Using response = DirectCast(request.GetResponse(), Net.HttpWebResponse), ms As New IO.MemoryStream
+                response.GetResponseStream().CopyTo(ms)
+                Return New System.Drawing.Bitmap(System.Drawing.Image.FromStream(ms))
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
