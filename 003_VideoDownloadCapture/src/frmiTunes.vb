@@ -1,5 +1,5 @@
 Imports iTunesLib
-Imports ApowersoftProgressBar
+Imports ZenvitorProgressBar
 
 ''' <summary>
 ''' Dialog that lists video files and, on Start, adds each to the iTunes library, converting it to
@@ -80,6 +80,20 @@ Public Class frmiTunes
 
         AddHandler Me.Load, AddressOf frmiTunes_Load
     End Sub
+
+    ''' <summary>
+    ''' Looks for iTunes when the dialog opens; its version, track count and total time are then
+    ''' shown.
+    ''' </summary>
+    Private Sub frmiTunes_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ChangeLanguageText()
+            Me.iTunesIsAvailable = iTunes.TransferiTunes.IsiTunesAvailable()
+            RefreshiTunesInfo()
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+        End Try
+    End Sub
 #End Region
 
 
@@ -113,7 +127,7 @@ Public Class frmiTunes
             For i = 0 To files.Length - 1
                 Dim newFiles As String = CType(files(i), String)
                 Dim fileExtName As String = IO.Path.GetExtension(newFiles).ToLower
-                For Each file As String In Func.extNameAll()
+                For Each file As String In Func.extNameAll
                     If fileExtName = file Then
                         AddFiles(newFiles)
                     End If
@@ -352,7 +366,7 @@ Public Class frmiTunes
                     Else
                         ' The output name uses only the input base name, so "D:\a\clip.avi" and
                         ' "E:\b\clip.mkv" both map to "<ConvertPath>\clip.mp4".
-                        Dim convertFullName As String = String.Format("{0}\{1}.mp4", Config.ConvertPath, IO.Path.GetFileNameWithoutExtension(lvi.InputFullName))
+                        Dim convertFullName As String = IO.Path.Combine(Config.ConvertPath, IO.Path.GetFileNameWithoutExtension(lvi.InputFullName) & ".mp4")
                         lvi.OutputFullName = convertFullName
 
                         '进行转码操作
