@@ -14,8 +14,10 @@ for out in 001_EvneTia/src/bin/Debug/net48 002_GarvoVia/src/bin/Debug/net48 003_
   [ -d stubs/tools ] && cp stubs/tools/* "$out"/ && chmod +x "$out"/*.dll 2>/dev/null || true
 done
 if [ "${1:-}" = test ]; then
-  runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+  # The runner is copied beside the tests so that Application.StartupPath is where the tools are.
   cd tests/bin/Debug/net48
+  cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
+  runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
   xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -parallel none -xml results.xml || status=$?
   grep -o 'passed="[0-9]*" failed="[0-9]*"' results.xml | head -1 | sed 's/passed="\([0-9]*\)" failed="\([0-9]*\)"/\1 passed, \2 failed/'
