@@ -11,8 +11,9 @@ Partial Class frmMain
     Private Sub InitDownloadTab()
         tabDownload = New ctl_VideoDownload With {.Dock = DockStyle.Fill}
         pnlContent.Controls.Add(tabDownload)
-        tabDownload.ChangeLanguageText()
+        ' Init adds the list's columns, which ChangeLanguageText names.
         tabDownload.Init()
+        tabDownload.ChangeLanguageText()
     End Sub
 
     Private Sub ShowDownloadTab(ByVal visible As Boolean)
@@ -25,8 +26,8 @@ Partial Class frmMain
         If frmBrowser IsNot Nothing Then frmBrowser.Close()
     End Sub
 
-    Private Sub tabDownload_Add2Convert(ByVal fullName As String) Handles tabDownload.Add2Convert
-        Tools.log("Add to convert: " & fullName, True)
+    Private Sub tabDownload_Add2Convert(ByVal fullName As String()) Handles tabDownload.Add2Convert
+        Tools.log("Add to convert: " & String.Join(", ", fullName), True)
     End Sub
 
 End Class
