@@ -1614,7 +1614,18 @@ Partial Public Class ctl_VideoDownload
 
     Private Sub PlaySelected(ByVal sender As Object, ByVal e As EventArgs) Handles menuPlay.Click, btnPlay.MyClick, lvDownload.DoubleClick
         Dim files = CompletedFiles(SelectedDownloadItems())
-        If files.Length = 1 Then Process.Start(files(0))
+        If files.Length = 1 Then
+            Dim frm As New frmPlayer
+            frm.Init(files(0))
+            frm.Show()
+        End If
+    End Sub
+
+    Private Sub menuITunes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuITunes.Click, menuAddToMobile.Click
+        frmiTunes.Show()
+        For Each file In CompletedFiles(SelectedDownloadItems())
+            frmiTunes.AddFiles(file)
+        Next
     End Sub
 
     Private Sub menuConvert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuConvert.Click
