@@ -73,6 +73,7 @@ Public Class MediaTests
         Assert.Equal({"MPEG-4", "AVC", "AAC"}, {converted.General(0).Format, converted.Video(0).Format, converted.Audio(0).Format})
         Assert.EndsWith(":  " & (before + 2), frm.lblTrackCounts.Text)
         frm.Close()
+        VideoDownloadCapture.My.MyProject.Forms.frmMain = Nothing  ' closing activated the main window
     End Sub
 
     <Fact>
@@ -99,6 +100,7 @@ Public Class MediaTests
         Dim frm As New frmPlayer()
         frm.Init(Mp4())
         frm.Show()
+        frm.BringToFront()
         Dim player = DirectCast(Field(frm, "player"), VDC.Mplayer)
         WaitFor(Function() player.LogOutputData.ToString().Contains("VO:"), 20)
         Assert.Contains("-wid " & frm.panelVideo.Handle.ToString() & " ", player.LogOutputData.ToString())
