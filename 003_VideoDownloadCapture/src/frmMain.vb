@@ -15,6 +15,7 @@ Public Class frmMain
             Reg.Init()
             Func.AV = New GarvoVia.GarvoVia()
             Func.ASR = Me.AudioSoundRecorder1
+            Func.ASR.InitRecordingSystem()
             Func.ACA = New EvneTia.EvneTia.CoreAudio(Func.ASR)
 
             Me.Icon = My.Resources.logo
@@ -29,6 +30,7 @@ Public Class frmMain
             Me.menuExit.Image = My.Resources.ExitApplication
             ChangeLanguageText()
             InitDownloadTab()
+            InitConvertTab()
             ShowTab(Tab.Download)
         Catch ex As Exception
             Tools.log(ex.ToString, True)
@@ -83,6 +85,7 @@ Public Class frmMain
         m_exiting = True
         Try
             SaveDownloadTab()
+            StopConvertTab()
             Config.Save()
             Tools.log(App.ReportAppName & " exits", True)
             If m_shutdown Then SystemOperation.ShutDown()
