@@ -315,11 +315,16 @@ Public Class Downloader
     Private Sub UI(ByVal action As Action, Optional ByVal evenStopped As Boolean = False)
         Dim lv As ListView = _item.ListView
         If lv IsNot Nothing AndAlso lv.InvokeRequired Then
-            If evenStopped Then
-                lv.Invoke(action)
-            Else
-                lv.BeginInvoke(New Action(Sub() If Not _stop Then action()))
-            End If
+            ' A list whose window is gone (the program closing) takes no more updates.
+            If Not lv.IsHandleCreated OrElse lv.IsDisposed Then Return
+            Try
+                If evenStopped Then
+                    lv.Invoke(action)
+                Else
+                    lv.BeginInvoke(New Action(Sub() If Not _stop Then action()))
+                End If
+            Catch ex As InvalidOperationException
+            End Try
         Else
             action()
         End If
