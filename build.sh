@@ -15,7 +15,7 @@ for out in 001_EvneTia/src/bin/Debug/net48 002_GarvoVia/src/bin/Debug/net48 003_
 done
 if [ "${1:-}" = test ]; then
   # The runner is copied beside the tests so that Application.StartupPath is where the tools are.
-  cd tests/bin/Debug/net48
+  cd tests/bin/Debug/net48 && rm -f results.xml
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
   runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
