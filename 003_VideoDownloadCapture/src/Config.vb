@@ -117,4 +117,15 @@ Public Class Config
         End Try
     End Sub
 
+#Region " Record tab (issue K): the choices of the Record panel "
+    ''' <summary>What is recorded: 0 a region, 1 the full screen, 2 a window, 3 sound only.</summary>
+    Public Shared Property Recording_Mode As Integer = 0
+    Public Shared Property Recording_Region As Rectangle = New Rectangle(100, 100, 640, 480)
+    Public Shared Property Recording_From As RecordingFrom = RecordingFrom.SystemSound
+    Public Shared Property Recording_ShowBoundary As Boolean = True
+    Public Shared Property Recording_MouseCursor As Boolean = True
+    Public Shared Property Recording_VideoFormat As String = ".mp4"
+    Public Shared Property Recording_AudioFormat As String = ".mp3"
+#End Region
+
 End Class

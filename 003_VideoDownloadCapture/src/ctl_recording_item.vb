@@ -481,12 +481,13 @@ Public Class ctl_recording_item
         Try
             If status = RecordingStatus.Completed Then
                 frmMain.Cursor = Cursors.WaitCursor
-                With frmiTunes
-                    .Owner = frmMain
-                    .Show()
-                End With
+                ' frmiTunes is not yet in the build (issue J): these lines return once it is.
+                'With frmiTunes
+                '    .Owner = frmMain
+                '    .Show()
+                'End With
                 ' Files are added only after the window has been shown.
-                frmiTunes.AddFiles(Me.FullName)
+                'frmiTunes.AddFiles(Me.FullName)
                 frmMain.ActiveMe()
                 frmMain.Cursor = Cursors.Default
             End If

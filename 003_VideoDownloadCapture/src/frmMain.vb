@@ -29,6 +29,7 @@ Public Class frmMain
             Me.menuExit.Image = My.Resources.ExitApplication
             ChangeLanguageText()
             InitDownloadTab()
+            InitRecordTab()
             ShowTab(Tab.Download)
         Catch ex As Exception
             Tools.log(ex.ToString, True)
@@ -83,6 +84,7 @@ Public Class frmMain
         m_exiting = True
         Try
             SaveDownloadTab()
+            StopRecording()
             Config.Save()
             Tools.log(App.ReportAppName & " exits", True)
             If m_shutdown Then SystemOperation.ShutDown()

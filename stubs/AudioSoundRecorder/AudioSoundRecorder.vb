@@ -3,7 +3,8 @@
 ' named in ASR_DEVICES (lines "render|Friendly|Description|Sound card" and
 ' "input|Description (Sound card)|Channel|ChannelType"), else from the list below. Capture runs ffmpeg
 ' on ASR_FFMPEG_INPUT (a moving lavfi tone where no sound server exists): the levels of that sound are
-' raised through VUMeterValueChange and, when a path is given, written to it as a WAV file.
+' raised through VUMeterValueChange and, when a path is given, written to it in the format its extension
+' names (WAV, MP3…). Pause and Resume hold and continue the capture (SIGSTOP/SIGCONT to ffmpeg).
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -220,8 +221,23 @@ Namespace AudioSoundRecorder
             Return enumErrorCodes.ERR_NOERROR
         End Function
 
+        Public Function Pause() As enumErrorCodes
+            Return Signal("STOP")
+        End Function
+
+        Public Function [Resume]() As enumErrorCodes
+            Return Signal("CONT")
+        End Function
+
+        Private Function Signal(ByVal name As String) As enumErrorCodes
+            If ffmpeg Is Nothing Then Return enumErrorCodes.ERR_GENERIC
+            Process.Start("kill", "-" & name & " " & ffmpeg.Id).WaitForExit()
+            Return enumErrorCodes.ERR_NOERROR
+        End Function
+
         Public Function [Stop]() As enumErrorCodes
             Dim p As Process = ffmpeg
+            If p IsNot Nothing Then Signal("CONT")
             ffmpeg = Nothing
             If p IsNot Nothing Then
                 Try

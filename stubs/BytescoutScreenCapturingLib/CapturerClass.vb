@@ -1,7 +1,8 @@
 ' Stand-in for the screen capturing library (BytescoutScreenCapturingLib.CapturerClass, a COM library on
 ' Windows). It records the screen under X through `ffmpeg -f x11grab`: a region, the full screen or one
 ' window, with the mouse cursor drawn or not, into OutputFileName (the codec follows its extension).
-' Pause ends the current piece and Resume starts a new one in TemporaryFolder; Stop joins the pieces.
+' Pause ends the current piece and Resume starts a new one in TemporaryFolder; Stop joins the pieces and
+' puts the sound file AudioFileName (recorded alongside by the audio recorder), if any, in as the audio track.
 ' The registration name and key are kept and not checked; ffmpeg's messages go to the log file.
 Imports System.Diagnostics
 Imports System.IO
@@ -30,6 +31,7 @@ Namespace BytescoutScreenCapturingLib
         Public Property WindowHandle As IntPtr
         Public Property CaptureMouseCursor As Boolean = True
         Public Property FPS As Single = 15
+        Public Property AudioFileName As String
 
         Private _logFile As String
         Private _ffmpeg As Process
@@ -82,6 +84,12 @@ Namespace BytescoutScreenCapturingLib
                 For Each p As String In pieces
                     File.Delete(p)
                 Next
+            End If
+            If File.Exists(OutputFileName) AndAlso Not String.IsNullOrEmpty(AudioFileName) AndAlso File.Exists(AudioFileName) Then
+                Dim video As String = Path.Combine(TemporaryFolder, Path.GetFileNameWithoutExtension(OutputFileName) & ".video" & Path.GetExtension(OutputFileName))
+                File.Move(OutputFileName, video)
+                Start(String.Format("-i ""{0}"" -i ""{1}"" -c:v copy -shortest -y ""{2}""", video, AudioFileName, OutputFileName)).WaitForExit()
+                File.Delete(video)
             End If
         End Sub
 

@@ -113,3 +113,64 @@ int WritePrivateProfileStringA(const char *sec, const char *key, const char *val
     fputs(res, f); fclose(f); free(res); free(text);
     return 1;
 }
+
+/* ---- user32 windows and keys on X (libX11 loaded at run time) ----
+ * HWND = X window id. WindowFromPoint: the topmost viewable top-level window at the point;
+ * GetWindowRect: its bounds on the root window; GetAsyncKeyState: the key's state in the X
+ * keymap (virtual-key codes of letters, digits, F1-F24, Ctrl, Alt, Shift). A window DC does not
+ * exist on X, so GetWindowDC gives 0 and the repaint calls do nothing. */
+#include <dlfcn.h>
+typedef struct { int left, top, right, bottom; } RECT;
+typedef struct { int x, y; } POINT;
+typedef struct { int x, y, width, height, border_width, depth; void *visual; unsigned long root;
+                 int class_, bit_gravity, win_gravity, backing_store; unsigned long planes, pixel;
+                 int save_under; unsigned long colormap; int map_installed, map_state;
+                 long all_masks, your_mask, dnp_mask; int override_redirect; void *screen; } XWinAttr;
+static void *x11, *dpy;
+static void *xf(const char *name) {
+    if (!x11) x11 = dlopen("libX11.so.6", RTLD_LAZY);
+    if (x11 && !dpy) { void *(*open)(const char *) = dlsym(x11, "XOpenDisplay"); dpy = open ? open(NULL) : NULL; }
+    return dpy ? dlsym(x11, name) : NULL;
+}
+static int win_attr(unsigned long w, XWinAttr *a) {
+    int (*get)(void *, unsigned long, XWinAttr *) = xf("XGetWindowAttributes");
+    return get && get(dpy, w, a);
+}
+static unsigned long root_window(void) { unsigned long (*r)(void *) = xf("XDefaultRootWindow"); return r ? r(dpy) : 0; }
+int GetWindowRect(unsigned long w, RECT *r) {
+    XWinAttr a; unsigned long child; int x, y;
+    int (*tr)(void *, unsigned long, unsigned long, int, int, int *, int *, unsigned long *) = xf("XTranslateCoordinates");
+    if (!w || !tr || !win_attr(w, &a) || !tr(dpy, w, root_window(), 0, 0, &x, &y, &child)) return 0;
+    r->left = x; r->top = y; r->right = x + a.width; r->bottom = y + a.height;
+    return 1;
+}
+unsigned long WindowFromPoint(POINT p) {
+    unsigned long root = root_window(), parent, *kids = NULL, found = 0; unsigned int n = 0;
+    int (*tree)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned int *) = xf("XQueryTree");
+    if (!root || !tree || !tree(dpy, root, &root, &parent, &kids, &n)) return 0;
+    for (int i = (int)n - 1; i >= 0 && !found; i--) {
+        XWinAttr a;
+        if (win_attr(kids[i], &a) && a.map_state == 2 /* IsViewable */ &&
+            p.x >= a.x && p.y >= a.y && p.x < a.x + a.width && p.y < a.y + a.height) found = kids[i];
+    }
+    if (kids) { int (*fr)(void *) = xf("XFree"); fr(kids); }
+    return found;
+}
+short GetAsyncKeyState(int vk) {
+    unsigned long sym = 0;
+    if (vk >= 0x70 && vk <= 0x87) sym = 0xFFBE + (vk - 0x70);          /* F1.. */
+    else if ((vk >= '0' && vk <= '9') || (vk >= 'A' && vk <= 'Z')) sym = vk + (vk >= 'A' ? 32 : 0);
+    else if (vk == 0x11) sym = 0xFFE3; else if (vk == 0x12) sym = 0xFFE9; else if (vk == 0x10) sym = 0xFFE1;
+    unsigned char (*code)(void *, unsigned long) = xf("XKeysymToKeycode");
+    int (*keymap)(void *, char *) = xf("XQueryKeymap");
+    char keys[32];
+    if (!sym || !code || !keymap) return 0;
+    unsigned char k = code(dpy, sym);
+    keymap(dpy, keys);
+    return (keys[k / 8] & (1 << (k % 8))) ? (short)0x8000 : 0;
+}
+void *GetWindowDC(void *hwnd) { (void)hwnd; return 0; }
+int ReleaseDC(void *hwnd, void *hdc) { (void)hwnd; (void)hdc; return 1; }
+int InvalidateRect(void *hwnd, void *rect, int erase) { (void)hwnd; (void)rect; (void)erase; return 1; }
+int UpdateWindow(void *hwnd) { (void)hwnd; return 1; }
+int RedrawWindow(void *hwnd, void *rect, void *rgn, unsigned int flags) { (void)hwnd; (void)rect; (void)rgn; (void)flags; return 1; }

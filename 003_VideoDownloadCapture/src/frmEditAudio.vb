@@ -1,0 +1,58 @@
+''' <summary>
+''' The audio editor of a recording: keeps the part between From and To (seconds) and sets its volume;
+''' Save rewrites the file in its own format through ffmpeg.
+''' </summary>
+Public Class frmEditAudio
+    Inherits Form
+
+    Private ReadOnly fullName As String
+    Friend nudFrom As New NumericUpDown With {.Location = New Point(120, 12), .DecimalPlaces = 1, .Maximum = 86400}
+    Friend nudTo As New NumericUpDown With {.Location = New Point(120, 40), .DecimalPlaces = 1, .Maximum = 86400}
+    Friend nudVolume As New NumericUpDown With {.Location = New Point(120, 68), .Minimum = 0, .Maximum = 500, .Value = 100}
+    Friend WithEvents btnSave As New Button With {.Location = New Point(120, 104)}
+    Private WithEvents btnCancel As New Button With {.Location = New Point(204, 104)}
+
+    Public Sub New(ByVal fullName As String)
+        Me.fullName = fullName
+        Text = Lang.commAudioEditor & " - " & IO.Path.GetFileName(fullName)
+        FormBorderStyle = FormBorderStyle.FixedDialog
+        MaximizeBox = False
+        MinimizeBox = False
+        StartPosition = FormStartPosition.CenterParent
+        ClientSize = New Size(300, 140)
+        btnSave.Text = Lang.btnSave
+        btnCancel.Text = Lang.btnCancel
+        Controls.AddRange(New Control() {New Label With {.Text = Lang.commFrom & " (s):", .Location = New Point(12, 14)}, nudFrom,
+                                         New Label With {.Text = Lang.commDuration & " (s):", .Location = New Point(12, 42)}, nudTo,
+                                         New Label With {.Text = "Volume (%):", .Location = New Point(12, 70)}, nudVolume, btnSave, btnCancel})
+        Dim ms As Double
+        If Double.TryParse(New MediaInfoWrapper.MediaInfo(fullName).General(0).PlayTime, ms) Then nudTo.Value = CDec(Math.Round(ms / 1000, 1))
+    End Sub
+
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        Dim temp As String = IO.Path.Combine(Config.dirTemp, "edit" & IO.Path.GetExtension(fullName))
+        Dim args As String = String.Format(Globalization.CultureInfo.InvariantCulture, "-ss {0} -t {1} -i ""{2}"" -af volume={3} -map_metadata 0 -y ""{4}""",
+                                           nudFrom.Value, nudTo.Value - nudFrom.Value, fullName, nudVolume.Value / 100D, temp)
+        If RunFFmpeg(args) Then
+            IO.File.Copy(temp, fullName, True)
+            IO.File.Delete(temp)
+            DialogResult = DialogResult.OK
+        Else
+            Tools.MsgBox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(fullName)), MsgboxType.Critical, False)
+        End If
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Close()
+    End Sub
+
+    ''' <summary>Runs ffmpeg (ZenvitorAC.dll next to the program, else ffmpeg) and tells whether it succeeded.</summary>
+    Friend Shared Function RunFFmpeg(ByVal arguments As String) As Boolean
+        Dim tool As String = IO.Path.Combine(Application.StartupPath, Func.FFMpegName)
+        Using p As Process = Process.Start(New ProcessStartInfo(If(IO.File.Exists(tool), tool, "ffmpeg"), "-loglevel error " & arguments) With {.UseShellExecute = False, .CreateNoWindow = True})
+            p.WaitForExit()
+            Return p.ExitCode = 0
+        End Using
+    End Function
+
+End Class

@@ -1,0 +1,237 @@
+''' <summary>
+''' The Record tab: choose a region, the full screen, a window or sound only and the sound source, then
+''' start, pause and stop with the button or the configured hotkeys. The screen goes through Func.Cap,
+''' the sound through Func.ASR routed by Func.ACA (EvneTia); each recording is a ctl_recording_item row.
+''' </summary>
+Partial Class frmMain
+
+    Private WithEvents rbRecordRegion As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Region", .AutoSize = True}
+    Private WithEvents rbRecordScreen As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Full screen", .AutoSize = True}
+    Private WithEvents rbRecordWindow As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Window", .AutoSize = True}
+    Private WithEvents rbRecordAudio As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = Lang.commAudio, .AutoSize = True}
+    Private WithEvents cmbRecordFrom As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 250, .Margin = New Padding(10, 14, 10, 0)}
+    Friend WithEvents btnRecord As New UC_StartStopButton With {.Margin = New Padding(20, 4, 0, 0)}
+    Friend WithEvents btnRecordPause As New UC_Button With {.Enabled = False, .Margin = New Padding(10, 14, 0, 0)}
+    Friend pnlRecordings As New Panel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.White}
+    Private WithEvents timerRecordHotkey As New Timer With {.Interval = 50}
+
+    ''' <summary>The row of the recording in progress, or Nothing.</summary>
+    Friend recordingItem As ctl_recording_item
+    Private recordingBoundary As frmSelection
+    Private recordingSound As String = ""
+    Private recordingHotkeyDown As String = ""
+
+    Private Sub InitRecordTab()
+        Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True, .Padding = New Padding(0, 0, 0, 8)}
+        bar.Controls.AddRange(New Control() {rbRecordRegion, rbRecordScreen, rbRecordWindow, rbRecordAudio, cmbRecordFrom, btnRecord, btnRecordPause})
+        pnlRecord.Controls.Add(pnlRecordings)
+        pnlRecord.Controls.Add(bar)
+        cmbRecordFrom.Items.AddRange(New Object() {"System sound", "Microphone", "System sound and microphone"})
+        cmbRecordFrom.SelectedIndex = Config.Recording_From
+        Dim modes() As RadioButton = {rbRecordRegion, rbRecordScreen, rbRecordWindow, rbRecordAudio}
+        modes(Math.Max(0, Math.Min(3, Config.Recording_Mode))).Checked = True
+        btnRecord.Title = Lang.btnStart
+        btnRecordPause.Title = Lang.btnPause
+        timerRecordHotkey.Enabled = True
+    End Sub
+
+    Private Sub RecordChoice_Changed(sender As Object, e As EventArgs) Handles rbRecordRegion.CheckedChanged, rbRecordScreen.CheckedChanged, rbRecordWindow.CheckedChanged, rbRecordAudio.CheckedChanged, cmbRecordFrom.SelectedIndexChanged
+        Dim mode As Integer = Array.FindIndex({rbRecordRegion, rbRecordScreen, rbRecordWindow, rbRecordAudio}, Function(r) r.Checked)
+        If mode >= 0 Then Config.Recording_Mode = mode
+        If cmbRecordFrom.SelectedIndex >= 0 Then Config.Recording_From = CType(cmbRecordFrom.SelectedIndex, RecordingFrom)
+    End Sub
+
+    Private Sub btnRecord_MyClick() Handles btnRecord.MyClick
+        If recordingItem Is Nothing Then StartRecording() Else StopRecording()
+    End Sub
+
+    Private Sub btnRecordPause_MyClick(sender As Object, e As EventArgs) Handles btnRecordPause.MyClick
+        PauseRecording()
+    End Sub
+
+    ''' <summary>Asks for the region or window when needed, shows the hotkey tips, then records.</summary>
+    Public Sub StartRecording()
+        If recordingItem IsNot Nothing Then Return
+        Dim area As Rectangle = Screen.PrimaryScreen.Bounds
+        Dim hWnd As IntPtr = IntPtr.Zero
+        If rbRecordRegion.Checked Then
+            area = SelectRecordingArea(False, hWnd)
+            If area.IsEmpty Then Return
+            Config.Recording_Region = area
+        ElseIf rbRecordWindow.Checked Then
+            area = SelectRecordingArea(True, hWnd)
+            If hWnd = IntPtr.Zero Then Return
+        End If
+        If Config.Recording_ShowHotkeyTips Then
+            Using tips As New frmRecordingTips()
+                tips.ShowDialog(Me)
+            End Using
+        End If
+
+        Dim type As RecordingType = If(rbRecordAudio.Checked, RecordingType.Audio, RecordingType.Video)
+        Dim file As String = IO.Path.Combine(Tools.CheckFolderPath(Config.Recording_OutputFolder), Tools.GetAutoNameFromTime() & If(type = RecordingType.Audio, Config.Recording_AudioFormat, Config.Recording_VideoFormat))
+        recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Tools.CheckFolderPath(Config.dirTemp), IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
+        Try
+            Dim from As RecordingFrom = Config.Recording_From
+            Func.ACA.Start(CType(from, EvneTia.EvneTia.RecordFrom))
+            Func.ASR.SetRecordingMode(AudioSoundRecorder.enumRecordingModes.Progressive)
+            If from = RecordingFrom.DeviceSound Then
+                Func.ASR.StartFromDirectSoundDevice(Func.ACA.RecordingDevice.MicrophoneID, Func.ACA.RecordingDevice.MicrophoneChannelID, recordingSound)
+            Else
+                Func.ASR.StartFromDirectSoundDevice(Func.ACA.RecordingDevice.VirtualRecordingDevice_ID, Func.ACA.RecordingDevice.VirtualRecordingDevice_Channel_ID, recordingSound)
+            End If
+            If type = RecordingType.Video Then
+                With Func.Cap
+                    .OutputFileName = file
+                    .CapturingType = If(hWnd <> IntPtr.Zero, BytescoutScreenCapturingLib.CaptureAreaType.catWindow, If(rbRecordScreen.Checked, BytescoutScreenCapturingLib.CaptureAreaType.catScreen, BytescoutScreenCapturingLib.CaptureAreaType.catRegion))
+                    .CaptureRectLeft = area.Left
+                    .CaptureRectTop = area.Top
+                    .CaptureRectWidth = area.Width
+                    .CaptureRectHeight = area.Height
+                    .WindowHandle = hWnd
+                    .CaptureMouseCursor = Config.Recording_MouseCursor
+                    .AudioFileName = recordingSound
+                    .Run()
+                End With
+                If Config.Recording_ShowBoundary AndAlso Not rbRecordScreen.Checked Then
+                    recordingBoundary = New frmSelection(area)
+                    recordingBoundary.Show()
+                End If
+            End If
+        Catch ex As Exception
+            Tools.log(ex.ToString, True)
+            Func.ASR.Stop()
+            Func.ACA.Stop()
+            Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
+            Return
+        End Try
+
+        recordingItem = New ctl_recording_item(Func.ASR, pnlRecordings, type, file)
+        AddHandler recordingItem.Play, AddressOf RecordingItem_Play
+        AddHandler recordingItem.StopRecording, AddressOf StopRecording
+        AddHandler recordingItem.Delete, Sub(f) Tools.log("Recording deleted: " & f, True)
+        pnlRecordings.Controls.Add(recordingItem)
+        recordingItem.CreateControl()
+        recordingItem.RecStatus = RecordingStatus.Recording
+        btnRecord.Title = Lang.btnStop
+        btnRecordPause.Enabled = True
+    End Sub
+
+    ''' <summary>Pauses a running recording, or resumes a paused one.</summary>
+    Public Sub PauseRecording()
+        If recordingItem Is Nothing Then Return
+        Dim pause As Boolean = recordingItem.RecStatus <> RecordingStatus.Paused
+        If pause Then Func.ASR.Pause() Else Func.ASR.Resume()
+        If recordingItem.RecordingType = RecordingType.Video Then
+            If pause Then Func.Cap.Pause() Else Func.Cap.Resume()
+        End If
+        If recordingBoundary IsNot Nothing Then recordingBoundary.isPauseRecording = pause
+        recordingItem.RecStatus = If(pause, RecordingStatus.Paused, RecordingStatus.Recording)
+    End Sub
+
+    ''' <summary>Ends the recording: the file is completed and its row shows it.</summary>
+    Public Sub StopRecording()
+        If recordingItem Is Nothing Then Return
+        Dim item As ctl_recording_item = recordingItem
+        recordingItem = Nothing
+        If recordingBoundary IsNot Nothing Then recordingBoundary.Close()
+        recordingBoundary = Nothing
+        Func.ASR.Stop()
+        Func.ACA.Stop()
+        If item.RecordingType = RecordingType.Video Then
+            Func.Cap.Stop()
+            If IO.File.Exists(recordingSound) Then IO.File.Delete(recordingSound)
+        End If
+        Func.hasRecordedVideoOrAudio = True
+        item.RecStatus = RecordingStatus.Completed
+        btnRecord.Title = Lang.btnStart
+        btnRecordPause.Enabled = False
+    End Sub
+
+    Private Sub RecordingItem_Play(item As ctl_recording_item, fullName As String, type As RecordingType)
+        Tools.OpenWebsite(fullName)
+    End Sub
+
+    ''' <summary>The hotkeys for stop and pause/resume, wherever the focus is.</summary>
+    Private Sub timerRecordHotkey_Tick(sender As Object, e As EventArgs) Handles timerRecordHotkey.Tick
+        Dim down As String = ""
+        If Config.HotkeyEnable AndAlso recordingItem IsNot Nothing Then
+            If IsHotkeyDown(Config.HotkeyStop) Then down = "stop" Else If IsHotkeyDown(Config.HotkeyPause) Then down = "pause"
+        End If
+        If down <> recordingHotkeyDown Then
+            recordingHotkeyDown = down
+            If down = "stop" Then StopRecording()
+            If down = "pause" Then PauseRecording()
+        End If
+    End Sub
+
+    ''' <summary>True while every key of a hotkey such as "F7" or "Ctrl+Alt+R" is held down.</summary>
+    Friend Shared Function IsHotkeyDown(ByVal hotkey As String) As Boolean
+        If String.IsNullOrWhiteSpace(hotkey) Then Return False
+        For Each part As String In hotkey.Split("+"c)
+            Dim key As Keys
+            Select Case part.Trim.ToLower
+                Case "ctrl" : key = Keys.ControlKey
+                Case "alt" : key = Keys.Menu
+                Case "shift" : key = Keys.ShiftKey
+                Case Else
+                    If Not [Enum].TryParse(part.Trim, True, key) Then Return False
+            End Select
+            If Zenvitor.ScreenCapturing.Win32.GetAsyncKeyState(key) >= 0 Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Shows the screen, frozen, over the whole display. A region is set with the frame
+    ''' (UC_Screen_ResizeControl: double-click confirms, right click cancels); a window is the one
+    ''' clicked, highlighted while its snapshot is previewed. Returns the area, empty when cancelled.
+    ''' </summary>
+    Private Function SelectRecordingArea(ByVal window As Boolean, ByRef hWnd As IntPtr) As Rectangle
+        Dim bounds As Rectangle = Screen.PrimaryScreen.Bounds
+        Dim shot As New Bitmap(bounds.Width, bounds.Height)
+        Using g As Graphics = Graphics.FromImage(shot)
+            g.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size)
+        End Using
+        Dim result As Rectangle = Rectangle.Empty
+        Dim clicked As Point = Point.Empty
+        Using host As New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual, .Bounds = bounds,
+                                     .TopMost = True, .ShowInTaskbar = False, .BackgroundImage = shot, .Cursor = Cursors.Cross, .KeyPreview = True}
+            AddHandler host.KeyDown, Sub(s, e) If e.KeyCode = Keys.Escape Then host.Close()
+            If window Then
+                AddHandler host.MouseUp, Sub(s, e)
+                                             clicked = host.PointToScreen(e.Location)
+                                             host.Close()
+                                         End Sub
+            Else
+                Dim frame As New UC_Screen_ResizeControl With {.ParentPanel = host, .Bounds = Rectangle.Intersect(Config.Recording_Region, New Rectangle(Point.Empty, bounds.Size))}
+                If frame.Width < 50 OrElse frame.Height < 50 Then frame.Bounds = New Rectangle(100, 100, 640, 480)
+                host.Controls.Add(frame)
+                AddHandler frame.myDoubleClick, Sub()
+                                                    result = frame.Bounds
+                                                    host.Close()
+                                                End Sub
+                AddHandler frame.myRightMouseClick, Sub() host.Close()
+            End If
+            host.ShowDialog(Me)
+        End Using
+        Application.DoEvents()
+        If window AndAlso Not clicked.IsEmpty Then
+            hWnd = Zenvitor.ScreenCapturing.Win32.WindowFromPoint(clicked)
+            Dim r As New Zenvitor.ScreenCapturing.Win32.Rect
+            If hWnd = IntPtr.Zero OrElse Not Zenvitor.ScreenCapturing.Win32.GetWindowRect(hWnd, r) Then
+                hWnd = IntPtr.Zero
+                Return Rectangle.Empty
+            End If
+            result = Rectangle.Intersect(Rectangle.FromLTRB(r.left, r.top, r.right, r.bottom), bounds)
+            Zenvitor.ScreenCapturing.WindowHighlighter.Highlight(hWnd)
+            Using preview As New frmPrevewSelectedWindow(shot.Clone(result, shot.PixelFormat))
+                AddHandler preview.PictureBox1.Click, Sub() preview.Close()
+                preview.ShowDialog(Me)
+            End Using
+            Zenvitor.ScreenCapturing.WindowHighlighter.Refresh(hWnd)
+        End If
+        Return result
+    End Function
+
+End Class
