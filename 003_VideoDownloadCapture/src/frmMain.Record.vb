@@ -69,8 +69,10 @@ Partial Class frmMain
         End If
 
         Dim type As RecordingType = If(rbRecordAudio.Checked, RecordingType.Audio, RecordingType.Video)
-        Dim file As String = IO.Path.Combine(Tools.CheckFolderPath(Config.Recording_OutputFolder), Tools.GetAutoNameFromTime() & If(type = RecordingType.Audio, Config.Recording_AudioFormat, Config.Recording_VideoFormat))
-        recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Tools.CheckFolderPath(Config.dirTemp), IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
+        IO.Directory.CreateDirectory(Config.Recording_OutputFolder)
+        IO.Directory.CreateDirectory(Config.dirTemp)
+        Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime() & If(type = RecordingType.Audio, Config.Recording_AudioFormat, Config.Recording_VideoFormat))
+        recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Config.dirTemp, IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
         Try
             Dim from As RecordingFrom = Config.Recording_From
             Func.ACA.Start(CType(from, EvneTia.EvneTia.RecordFrom))
@@ -96,6 +98,7 @@ Partial Class frmMain
                 If Config.Recording_ShowBoundary AndAlso Not rbRecordScreen.Checked Then
                     recordingBoundary = New frmSelection(area)
                     recordingBoundary.Show()
+                    BoundaryShape(False)
                 End If
             End If
         Catch ex As Exception
@@ -126,6 +129,7 @@ Partial Class frmMain
             If pause Then Func.Cap.Pause() Else Func.Cap.Resume()
         End If
         If recordingBoundary IsNot Nothing Then recordingBoundary.isPauseRecording = pause
+        BoundaryShape(pause)
         recordingItem.RecStatus = If(pause, RecordingStatus.Paused, RecordingStatus.Recording)
     End Sub
 
@@ -146,6 +150,27 @@ Partial Class frmMain
         item.RecStatus = RecordingStatus.Completed
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' The boundary keeps only its frame (and the "Paused" label while paused), so the recorded area is
+    ''' not covered where the form's TransparencyKey is not drawn (Mono on X).
+    ''' </summary>
+    Private Sub BoundaryShape(ByVal paused As Boolean)
+        If recordingBoundary Is Nothing Then Return
+        Dim w As Integer = recordingBoundary.Width, h As Integer = recordingBoundary.Height
+        Dim shape As IntPtr = Zenvitor.ScreenCapturing.Win32.CreateRectRgn(0, 0, w, h)
+        Dim part As IntPtr = Zenvitor.ScreenCapturing.Win32.CreateRectRgn(3, 3, w - 3, h - 3)
+        Zenvitor.ScreenCapturing.Win32.CombineRgn(shape, shape, part, Zenvitor.ScreenCapturing.Win32.RGN_DIFF)
+        Zenvitor.ScreenCapturing.Win32.DeleteObject(part)
+        If paused Then
+            With recordingBoundary.lblPause.Bounds
+                part = Zenvitor.ScreenCapturing.Win32.CreateRectRgn(.Left, .Top, .Right, .Bottom)
+            End With
+            Zenvitor.ScreenCapturing.Win32.CombineRgn(shape, shape, part, Zenvitor.ScreenCapturing.Win32.RGN_OR)
+            Zenvitor.ScreenCapturing.Win32.DeleteObject(part)
+        End If
+        Zenvitor.ScreenCapturing.Win32.SetWindowRgn(recordingBoundary.Handle, shape, True)
     End Sub
 
     Private Sub RecordingItem_Play(item As ctl_recording_item, fullName As String, type As RecordingType)

@@ -174,3 +174,56 @@ int ReleaseDC(void *hwnd, void *hdc) { (void)hwnd; (void)hdc; return 1; }
 int InvalidateRect(void *hwnd, void *rect, int erase) { (void)hwnd; (void)rect; (void)erase; return 1; }
 int UpdateWindow(void *hwnd) { (void)hwnd; return 1; }
 int RedrawWindow(void *hwnd, void *rect, void *rgn, unsigned int flags) { (void)hwnd; (void)rect; (void)rgn; (void)flags; return 1; }
+
+/* ---- gdi32/user32 window regions: a region is a list of rectangles; SetWindowRgn gives the
+ * top-level X window that shape (X Shape extension, libXext), so what lies outside it shows through. */
+typedef struct { short x, y; unsigned short width, height; } XRect;
+typedef struct { int n; RECT r[64]; } RGN;
+void *CreateRectRgn(int l, int t, int r, int b) {
+    RGN *g = calloc(1, sizeof(RGN));
+    if (r > l && b > t) { g->n = 1; g->r[0] = (RECT){l, t, r, b}; }
+    return g;
+}
+static void rgn_add(RGN *g, int l, int t, int r, int b) { if (r > l && b > t && g->n < 64) g->r[g->n++] = (RECT){l, t, r, b}; }
+/* RGN_OR = 2, RGN_DIFF = 4 */
+int CombineRgn(RGN *dest, RGN *a, RGN *b, int mode) {
+    RGN out = *a;
+    if (mode == 2) for (int i = 0; i < b->n; i++) rgn_add(&out, b->r[i].left, b->r[i].top, b->r[i].right, b->r[i].bottom);
+    if (mode == 4) for (int j = 0; j < b->n; j++) {
+        RGN cut = { 0 }; RECT s = b->r[j];
+        for (int i = 0; i < out.n; i++) {
+            RECT o = out.r[i];
+            if (s.left >= o.right || s.right <= o.left || s.top >= o.bottom || s.bottom <= o.top) { rgn_add(&cut, o.left, o.top, o.right, o.bottom); continue; }
+            int t = s.top > o.top ? s.top : o.top, bt = s.bottom < o.bottom ? s.bottom : o.bottom;
+            rgn_add(&cut, o.left, o.top, o.right, t);
+            rgn_add(&cut, o.left, bt, o.right, o.bottom);
+            rgn_add(&cut, o.left, t, s.left, bt);
+            rgn_add(&cut, s.right, t, o.right, bt);
+        }
+        out = cut;
+    }
+    *dest = out;
+    return out.n ? 3 : 1;
+}
+int DeleteObject(void *obj) { free(obj); return 1; }
+int SetWindowRgn(unsigned long w, RGN *g, int redraw) {
+    static void *xext;
+    unsigned long root = root_window(), parent = 0, r, *kids; unsigned int n;
+    int (*tree)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned int *) = xf("XQueryTree");
+    int (*fr)(void *) = xf("XFree"); int (*flush)(void *) = xf("XFlush");
+    if (!xext) xext = dlopen("libXext.so.6", RTLD_LAZY);
+    void (*shape)(void *, unsigned long, int, int, int, XRect *, int, int, int) = xext ? dlsym(xext, "XShapeCombineRectangles") : NULL;
+    if (!shape || !tree || !w) return 0;
+    while (tree(dpy, w, &r, &parent, &kids, &n)) { if (kids) fr(kids); if (!parent || parent == root) break; w = parent; }
+    XRect x[64];
+    for (int i = 0; i < g->n; i++) x[i] = (XRect){ (short)g->r[i].left, (short)g->r[i].top, (unsigned short)(g->r[i].right - g->r[i].left), (unsigned short)(g->r[i].bottom - g->r[i].top) };
+    shape(dpy, w, 0 /* ShapeBounding */, 0, 0, x, g->n, 0 /* ShapeSet */, 0 /* Unsorted */);
+    flush(dpy);
+    (void)redraw;
+    free(g);
+    return 1;
+}
+
+/* Window-class styles (the drop shadow that Tools.Shadow takes off) do not exist on X. */
+int GetClassLongA(void *hwnd, int index) { (void)hwnd; (void)index; return 0; }
+int SetClassLongA(void *hwnd, int index, int value) { (void)hwnd; (void)index; (void)value; return 0; }
