@@ -138,7 +138,7 @@ Partial Class frmMain
         If recordingItem Is Nothing Then Return
         Dim item As ctl_recording_item = recordingItem
         recordingItem = Nothing
-        If recordingBoundary IsNot Nothing Then recordingBoundary.Close()
+        If recordingBoundary IsNot Nothing Then recordingBoundary.Dispose()
         recordingBoundary = Nothing
         Func.ASR.Stop()
         Func.ACA.Stop()
