@@ -170,7 +170,7 @@ Namespace Language
         Public Shared Property trialExpired As String = "Trial Expired"
         Public Shared Property trialExpiredDesc As String = "Your [#AppName#] has expired and you will no longer be able to use it."
         Public Shared Property trialLimitation2 As String = "Output video will be limited to 30% with trial version"
-        Public Shared Property trialLimitation3 As String = "Only 3 files can be added to iTunes with trial version"
+        Public Shared Property trialLimitation3 As String = "The trial version transfers only a third of each file (at most 60 seconds) to iTunes"
         Public Shared Property trialLimitation5 As String = "You can use the trial version for [#Number#] more days."
         Public Shared Property trialLimitedOfTrialVersion As String = "Limited of trial version"
         Public Shared Property trialTitle As String = "Trial Version Reminder"
@@ -199,6 +199,10 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Pause As String = "Press [#F10#] to pause or resume recording"
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
+
+        ' Download tab (issue E): the duplicate-URL refusal and the tip under the video-format button.
+        Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
+        Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
 
     End Class
 End Namespace
