@@ -51,7 +51,17 @@ Partial Class frmMain
 
     ''' <summary>Asks for the region or window when needed, shows the hotkey tips, then records.</summary>
     Public Sub StartRecording()
-        If recordingItem IsNot Nothing Then Return
+        If recordingItem IsNot Nothing OrElse recordingStarting Then Return
+        recordingStarting = True
+        Try
+            BeginRecording()
+        Finally
+            recordingStarting = False
+        End Try
+    End Sub
+    Private recordingStarting As Boolean = False
+
+    Private Sub BeginRecording()
         Dim area As Rectangle = Screen.PrimaryScreen.Bounds
         Dim hWnd As IntPtr = IntPtr.Zero
         If rbRecordRegion.Checked Then
@@ -71,7 +81,7 @@ Partial Class frmMain
         Dim type As RecordingType = If(rbRecordAudio.Checked, RecordingType.Audio, RecordingType.Video)
         IO.Directory.CreateDirectory(Config.Recording_OutputFolder)
         IO.Directory.CreateDirectory(Config.dirTemp)
-        Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime() & If(type = RecordingType.Audio, Config.Recording_AudioFormat, Config.Recording_VideoFormat))
+        Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime() & RecordingExtension(type))
         recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Config.dirTemp, IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
         Try
             Dim from As RecordingFrom = Config.Recording_From
@@ -92,6 +102,7 @@ Partial Class frmMain
                     .CaptureRectHeight = area.Height
                     .WindowHandle = hWnd
                     .CaptureMouseCursor = Config.Recording_MouseCursor
+                    .FPS = Config.Recording_VideoFPS
                     .AudioFileName = recordingSound
                     .Run()
                 End With
@@ -118,6 +129,7 @@ Partial Class frmMain
         recordingItem.RecStatus = RecordingStatus.Recording
         btnRecord.Title = Lang.btnStop
         btnRecordPause.Enabled = True
+        If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
     End Sub
 
     ''' <summary>Pauses a running recording, or resumes a paused one.</summary>
@@ -150,6 +162,7 @@ Partial Class frmMain
         item.RecStatus = RecordingStatus.Completed
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Enabled = False
+        If Config.Recording_MinimizeWhenRecording Then ActiveMe()
     End Sub
 
     ''' <summary>
@@ -173,36 +186,52 @@ Partial Class frmMain
         Zenvitor.ScreenCapturing.Win32.SetWindowRgn(recordingBoundary.Handle, shape, True)
     End Sub
 
+    ''' <summary>The file type of a recording, from the codec chosen in Options.</summary>
+    Friend Shared Function RecordingExtension(ByVal type As RecordingType) As String
+        If type = RecordingType.Audio Then Return If(Config.Recording_AudioCodec = "AAC", ".m4a", If(Config.Recording_AudioCodec = "PCM", ".wav", ".mp3"))
+        Return If(Config.Recording_VideoCodec = "WMV", ".wmv", If(Config.Recording_VideoCodec = "MPEG-4", ".avi", ".mp4"))
+    End Function
+
     Private Sub RecordingItem_Play(item As ctl_recording_item, fullName As String, type As RecordingType)
         Tools.OpenWebsite(fullName)
     End Sub
 
-    ''' <summary>The hotkeys for stop and pause/resume, wherever the focus is.</summary>
+    ''' <summary>
+    ''' The Start, Stop and Pause hotkeys while no window of the program has the keyboard (while one
+    ''' has it, the main window's hotkey filter raises HotkeyPressed).
+    ''' </summary>
     Private Sub timerRecordHotkey_Tick(sender As Object, e As EventArgs) Handles timerRecordHotkey.Tick
         Dim down As String = ""
-        If Config.HotkeyEnable AndAlso recordingItem IsNot Nothing Then
-            If IsHotkeyDown(Config.HotkeyStop) Then down = "stop" Else If IsHotkeyDown(Config.HotkeyPause) Then down = "pause"
+        If Config.HotkeyEnable AndAlso Form.ActiveForm Is Nothing Then
+            For Each hotkey In {({"Start", Config.HotkeyStart}), ({"Stop", Config.HotkeyStop}), ({"Pause", Config.HotkeyPause})}
+                If IsHotkeyDown(hotkey(1)) Then down = hotkey(0)
+            Next
         End If
         If down <> recordingHotkeyDown Then
             recordingHotkeyDown = down
-            If down = "stop" Then StopRecording()
-            If down = "pause" Then PauseRecording()
+            If down <> "" Then RecordHotkey(down)
         End If
     End Sub
 
-    ''' <summary>True while every key of a hotkey such as "F7" or "Ctrl+Alt+R" is held down.</summary>
+    Private Sub RecordHotkey(ByVal action As String) Handles Me.HotkeyPressed
+        Select Case action
+            Case "Start" : StartRecording()
+            Case "Stop" : StopRecording()
+            Case "Pause" : PauseRecording()
+        End Select
+    End Sub
+
+    ''' <summary>True while the key of a hotkey such as "F7" or "Ctrl+Alt+R" and its modifiers are held down.</summary>
     Friend Shared Function IsHotkeyDown(ByVal hotkey As String) As Boolean
-        If String.IsNullOrWhiteSpace(hotkey) Then Return False
-        For Each part As String In hotkey.Split("+"c)
-            Dim key As Keys
-            Select Case part.Trim.ToLower
-                Case "ctrl" : key = Keys.ControlKey
-                Case "alt" : key = Keys.Menu
-                Case "shift" : key = Keys.ShiftKey
-                Case Else
-                    If Not [Enum].TryParse(part.Trim, True, key) Then Return False
-            End Select
-            If Zenvitor.ScreenCapturing.Win32.GetAsyncKeyState(key) >= 0 Then Return False
+        Dim key As Keys
+        Try
+            key = frmOptions.ParseHotkey(hotkey)
+        Catch ex As ArgumentException
+            Return False
+        End Try
+        If (key And Keys.KeyCode) = Keys.None Then Return False
+        For Each k As Keys In {key And Keys.KeyCode, If(key.HasFlag(Keys.Control), Keys.ControlKey, Keys.None), If(key.HasFlag(Keys.Alt), Keys.Menu, Keys.None)}
+            If k <> Keys.None AndAlso Zenvitor.ScreenCapturing.Win32.GetAsyncKeyState(k) >= 0 Then Return False
         Next
         Return True
     End Function
