@@ -193,7 +193,9 @@ Partial Class frmMain
     End Function
 
     Private Sub RecordingItem_Play(item As ctl_recording_item, fullName As String, type As RecordingType)
-        Tools.OpenWebsite(fullName)
+        Dim frm As New frmPlayer
+        frm.Init(fullName)
+        frm.Show()
     End Sub
 
     ''' <summary>
