@@ -159,4 +159,9 @@ Public Class Config
     Public Shared Property Recording_From As RecordingFrom = RecordingFrom.SystemSound
 #End Region
 
+#Region " Convert (the chosen profile and preset) "
+    Public Shared Property ConvertProfileFormat As String = "MP4"
+    Public Shared Property ConvertPresetName As String = "Same as source"
+#End Region
+
 End Class

@@ -123,6 +123,7 @@ Partial Class frmMain
         recordingItem = New ctl_recording_item(Func.ASR, pnlRecordings, type, file)
         AddHandler recordingItem.Play, AddressOf RecordingItem_Play
         AddHandler recordingItem.StopRecording, AddressOf StopRecording
+        AddHandler recordingItem.Add2Convert, AddressOf Add2Convert
         AddHandler recordingItem.Delete, Sub(f) Tools.log("Recording deleted: " & f, True)
         pnlRecordings.Controls.Add(recordingItem)
         recordingItem.CreateControl()

@@ -31,6 +31,7 @@ Public Class frmMain
             ChangeLanguageText()
             InitDownloadTab()
             InitRecordTab()
+            InitConvertTab()
             ShowTab(Tab.Download)
         Catch ex As Exception
             Tools.log(ex.ToString, True)
@@ -86,6 +87,7 @@ Public Class frmMain
         Try
             SaveDownloadTab()
             StopRecording()
+            StopConvertTab()
             Config.Save()
             Tools.log(App.ReportAppName & " exits", True)
             If m_shutdown Then SystemOperation.ShutDown()

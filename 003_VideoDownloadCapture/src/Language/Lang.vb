@@ -208,5 +208,10 @@ Namespace Language
         Public Shared Property optInvalidNumber As String = "Please enter a number: [#Value#]"
         Public Shared Property optBosskeyHelp As String = "The boss key minimizes the program window at once; press it again to bring the window back."
 
+        ' Convert tab
+        Public Shared Property convertTrim As String = "Trim"
+        Public Shared Property convertMerge As String = "Merge into one file"
+        Public Shared Property convertEditPreset As String = "Edit preset..."
+
     End Class
 End Namespace
