@@ -261,7 +261,7 @@ Public Class ctl_recording_item
 
         If isShowedRename Then
             'rename
-            Dim NewFullName As String = Config.Recording_OutputFolder & "\" & txtTitle.Text & System.IO.Path.GetExtension(FullName)
+            Dim NewFullName As String = System.IO.Path.Combine(Config.Recording_OutputFolder, txtTitle.Text & System.IO.Path.GetExtension(FullName))
 
             ' This is a case-sensitive string comparison. If the move fails, FullName and the
             ' label keep the old name.

@@ -36,6 +36,8 @@ Namespace MediaInfoWrapper
             Try
                 MediaInfoA_Option(h, Utf8("CharSet"), Utf8("UTF-8"))
                 MediaInfoA_Option(h, Utf8("Legacy"), Utf8("1"))
+                ' The library sees no MONO_IOMAP: a path written with backslashes is given with slashes here.
+                If IO.Path.DirectorySeparatorChar = "/"c Then fileName = fileName.Replace("\"c, "/"c)
                 Dim opened As Boolean = MediaInfoA_Open(h, Utf8(fileName)) <> IntPtr.Zero
                 ' The report holds one section per stream, separated by blank lines, each headed by its kind.
                 Dim sections As String() = If(opened, FromUtf8(MediaInfoA_Inform(h, IntPtr.Zero)), "").Replace(vbCrLf, vbLf).Split(New String() {vbLf & vbLf}, StringSplitOptions.RemoveEmptyEntries)
