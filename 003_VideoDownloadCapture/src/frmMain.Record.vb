@@ -5,10 +5,10 @@
 ''' </summary>
 Partial Class frmMain
 
-    Private WithEvents rbRecordRegion As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Region", .AutoSize = True}
-    Private WithEvents rbRecordScreen As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Full screen", .AutoSize = True}
-    Private WithEvents rbRecordWindow As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Window", .AutoSize = True}
-    Private WithEvents rbRecordAudio As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = Lang.commAudio, .AutoSize = True}
+    Friend WithEvents rbRecordRegion As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Region", .AutoSize = True}
+    Friend WithEvents rbRecordScreen As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Full screen", .AutoSize = True}
+    Friend WithEvents rbRecordWindow As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = "Window", .AutoSize = True}
+    Friend WithEvents rbRecordAudio As New RadioButton With {.Margin = New Padding(10, 14, 0, 0), .Text = Lang.commAudio, .AutoSize = True}
     Private WithEvents cmbRecordFrom As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 250, .Margin = New Padding(10, 14, 10, 0)}
     Friend WithEvents btnRecord As New UC_StartStopButton With {.Margin = New Padding(20, 4, 0, 0)}
     Friend WithEvents btnRecordPause As New UC_Button With {.Enabled = False, .Margin = New Padding(10, 14, 0, 0)}
