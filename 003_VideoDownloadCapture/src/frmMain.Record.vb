@@ -20,6 +20,7 @@ Partial Class frmMain
     Private recordingBoundary As frmSelection
     Private recordingSound As String = ""
     Private recordingHotkeyDown As String = ""
+    Private ReadOnly recordingTime As New Stopwatch
 
     Private Sub InitRecordTab()
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True, .Padding = New Padding(0, 0, 0, 8)}
@@ -33,6 +34,8 @@ Partial Class frmMain
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Title = Lang.btnPause
         timerRecordHotkey.Enabled = True
+        ' The recorder raises its level events through its own window, which a hidden control lacks until asked.
+        Func.ASR.Handle.ToString()
     End Sub
 
     Private Sub RecordChoice_Changed(sender As Object, e As EventArgs) Handles rbRecordRegion.CheckedChanged, rbRecordScreen.CheckedChanged, rbRecordWindow.CheckedChanged, rbRecordAudio.CheckedChanged, cmbRecordFrom.SelectedIndexChanged
@@ -125,9 +128,12 @@ Partial Class frmMain
         AddHandler recordingItem.StopRecording, AddressOf StopRecording
         AddHandler recordingItem.Add2Convert, AddressOf Add2Convert
         AddHandler recordingItem.Delete, Sub(f) Tools.log("Recording deleted: " & f, True)
+        AddHandler recordingItem.SelectedChanged, AddressOf RecordingItem_SelectedChanged
+        AddHandler recordingItem.eventResize, AddressOf RecordingItem_eventResize
         pnlRecordings.Controls.Add(recordingItem)
         recordingItem.CreateControl()
         recordingItem.RecStatus = RecordingStatus.Recording
+        recordingTime.Restart()
         btnRecord.Title = Lang.btnStop
         btnRecordPause.Enabled = True
         If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
@@ -144,6 +150,7 @@ Partial Class frmMain
         If recordingBoundary IsNot Nothing Then recordingBoundary.isPauseRecording = pause
         BoundaryShape(pause)
         recordingItem.RecStatus = If(pause, RecordingStatus.Paused, RecordingStatus.Recording)
+        If pause Then recordingTime.Stop() Else recordingTime.Start()
     End Sub
 
     ''' <summary>Ends the recording: the file is completed and its row shows it.</summary>
@@ -151,6 +158,7 @@ Partial Class frmMain
         If recordingItem Is Nothing Then Return
         Dim item As ctl_recording_item = recordingItem
         recordingItem = Nothing
+        recordingMeter = IntPtr.Zero
         If recordingBoundary IsNot Nothing Then recordingBoundary.Dispose()
         recordingBoundary = Nothing
         Func.ASR.Stop()
@@ -187,6 +195,26 @@ Partial Class frmMain
         Zenvitor.ScreenCapturing.Win32.SetWindowRgn(recordingBoundary.Handle, shape, True)
     End Sub
 
+    ''' <summary>One row is selected at a time.</summary>
+    Private Sub RecordingItem_SelectedChanged(ByVal item As ctl_recording_item, ByVal selected As Boolean)
+        If Not selected Then Return
+        For Each other As ctl_recording_item In pnlRecordings.Controls
+            If other IsNot item AndAlso other.Selected Then other.Selected = False
+        Next
+    End Sub
+
+    ''' <summary>The sound level of a sound recording shows as a bar in its row's spectrum box.</summary>
+    Private Sub RecordingItem_eventResize(ByVal item As ctl_recording_item, ByVal spectrum As PictureBox)
+        If item IsNot recordingItem Then Return
+        If recordingMeter = IntPtr.Zero Then recordingMeter = Func.ASR.GraphicBarsManager.Create(spectrum.Handle, 0, 0, spectrum.Width, spectrum.Height)
+        Control.FromHandle(recordingMeter).Size = spectrum.Size
+    End Sub
+    Private recordingMeter As IntPtr = IntPtr.Zero
+
+    Private Sub AudioSoundRecorder1_VUMeterValueChange(ByVal sender As Object, ByVal e As AudioSoundRecorder.VUMeterValueChangeEventArgs) Handles AudioSoundRecorder1.VUMeterValueChange
+        If recordingMeter <> IntPtr.Zero Then Func.ASR.GraphicBarsManager.SetValue(recordingMeter, Math.Max(e.nPeakLeft, e.nPeakRight))
+    End Sub
+
     ''' <summary>The file type of a recording, from the codec chosen in Options.</summary>
     Friend Shared Function RecordingExtension(ByVal type As RecordingType) As String
         If type = RecordingType.Audio Then Return If(Config.Recording_AudioCodec = "AAC", ".m4a", If(Config.Recording_AudioCodec = "PCM", ".wav", ".mp3"))
@@ -200,14 +228,16 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The Start, Stop and Pause hotkeys while no window of the program has the keyboard (while one
-    ''' has it, the main window's hotkey filter raises HotkeyPressed).
+    ''' The recording's time in its row, and the Start, Stop and Pause hotkeys wherever the keyboard is:
+    ''' the timer acts when it sees a hotkey's keys go down; the main window's hotkey filter
+    ''' (HotkeyPressed) acts on one it has not.
     ''' </summary>
     Private Sub timerRecordHotkey_Tick(sender As Object, e As EventArgs) Handles timerRecordHotkey.Tick
+        If recordingItem IsNot Nothing Then recordingItem.Duration = recordingTime.Elapsed.ToString("hh\:mm\:ss\.ff")
         Dim down As String = ""
-        If Config.HotkeyEnable AndAlso Form.ActiveForm Is Nothing Then
-            For Each hotkey In {({"Start", Config.HotkeyStart}), ({"Stop", Config.HotkeyStop}), ({"Pause", Config.HotkeyPause})}
-                If IsHotkeyDown(hotkey(1)) Then down = hotkey(0)
+        If Config.HotkeyEnable Then
+            For Each action As String In {"Start", "Stop", "Pause"}
+                If IsHotkeyDown(RecordHotkeyOf(action)) Then down = action
             Next
         End If
         If down <> recordingHotkeyDown Then
@@ -216,7 +246,17 @@ Partial Class frmMain
         End If
     End Sub
 
-    Private Sub RecordHotkey(ByVal action As String) Handles Me.HotkeyPressed
+    Private Sub frmMain_HotkeyPressed(ByVal action As String) Handles Me.HotkeyPressed
+        If action = recordingHotkeyDown Then Return
+        If IsHotkeyDown(RecordHotkeyOf(action)) Then recordingHotkeyDown = action
+        RecordHotkey(action)
+    End Sub
+
+    Private Shared Function RecordHotkeyOf(ByVal action As String) As String
+        Return If(action = "Start", Config.HotkeyStart, If(action = "Stop", Config.HotkeyStop, Config.HotkeyPause))
+    End Function
+
+    Private Sub RecordHotkey(ByVal action As String)
         Select Case action
             Case "Start" : StartRecording()
             Case "Stop" : StopRecording()

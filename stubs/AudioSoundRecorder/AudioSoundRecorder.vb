@@ -4,7 +4,7 @@
 ' "input|Description (Sound card)|Channel|ChannelType"), else from the list below. Capture runs ffmpeg
 ' on ASR_FFMPEG_INPUT (a moving lavfi tone where no sound server exists): the levels of that sound are
 ' raised through VUMeterValueChange and, when a path is given, written to it in the format its extension
-' names (WAV, MP3…). Pause and Resume hold and continue the capture (SIGSTOP/SIGCONT to ffmpeg).
+' names (WAV, MP3…). Pause ends a piece of the recording, Resume starts the next; Stop joins them.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -204,10 +204,16 @@ Namespace AudioSoundRecorder
         Public Function StartFromDirectSoundDevice(ByVal device As Integer, ByVal channel As Integer, ByVal path As String) As enumErrorCodes
             If device < 0 OrElse device >= Math.Max(1, GetInputDevicesCount()) Then Return enumErrorCodes.ERR_INVALID_DEVICE
             Me.Stop()
+            recordPath = If(path, "")
+            Return Capture(recordPath)
+        End Function
+
+        ''' <summary>Runs ffmpeg on the input: its levels are read, and the sound goes to target when one is given.</summary>
+        Private Function Capture(ByVal target As String) As enumErrorCodes
             Dim input As String = Environment.GetEnvironmentVariable("ASR_FFMPEG_INPUT")
             If String.IsNullOrEmpty(input) Then input = "-f lavfi -i aevalsrc=0.8*sin(2*PI*440*t)*abs(sin(3*t)):s=44100:c=stereo"
             Dim output As String = "-f s16le -ac 2 -ar 44100 pipe:1"
-            If Not String.IsNullOrEmpty(path) Then output = "-ac 2 -ar 44100 -y """ & path & """ " & output
+            If Not String.IsNullOrEmpty(target) Then output = "-ac 2 -ar 44100 -y """ & target & """ " & output
             Try
                 Dim psi As New ProcessStartInfo("ffmpeg", "-loglevel error -re " & input & " " & output) With {
                     .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True, .CreateNoWindow = True}
@@ -220,24 +226,50 @@ Namespace AudioSoundRecorder
             reader.Start()
             Return enumErrorCodes.ERR_NOERROR
         End Function
+        Private recordPath As String = ""
+        Private recordPaused As Boolean = False
+        Private ReadOnly recordPieces As New List(Of String)
 
+        ''' <summary>Pause ends the current piece of the recording, Resume starts the next one; Stop joins them.</summary>
         Public Function Pause() As enumErrorCodes
-            Return Signal("STOP")
-        End Function
-
-        Public Function [Resume]() As enumErrorCodes
-            Return Signal("CONT")
-        End Function
-
-        Private Function Signal(ByVal name As String) As enumErrorCodes
             If ffmpeg Is Nothing Then Return enumErrorCodes.ERR_GENERIC
-            Process.Start("kill", "-" & name & " " & ffmpeg.Id).WaitForExit()
+            EndCapture()
+            recordPaused = True
             Return enumErrorCodes.ERR_NOERROR
         End Function
 
+        Public Function [Resume]() As enumErrorCodes
+            If Not recordPaused Then Return enumErrorCodes.ERR_GENERIC
+            recordPaused = False
+            Dim piece As String = ""
+            If recordPath <> "" Then
+                piece = IO.Path.ChangeExtension(recordPath, "part" & recordPieces.Count & IO.Path.GetExtension(recordPath))
+                recordPieces.Add(piece)
+            End If
+            Return Capture(piece)
+        End Function
+
         Public Function [Stop]() As enumErrorCodes
+            EndCapture()
+            recordPaused = False
+            If recordPieces.Count > 0 Then
+                Dim list As String = recordPath & ".txt"
+                Dim joined As String = IO.Path.ChangeExtension(recordPath, "joined" & IO.Path.GetExtension(recordPath))
+                IO.File.WriteAllLines(list, {recordPath}.Concat(recordPieces).Select(Function(f) "file '" & f.Replace("'", "'\''") & "'"))
+                Using p As Process = Process.Start(New ProcessStartInfo("ffmpeg", String.Format("-loglevel error -f concat -safe 0 -i ""{0}"" -y ""{1}""", list, joined)) With {.UseShellExecute = False, .CreateNoWindow = True})
+                    p.WaitForExit()
+                End Using
+                For Each f As String In recordPieces.Concat({list, recordPath})
+                    IO.File.Delete(f)
+                Next
+                IO.File.Move(joined, recordPath)
+                recordPieces.Clear()
+            End If
+            Return enumErrorCodes.ERR_NOERROR
+        End Function
+
+        Private Sub EndCapture()
             Dim p As Process = ffmpeg
-            If p IsNot Nothing Then Signal("CONT")
             ffmpeg = Nothing
             If p IsNot Nothing Then
                 Try
@@ -247,8 +279,7 @@ Namespace AudioSoundRecorder
                 Catch
                 End Try
             End If
-            Return enumErrorCodes.ERR_NOERROR
-        End Function
+        End Sub
 
         Private Sub ReadLevels(ByVal p As Process)
             Dim buffer(44100 * 4 \ 10 - 1) As Byte
