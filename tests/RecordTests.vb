@@ -205,6 +205,29 @@ Public Class RecordTests
     End Sub
 
     <Fact>
+    Public Sub RowEditors_TrackInfoWritesTags_AudioEditorKeepsThePartChosen()
+        IO.Directory.CreateDirectory(VideoDownloadCapture.Config.dirTemp)
+        Dim file = IO.Path.Combine(dir, "edit.mp3")
+        Using p = Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y -f lavfi -i sine=d=4 """ & file & """") With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+        Using tags As New VideoDownloadCapture.frmEditTrackInfo(file)
+            tags.Show()
+            tags.Boxes(0).Text = "A title"
+            tags.btnSave.PerformClick()
+        End Using
+        Using editor As New VideoDownloadCapture.frmEditAudio(file)
+            editor.Show()
+            Assert.Equal(4D, Math.Round(editor.nudDuration.Value))
+            editor.nudFrom.Value = 1
+            editor.nudDuration.Value = 2
+            editor.btnSave.PerformClick()
+        End Using
+        Assert.Equal("A title", New VideoDownloadCapture.frmEditTrackInfo(file).Boxes(0).Text)
+        Assert.InRange(CInt(Media(file).General(0).PlayTime), 1900, 2200)
+    End Sub
+
+    <Fact>
     Public Sub ResizeFrame_HandlesSitOnItsEdges_DropIsClampedInsideTheScreenForm()
         Using host As New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(0, 0, 800, 600)}
             Dim frame As New VideoDownloadCapture.UC_Screen_ResizeControl With {.ParentPanel = host}

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The audio editor of a recording: keeps the part between From and To (seconds) and sets its volume;
+''' The audio editor of a recording: keeps Duration seconds from From on and sets their volume;
 ''' Save rewrites the file in its own format through ffmpeg.
 ''' </summary>
 Public Class frmEditAudio
@@ -7,7 +7,7 @@ Public Class frmEditAudio
 
     Private ReadOnly fullName As String
     Friend nudFrom As New NumericUpDown With {.Location = New Point(120, 12), .DecimalPlaces = 1, .Maximum = 86400}
-    Friend nudTo As New NumericUpDown With {.Location = New Point(120, 40), .DecimalPlaces = 1, .Maximum = 86400}
+    Friend nudDuration As New NumericUpDown With {.Location = New Point(120, 40), .DecimalPlaces = 1, .Maximum = 86400}
     Friend nudVolume As New NumericUpDown With {.Location = New Point(120, 68), .Minimum = 0, .Maximum = 500, .Value = 100}
     Friend WithEvents btnSave As New Button With {.Location = New Point(120, 104)}
     Private WithEvents btnCancel As New Button With {.Location = New Point(204, 104)}
@@ -18,21 +18,23 @@ Public Class frmEditAudio
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(300, 140)
         btnSave.Text = Lang.btnSave
         btnCancel.Text = Lang.btnCancel
+        AcceptButton = btnSave
+        CancelButton = btnCancel
         Controls.AddRange(New Control() {New Label With {.Text = Lang.commFrom & " (s):", .Location = New Point(12, 14)}, nudFrom,
-                                         New Label With {.Text = Lang.commDuration & " (s):", .Location = New Point(12, 42)}, nudTo,
+                                         New Label With {.Text = Lang.commDuration & " (s):", .Location = New Point(12, 42)}, nudDuration,
                                          New Label With {.Text = "Volume (%):", .Location = New Point(12, 70)}, nudVolume, btnSave, btnCancel})
         Dim ms As Double
-        If Double.TryParse(New MediaInfoWrapper.MediaInfo(fullName).General(0).PlayTime, ms) Then nudTo.Value = CDec(Math.Round(ms / 1000, 1))
+        If Double.TryParse(New MediaInfoWrapper.MediaInfo(fullName).General(0).PlayTime, ms) Then nudDuration.Value = CDec(Math.Round(ms / 1000, 1))
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Dim temp As String = IO.Path.Combine(Config.dirTemp, "edit" & IO.Path.GetExtension(fullName))
         Dim args As String = String.Format(Globalization.CultureInfo.InvariantCulture, "-ss {0} -t {1} -i ""{2}"" -af volume={3} -map_metadata 0 -y ""{4}""",
-                                           nudFrom.Value, nudTo.Value - nudFrom.Value, fullName, nudVolume.Value / 100D, temp)
+                                           nudFrom.Value, nudDuration.Value, fullName, nudVolume.Value / 100D, temp)
         If RunFFmpeg(args) Then
             IO.File.Copy(temp, fullName, True)
             IO.File.Delete(temp)

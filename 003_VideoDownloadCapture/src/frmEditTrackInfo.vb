@@ -17,7 +17,7 @@ Public Class frmEditTrackInfo
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(340, 28 * Tags.Length + 52)
         Dim values As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Using p As Process = Process.Start(New ProcessStartInfo("ffprobe", String.Format("-v error -show_entries format_tags -of default=nw=1 ""{0}""", fullName)) With {
@@ -37,6 +37,8 @@ Public Class frmEditTrackInfo
         Next
         btnSave.Text = Lang.btnSave
         btnCancel.Text = Lang.btnCancel
+        AcceptButton = btnSave
+        CancelButton = btnCancel
         btnSave.Location = New Point(172, 20 + 28 * Tags.Length)
         btnCancel.Location = New Point(254, 20 + 28 * Tags.Length)
         Controls.AddRange(New Control() {btnSave, btnCancel})
