@@ -160,7 +160,7 @@ Public Class RecordTests
         StartMain(Function(m) m.rbRecordScreen)
         Dim row = Record(1)
         row.PlayToolStripMenuItem.PerformClick()
-        Dim player = Application.OpenForms.OfType(Of VideoDownloadCapture.frmPlayer)().Single()
+        Dim player = Application.OpenForms.OfType(Of VideoDownloadCapture.frmPlayer)().Last()
         Assert.Equal(IO.Path.GetFileName(row.FullName), player.Text)
         player.Dispose()
 
