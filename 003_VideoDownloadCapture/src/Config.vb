@@ -152,6 +152,13 @@ Public Class Config
     Public Shared Property AudioRepeater_Priority As EvneTia.EvneTia.AudioRepeaterArgs.Priority = EvneTia.EvneTia.AudioRepeaterArgs.Priority.Normal
 #End Region
 
+#Region " Record tab (issue K): the choices of the Record panel "
+    ''' <summary>What is recorded: 0 a region, 1 the full screen, 2 a window, 3 sound only.</summary>
+    Public Shared Property Recording_Mode As Integer = 0
+    Public Shared Property Recording_Region As Rectangle = New Rectangle(100, 100, 640, 480)
+    Public Shared Property Recording_From As RecordingFrom = RecordingFrom.SystemSound
+#End Region
+
 #Region " Convert (the chosen profile and preset) "
     Public Shared Property ConvertProfileFormat As String = "MP4"
     Public Shared Property ConvertPresetName As String = "Same as source"

@@ -30,6 +30,7 @@ Public Class frmMain
             Me.menuExit.Image = My.Resources.ExitApplication
             ChangeLanguageText()
             InitDownloadTab()
+            InitRecordTab()
             InitConvertTab()
             ShowTab(Tab.Download)
         Catch ex As Exception
@@ -85,6 +86,7 @@ Public Class frmMain
         m_exiting = True
         Try
             SaveDownloadTab()
+            StopRecording()
             StopConvertTab()
             Config.Save()
             Tools.log(App.ReportAppName & " exits", True)

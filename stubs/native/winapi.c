@@ -124,6 +124,120 @@ int WritePrivateProfileStringA(const char *sec, const char *key, const char *val
     return 1;
 }
 
+/* ---- user32 windows and keys on X (libX11 loaded at run time) ----
+ * HWND = X window id. WindowFromPoint: the topmost viewable top-level window at the point;
+ * GetWindowRect: its bounds on the root window; GetAsyncKeyState: the key's state in the X
+ * keymap (virtual-key codes of letters, digits, F1-F24, Ctrl, Alt, Shift). A window DC does not
+ * exist on X, so GetWindowDC gives 0 and the repaint calls do nothing. */
+#include <dlfcn.h>
+typedef struct { int left, top, right, bottom; } RECT;
+typedef struct { int x, y; } POINT;
+typedef struct { int x, y, width, height, border_width, depth; void *visual; unsigned long root;
+                 int class_, bit_gravity, win_gravity, backing_store; unsigned long planes, pixel;
+                 int save_under; unsigned long colormap; int map_installed, map_state;
+                 long all_masks, your_mask, dnp_mask; int override_redirect; void *screen; } XWinAttr;
+static void *x11, *dpy;
+static void *xf(const char *name) {
+    if (!x11) x11 = dlopen("libX11.so.6", RTLD_LAZY);
+    if (x11 && !dpy) { void *(*open)(const char *) = dlsym(x11, "XOpenDisplay"); dpy = open ? open(NULL) : NULL; }
+    return dpy ? dlsym(x11, name) : NULL;
+}
+static int win_attr(unsigned long w, XWinAttr *a) {
+    int (*get)(void *, unsigned long, XWinAttr *) = xf("XGetWindowAttributes");
+    return get && get(dpy, w, a);
+}
+static unsigned long root_window(void) { unsigned long (*r)(void *) = xf("XDefaultRootWindow"); return r ? r(dpy) : 0; }
+int GetWindowRect(unsigned long w, RECT *r) {
+    XWinAttr a; unsigned long child; int x, y;
+    int (*tr)(void *, unsigned long, unsigned long, int, int, int *, int *, unsigned long *) = xf("XTranslateCoordinates");
+    if (!w || !tr || !win_attr(w, &a) || !tr(dpy, w, root_window(), 0, 0, &x, &y, &child)) return 0;
+    r->left = x; r->top = y; r->right = x + a.width; r->bottom = y + a.height;
+    return 1;
+}
+unsigned long WindowFromPoint(POINT p) {
+    unsigned long root = root_window(), parent, *kids = NULL, found = 0; unsigned int n = 0;
+    int (*tree)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned int *) = xf("XQueryTree");
+    if (!root || !tree || !tree(dpy, root, &root, &parent, &kids, &n)) return 0;
+    for (int i = (int)n - 1; i >= 0 && !found; i--) {
+        XWinAttr a;
+        if (win_attr(kids[i], &a) && a.map_state == 2 /* IsViewable */ &&
+            p.x >= a.x && p.y >= a.y && p.x < a.x + a.width && p.y < a.y + a.height) found = kids[i];
+    }
+    if (kids) { int (*fr)(void *) = xf("XFree"); fr(kids); }
+    return found;
+}
+short GetAsyncKeyState(int vk) {
+    unsigned long sym = 0;
+    if (vk >= 0x70 && vk <= 0x87) sym = 0xFFBE + (vk - 0x70);          /* F1.. */
+    else if ((vk >= '0' && vk <= '9') || (vk >= 'A' && vk <= 'Z')) sym = vk + (vk >= 'A' ? 32 : 0);
+    else if (vk == 0x11) sym = 0xFFE3; else if (vk == 0x12) sym = 0xFFE9; else if (vk == 0x10) sym = 0xFFE1;
+    unsigned char (*code)(void *, unsigned long) = xf("XKeysymToKeycode");
+    int (*keymap)(void *, char *) = xf("XQueryKeymap");
+    char keys[32];
+    if (!sym || !code || !keymap) return 0;
+    unsigned char k = code(dpy, sym);
+    keymap(dpy, keys);
+    return (keys[k / 8] & (1 << (k % 8))) ? (short)0x8000 : 0;
+}
+void *GetWindowDC(void *hwnd) { (void)hwnd; return 0; }
+int ReleaseDC(void *hwnd, void *hdc) { (void)hwnd; (void)hdc; return 1; }
+int InvalidateRect(void *hwnd, void *rect, int erase) { (void)hwnd; (void)rect; (void)erase; return 1; }
+int UpdateWindow(void *hwnd) { (void)hwnd; return 1; }
+int RedrawWindow(void *hwnd, void *rect, void *rgn, unsigned int flags) { (void)hwnd; (void)rect; (void)rgn; (void)flags; return 1; }
+
+/* ---- gdi32/user32 window regions: a region is a list of rectangles; SetWindowRgn gives the
+ * top-level X window that shape (X Shape extension, libXext), so what lies outside it shows through. */
+typedef struct { short x, y; unsigned short width, height; } XRect;
+typedef struct { int n; RECT r[64]; } RGN;
+void *CreateRectRgn(int l, int t, int r, int b) {
+    RGN *g = calloc(1, sizeof(RGN));
+    if (r > l && b > t) { g->n = 1; g->r[0] = (RECT){l, t, r, b}; }
+    return g;
+}
+static void rgn_add(RGN *g, int l, int t, int r, int b) { if (r > l && b > t && g->n < 64) g->r[g->n++] = (RECT){l, t, r, b}; }
+/* RGN_OR = 2, RGN_DIFF = 4 */
+int CombineRgn(RGN *dest, RGN *a, RGN *b, int mode) {
+    RGN out = *a;
+    if (mode == 2) for (int i = 0; i < b->n; i++) rgn_add(&out, b->r[i].left, b->r[i].top, b->r[i].right, b->r[i].bottom);
+    if (mode == 4) for (int j = 0; j < b->n; j++) {
+        RGN cut = { 0 }; RECT s = b->r[j];
+        for (int i = 0; i < out.n; i++) {
+            RECT o = out.r[i];
+            if (s.left >= o.right || s.right <= o.left || s.top >= o.bottom || s.bottom <= o.top) { rgn_add(&cut, o.left, o.top, o.right, o.bottom); continue; }
+            int t = s.top > o.top ? s.top : o.top, bt = s.bottom < o.bottom ? s.bottom : o.bottom;
+            rgn_add(&cut, o.left, o.top, o.right, t);
+            rgn_add(&cut, o.left, bt, o.right, o.bottom);
+            rgn_add(&cut, o.left, t, s.left, bt);
+            rgn_add(&cut, s.right, t, o.right, bt);
+        }
+        out = cut;
+    }
+    *dest = out;
+    return out.n ? 3 : 1;
+}
+int DeleteObject(void *obj) { free(obj); return 1; }
+int SetWindowRgn(unsigned long w, RGN *g, int redraw) {
+    static void *xext;
+    unsigned long root = root_window(), parent = 0, r, *kids; unsigned int n;
+    int (*tree)(void *, unsigned long, unsigned long *, unsigned long *, unsigned long **, unsigned int *) = xf("XQueryTree");
+    int (*fr)(void *) = xf("XFree"); int (*flush)(void *) = xf("XFlush");
+    if (!xext) xext = dlopen("libXext.so.6", RTLD_LAZY);
+    void (*shape)(void *, unsigned long, int, int, int, XRect *, int, int, int) = xext ? dlsym(xext, "XShapeCombineRectangles") : NULL;
+    if (!shape || !tree || !w) return 0;
+    while (tree(dpy, w, &r, &parent, &kids, &n)) { if (kids) fr(kids); if (!parent || parent == root) break; w = parent; }
+    XRect x[64];
+    for (int i = 0; i < g->n; i++) x[i] = (XRect){ (short)g->r[i].left, (short)g->r[i].top, (unsigned short)(g->r[i].right - g->r[i].left), (unsigned short)(g->r[i].bottom - g->r[i].top) };
+    shape(dpy, w, 0 /* ShapeBounding */, 0, 0, x, g->n, 0 /* ShapeSet */, 0 /* Unsorted */);
+    flush(dpy);
+    (void)redraw;
+    free(g);
+    return 1;
+}
+
+/* Window-class styles (the drop shadow that Tools.Shadow takes off) do not exist on X. */
+int GetClassLongA(void *hwnd, int index) { (void)hwnd; (void)index; return 0; }
+int SetClassLongA(void *hwnd, int index, int value) { (void)hwnd; (void)index; (void)value; return 0; }
+
 /* ---- shut-down request: recorded only ---- */
 void *GetCurrentProcess(void) { return (void *)-1; }
 int OpenProcessToken(void *proc, int access, void **token) { (void)proc; (void)access; *token = (void *)1; return 1; }

@@ -200,14 +200,13 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
 
+        ' Download tab (issue E): the duplicate-URL refusal and the tip under the video-format button.
+        Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
+        Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
         ' Options dialog (frmOptions)
         Public Shared Property optHotkeyConflict As String = "The same key is set for two hotkeys: [#Key#]"
         Public Shared Property optInvalidNumber As String = "Please enter a number: [#Value#]"
         Public Shared Property optBosskeyHelp As String = "The boss key minimizes the program window at once; press it again to bring the window back."
-
-        ' Download tab (issue E): the duplicate-URL refusal and the tip under the video-format button.
-        Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
-        Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
 
         ' Convert tab
         Public Shared Property convertTrim As String = "Trim"
