@@ -19,7 +19,7 @@ if [ "${1:-}" = test ]; then
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
   runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -parallel none -xml results.xml || status=$?
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || status=$?
   grep -o 'passed="[0-9]*" failed="[0-9]*"' results.xml | head -1 | sed 's/passed="\([0-9]*\)" failed="\([0-9]*\)"/\1 passed, \2 failed/'
   exit "${status:-0}"
 fi
