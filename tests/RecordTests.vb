@@ -19,6 +19,8 @@ Public Class RecordTests
         VideoDownloadCapture.Config.Recording_ShowHotkeyTips = False
         VideoDownloadCapture.Config.Recording_MinimizeWhenRecording = False
         VideoDownloadCapture.Config.Recording_AudioFilterEnable = False
+        VideoDownloadCapture.Config.Recording_AudioCodec = "MP3"
+        VideoDownloadCapture.Config.Recording_VideoCodec = "H.264"
         dialogs.Start()
     End Sub
 
