@@ -31,7 +31,7 @@ Public Class Downloader
                 Case DownloadType.HTTP
                     DownloadHTTP()
                 Case Else
-                    Throw New NotSupportedException(_type.ToString)
+                    DownloadStream()
             End Select
         Catch ex As Exception
             If Not _stop Then
@@ -48,7 +48,11 @@ Public Class Downloader
         _stop = True
         Try
             If _request IsNot Nothing Then _request.Abort()
-            If _process IsNot Nothing AndAlso Not _process.HasExited Then _process.Kill()
+            If _process IsNot Nothing AndAlso Not _process.HasExited Then
+                ' ffmpeg is asked to quit (q on its input) so that the file it writes stays playable.
+                If _process.StartInfo.FileName.EndsWith(Func.FFMpegName) Then _process.StandardInput.Write("q")
+                If Not _process.WaitForExit(If(_process.StartInfo.FileName.EndsWith(Func.FFMpegName), 5000, 0)) Then _process.Kill()
+            End If
         Catch ex As Exception
         End Try
         If _worker IsNot Nothing AndAlso _worker IsNot Threading.Thread.CurrentThread Then _worker.Join(5000)
@@ -72,6 +76,15 @@ Public Class Downloader
             If _item.Cookie = "" Then _item.Cookie = vi.cookies
             If _item.UserAgent = "" Then _item.UserAgent = vi.userAgent
             ext = vi.ExtName
+            If vi.ism3u8 OrElse vi.isf4m OrElse vi.isrtmp Then
+                ' A stream goes to its tool, and a resume starts there directly.
+                _type = If(vi.ism3u8, DownloadType.M3U8, If(vi.isf4m, DownloadType.F4M, DownloadType.RTMP))
+                _item.DownloadFromType = _type
+                _url = vi.urlVideo
+                If vi.isrtmp AndAlso vi.rtmp_play_path <> "" Then _url = String.Format("rtmpdump -r ""{0}"" -y ""{1}"" -W ""{2}"" -p ""{3}""", vi.urlVideo, vi.rtmp_play_path, vi.rtmp_player_url, vi.rtmp_webpage_url)
+                DownloadStream()
+                Exit Sub
+            End If
             Dim seg As GarvoVia.VideoInfo.VideoSegments = Nothing
             If vi.SegmentVideoUrls IsNot Nothing AndAlso vi.SegmentVideoUrls.Length > 0 Then
                 If vi.host.Contains("youku") Then
@@ -270,37 +283,163 @@ Public Class Downloader
     ''' </summary>
     Private Sub Merge(ByVal inputs As String, ByVal parts As List(Of String))
         UI(Sub() _item.Status = DownloadStatus.Converting)
-        Dim p As New Process
-        With p.StartInfo
-            .FileName = IO.Path.Combine(Application.StartupPath, Func.FFMpegName)
-            .Arguments = String.Format("{0} -c copy -y ""{1}""", inputs, _item.FullName)
-            .UseShellExecute = False
-            .CreateNoWindow = True
-            .RedirectStandardError = True
-        End With
-        Log("Info=> " & p.StartInfo.FileName & " " & p.StartInfo.Arguments)
-        _process = p
-        p.Start()
-        Dim line As String = p.StandardError.ReadLine()
-        While line IsNot Nothing
-            Dim m = Text.RegularExpressions.Regex.Match(line, "(Duration: |time=)(\d+:\d+:\d+)")
-            If m.Success Then
-                Dim secs As Long = CLng(TimeSpan.Parse(m.Groups(2).Value).TotalSeconds)
-                If m.Groups(1).Value = "time=" Then
-                    UI(Sub() _item.YouTubeDashVideoMergeTime = secs)
-                Else
-                    UI(Sub() _item.YouTubeDashVidelDuration = secs)
+        Dim code As Integer = RunTool(Func.FFMpegName, String.Format("{0} -c copy -y ""{1}""", inputs, IO.Path.GetFullPath(_item.FullName)),
+            Sub(line)
+                Dim m = Text.RegularExpressions.Regex.Match(line, "(Duration: |time=)(\d+:\d+:\d+)")
+                If m.Success Then
+                    Dim secs As Long = CLng(TimeSpan.Parse(m.Groups(2).Value).TotalSeconds)
+                    If m.Groups(1).Value = "time=" Then
+                        UI(Sub() _item.YouTubeDashVideoMergeTime = secs)
+                    Else
+                        UI(Sub() _item.YouTubeDashVidelDuration = secs)
+                    End If
                 End If
-            End If
-            line = p.StandardError.ReadLine()
-        End While
-        p.WaitForExit()
+            End Sub)
         If _stop Then Exit Sub
-        If p.ExitCode <> 0 Then Throw New Exception("ffmpeg exit code " & p.ExitCode)
+        If code <> 0 Then Throw New Exception("ffmpeg exit code " & code)
         For Each f In parts
             IO.File.Delete(f)
         Next
         Complete()
+    End Sub
+#End Region
+
+#Region "Streams: RTMP (rtmpdump), M3U8/MMS/RTSP (ffmpeg), F4M (HDS), WGET (wget)"
+    ''' <summary>
+    ''' Runs the type's tool next to the program into FullName (named from the title, else from
+    ''' the stream's own name). rtmpdump takes a rtmp:// URL or a whole "rtmpdump -r … -o …"
+    ''' command line, whose -o is replaced by FullName. Resume: rtmpdump continues a stream of
+    ''' known duration (-e), wget (-c) and the HDS tool continue their file; ffmpeg and live RTMP
+    ''' start again.
+    ''' </summary>
+    Private Sub DownloadStream()
+        Dim args As String = _url, name As String = _url, ext As String = "mp4", tool As String = Func.FFMpegName
+        Dim hdr As New List(Of String)
+        If _item.Referer <> "" Then hdr.Add("Referer: " & _item.Referer)
+        If _item.Cookie <> "" Then hdr.Add("Cookie: " & _item.Cookie)
+        If _item.Origin <> "" Then hdr.Add("Origin: " & _item.Origin)
+        If _item.UserAgent <> "" Then hdr.Add("User-Agent: " & _item.UserAgent)
+        If _type = DownloadType.RTMP Then
+            Dim o = Text.RegularExpressions.Regex.Match(args, "\s(-o|--flv)\s+(""[^""]*""|\S+)")
+            If o.Success Then
+                name = o.Groups(2).Value.Trim(""""c)
+                args = args.Remove(o.Index, o.Length)
+            End If
+            args = If(args.StartsWith("rtmpdump"), args.Substring(8).Trim, String.Format("-r ""{0}""", args))
+        End If
+        If _title = "" Then _title = IO.Path.GetFileNameWithoutExtension(If(name.Contains("://"), New Uri(name).AbsolutePath, name))
+        Select Case _type
+            Case DownloadType.RTMP
+                tool = Func.RTMPDump
+                ext = "flv"
+            Case DownloadType.F4M
+                tool = Func.HDSDump
+                ext = "flv"
+                args = String.Format("--newline {0}""{1}""", String.Join("", hdr.ConvertAll(Function(h) "--add-header """ & h & """ ")), _url)
+            Case DownloadType.WGET
+                tool = Func.WGET
+                ext = _item.WgetExtName
+                args = String.Format("-c --progress=dot {0}""{1}"" -O", String.Join("", hdr.ConvertAll(Function(h) "--header=""" & h & """ ")), _url)
+            Case Else
+                Dim opts As String = If(hdr.Count > 0 AndAlso _type = DownloadType.M3U8, String.Format("-headers ""{0}"" ", String.Join(vbCrLf, hdr) & vbCrLf), "")
+                If _type = DownloadType.MMS Then ext = "wmv"
+                ' ffmpeg knows MMS as mmsh (over HTTP) and mmst (over TCP); servers offer the first most.
+                args = String.Format("{0}-i ""{1}"" -c copy -y", opts, If(_type = DownloadType.MMS, args.Replace("mms://", "mmsh://"), args))
+        End Select
+        SetFullName(ext)
+        If _type = DownloadType.RTMP AndAlso _item.RTMPDuration > 0 AndAlso IO.File.Exists(_item.FullName) Then args &= " -e"
+        If _type = DownloadType.RTMP OrElse _type = DownloadType.F4M Then args &= " -o"
+        ' GetFullPath turns the backslashes of the program's paths into slashes (MONO_IOMAP) for the tool.
+        Dim code As Integer = RunTool(tool, String.Format("{0} ""{1}""", args, IO.Path.GetFullPath(_item.FullName)), AddressOf ReadProgress)
+        If _stop Then Exit Sub
+        If code <> 0 OrElse Not IO.File.Exists(_item.FullName) Then Throw New Exception(tool & " exit code " & code)
+        Complete()
+    End Sub
+
+    ''' <summary>
+    ''' Reads one line of a stream tool's output into the item. Duration: rtmpdump's metadata
+    ''' ("INFO:   duration   20.08", kept in RTMPmetadataInfo) or ffmpeg's "Duration: 00:00:20.07".
+    ''' Progress: rtmpdump's "334.087 kB / 20.07 sec (99.9%)", ffmpeg's "size= 512kB time=00:00:10.00"
+    ''' (percent of the duration), wget's "  100K .......... 45% …" (offset plus a kilobyte a dot)
+    ''' and the HDS tool's "(frag 3/10)" (HDS clip counts). The first progress line makes the item
+    ''' Downloading; other lines go to the item's log.
+    ''' </summary>
+    Public Sub ReadProgress(ByVal line As String)
+        Dim r = Function(pattern As String) Text.RegularExpressions.Regex.Match(line, pattern)
+        Dim size As Double = -1
+        Dim m As Text.RegularExpressions.Match = r("^INFO:\s+(\w+)\s+(.+)$")
+        If m.Success Then
+            If _item.RTMPmetadataInfo Is Nothing Then _item.RTMPmetadataInfo = New Text.StringBuilder
+            _item.RTMPmetadataInfo.AppendLine(m.Groups(1).Value & ": " & m.Groups(2).Value.Trim)
+            If m.Groups(1).Value = "duration" Then _item.RTMPDuration = CInt(Val(m.Groups(2).Value))
+        End If
+        m = r("Duration: (\d+:\d+:\d+)")
+        If m.Success Then _item.RTMPDuration = Tools.FormatTimeFromHHMMSSToSeconds(m.Groups(1).Value)
+        m = r("([\d.]+) kB / ([\d.]+) sec(?: \(([\d.]+)%\))?")
+        If m.Success Then
+            size = Val(m.Groups(1).Value) * 1024
+            _item.RTMPDownloadDuration = Val(m.Groups(2).Value)
+            _item.RTMPDownloadPercent = CInt(Val(m.Groups(3).Value))
+        End If
+        m = r("size=\s*(\d+)\s*Ki?B\s+time=(\d+:\d+:\d+)")
+        If m.Success Then
+            size = Val(m.Groups(1).Value) * 1024
+            _item.RTMPDownloadDuration = Tools.FormatTimeFromHHMMSSToSeconds(m.Groups(2).Value)
+            If _item.RTMPDuration > 0 Then _item.RTMPDownloadPercent = CInt(Math.Min(100, _item.RTMPDownloadDuration * 100 / _item.RTMPDuration))
+        End If
+        m = r("^\s*(\d+)K ([ .,]+)\s(\d+)%")
+        If m.Success Then
+            size = (Val(m.Groups(1).Value) + m.Groups(2).Value.Count(Function(c) c = "."c OrElse c = ","c)) * 1024
+            _item.RTMPDownloadPercent = CInt(m.Groups(3).Value)
+        End If
+        m = r("\(frag (\d+)/(\d+)\)")
+        If m.Success Then
+            _item.HDSCurrentDownloadingCount = CInt(m.Groups(1).Value)
+            _item.HDSClipsCount = CInt(m.Groups(2).Value)
+            size = 0
+        End If
+        If size < 0 Then
+            Log(line)
+        Else
+            UI(Sub()
+                   If size > 0 Then _item.RTMPDownloadSize = size
+                   If _item.Status <> DownloadStatus.Downloading Then _item.Status = DownloadStatus.Downloading
+               End Sub)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Runs a tool that lies next to the program and hands each line it writes to read (from
+    ''' either stream; a carriage return also ends a line). Returns its exit code.
+    ''' </summary>
+    Private Function RunTool(ByVal tool As String, ByVal args As String, ByVal read As Action(Of String)) As Integer
+        Dim p As New Process
+        With p.StartInfo
+            .FileName = IO.Path.Combine(Application.StartupPath, tool)
+            .Arguments = args
+            .UseShellExecute = False
+            .CreateNoWindow = True
+            .RedirectStandardInput = True
+            .RedirectStandardOutput = True
+            .RedirectStandardError = True
+        End With
+        Log("Info=> " & p.StartInfo.FileName & " " & args)
+        _process = p
+        p.Start()
+        Dim output As New Threading.Thread(Sub() Pump(p.StandardOutput, read))
+        output.Start()
+        Pump(p.StandardError, read)
+        output.Join()
+        p.WaitForExit()
+        Return p.ExitCode
+    End Function
+
+    Private Sub Pump(ByVal reader As IO.StreamReader, ByVal read As Action(Of String))
+        Dim line As String = reader.ReadLine()
+        While line IsNot Nothing
+            If line.Trim <> "" Then read(line)
+            line = reader.ReadLine()
+        End While
     End Sub
 #End Region
 

@@ -468,11 +468,14 @@ Public Class ctl_download_item
     Public Sub ChangeFrom(ByVal sourceUrl As String)
         Try
             If sourceUrl.StartsWith("rtmpdump") Then
-                sourceUrl = Tools.GetRtmpPageUrl(sourceUrl)
+                Dim commandLine As String = sourceUrl
+                sourceUrl = Tools.GetRtmpPageUrl(commandLine)
                 If sourceUrl = "" Then
-                    Dim refererUrl As String = Tools.regGet(Tools.regGet(sourceUrl, "-r[\s]+""\w+"), "rtmp.*").Trim
+                    ' Without a page URL the stream's own rtmp:// URL (-r) names the source.
+                    Dim refererUrl As String = Tools.regGet(Tools.regGet(commandLine, "-r[\s]+""[^""]+"), "rtmp.*").Trim
                     If refererUrl <> "" Then
                         FromWebsite = refererUrl
+                        sourceUrl = refererUrl
                     Else
                         FromWebsite = "rtmp"
                     End If
@@ -620,7 +623,7 @@ Public Class ctl_download_item
                 Else
                     ProgressBar.Value = RTMPDownloadPercent
                     Dim speedByteASecond As Double = (RTMPDownloadSize / ElapsedSeconds)
-                    If speedByteASecond > 0 And RTMPDownloadPercent >= 0 Then
+                    If speedByteASecond > 0 And RTMPDownloadPercent > 0 Then
                         Speed = Tools.FormatSizeFromByte(speedByteASecond, 2) + "/s"
                         ' The total is estimated from the reported percent. For example, 5,000,000
                         ' bytes at 25% gives 20,000,000, so 15,000,000 is left, which at 250,000
