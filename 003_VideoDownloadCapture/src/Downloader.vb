@@ -14,6 +14,10 @@ Public Class Downloader
     Private _request As Net.HttpWebRequest = Nothing
     Private _process As Process = Nothing
 
+    <Runtime.InteropServices.DllImport("libc", EntryPoint:="kill")>
+    Private Shared Function SendSignal(ByVal pid As Integer, ByVal signal As Integer) As Integer
+    End Function
+
     Public Sub New(ByVal type As DownloadType, ByVal item As ctl_download_item, ByVal url As String, ByVal title As String, ByVal isRecorded As Boolean)
         _type = type
         _item = item
@@ -49,9 +53,13 @@ Public Class Downloader
         Try
             If _request IsNot Nothing Then _request.Abort()
             If _process IsNot Nothing AndAlso Not _process.HasExited Then
-                ' ffmpeg is asked to quit (q on its input) so that the file it writes stays playable.
-                If _process.StartInfo.FileName.EndsWith(Func.FFMpegName) Then _process.StandardInput.Write("q")
-                If Not _process.WaitForExit(If(_process.StartInfo.FileName.EndsWith(Func.FFMpegName), 5000, 0)) Then _process.Kill()
+                ' ffmpeg quits on q and the other tools on SIGTERM, so that each closes its file whole:
+                ' a cut mp4 doesn't play, and rtmpdump resumes (-e) only an FLV that ends in a whole tag.
+                Try
+                    If _process.StartInfo.FileName.EndsWith(Func.FFMpegName) Then _process.StandardInput.Write("q") Else SendSignal(_process.Id, 15)
+                Catch ex As Exception
+                End Try
+                If Not _process.WaitForExit(5000) Then _process.Kill()
             End If
         Catch ex As Exception
         End Try
@@ -309,8 +317,8 @@ Public Class Downloader
     ''' Runs the type's tool next to the program into FullName (named from the title, else from
     ''' the stream's own name). rtmpdump takes a rtmp:// URL or a whole "rtmpdump -r … -o …"
     ''' command line, whose -o is replaced by FullName. Resume: rtmpdump continues a stream of
-    ''' known duration (-e), wget (-c) and the HDS tool continue their file; ffmpeg and live RTMP
-    ''' start again.
+    ''' known duration (-e, where the server allows), wget (-c) and the HDS tool continue their file;
+    ''' ffmpeg and live RTMP start again.
     ''' </summary>
     Private Sub DownloadStream()
         Dim args As String = _url, name As String = _url, ext As String = "mp4", tool As String = Func.FFMpegName
@@ -347,10 +355,13 @@ Public Class Downloader
                 args = String.Format("{0}-i ""{1}"" -c copy -y", opts, If(_type = DownloadType.MMS, args.Replace("mms://", "mmsh://"), args))
         End Select
         SetFullName(ext)
-        If _type = DownloadType.RTMP AndAlso _item.RTMPDuration > 0 AndAlso IO.File.Exists(_item.FullName) Then args &= " -e"
-        If _type = DownloadType.RTMP OrElse _type = DownloadType.F4M Then args &= " -o"
         ' GetFullPath turns the backslashes of the program's paths into slashes (MONO_IOMAP) for the tool.
-        Dim code As Integer = RunTool(tool, String.Format("{0} ""{1}""", args, IO.Path.GetFullPath(_item.FullName)), AddressOf ReadProgress)
+        Dim out As String = String.Format("{0}""{1}""", If(_type = DownloadType.RTMP OrElse _type = DownloadType.F4M, " -o ", " "), IO.Path.GetFullPath(_item.FullName))
+        Dim resumeRtmp As Boolean = _type = DownloadType.RTMP AndAlso _item.RTMPDuration > 0 AndAlso IO.File.Exists(_item.FullName)
+        Dim code As Integer = RunTool(tool, args & If(resumeRtmp, " -e", "") & out, AddressOf ReadProgress)
+        ' rtmpdump resumes only where the server starts again at the frame it asks for (nginx-rtmp
+        ' doesn't); else the stream starts over.
+        If resumeRtmp AndAlso code = 1 AndAlso Not _stop Then code = RunTool(tool, args & out, AddressOf ReadProgress)
         If _stop Then Exit Sub
         If code <> 0 OrElse Not IO.File.Exists(_item.FullName) Then Throw New Exception(tool & " exit code " & code)
         Complete()
