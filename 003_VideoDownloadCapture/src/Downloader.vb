@@ -351,6 +351,8 @@ Public Class Downloader
             Case Else
                 Dim opts As String = If(hdr.Count > 0 AndAlso _type = DownloadType.M3U8, String.Format("-headers ""{0}"" ", String.Join(vbCrLf, hdr) & vbCrLf), "")
                 If _type = DownloadType.MMS Then ext = "wmv"
+                ' An RTSP source that has sent nothing for 10 s has ended (a live one never says so).
+                If _type = DownloadType.RTSP Then opts = "-timeout 10000000 "
                 ' ffmpeg knows MMS as mmsh (over HTTP) and mmst (over TCP); servers offer the first most.
                 args = String.Format("{0}-i ""{1}"" -c copy -y", opts, If(_type = DownloadType.MMS, args.Replace("mms://", "mmsh://"), args))
         End Select
