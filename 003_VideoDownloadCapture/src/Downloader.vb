@@ -365,6 +365,8 @@ Public Class Downloader
         ' doesn't); else the stream starts over.
         If resumeRtmp AndAlso code = 1 AndAlso Not _stop Then code = RunTool(tool, args & out, AddressOf ReadProgress)
         If _stop Then Exit Sub
+        ' rtmpdump calls a stream that stops a frame short of the duration it announced incomplete (2).
+        If code = 2 AndAlso _type = DownloadType.RTMP AndAlso _item.RTMPDownloadPercent >= 99 Then code = 0
         If code <> 0 OrElse Not IO.File.Exists(_item.FullName) Then Throw New Exception(tool & " exit code " & code)
         Complete()
     End Sub
@@ -394,7 +396,7 @@ Public Class Downloader
             _item.RTMPDownloadDuration = Val(m.Groups(2).Value)
             _item.RTMPDownloadPercent = CInt(Val(m.Groups(3).Value))
         End If
-        m = r("size=\s*(\d+)\s*Ki?B\s+time=(\d+:\d+:\d+)")
+        m = r("size=\s*(\d+)\s*[kK]i?B\s+time=(\d+:\d+:\d+)")
         If m.Success Then
             size = Val(m.Groups(1).Value) * 1024
             _item.RTMPDownloadDuration = Tools.FormatTimeFromHHMMSSToSeconds(m.Groups(2).Value)
@@ -439,7 +441,7 @@ Public Class Downloader
         Log("Info=> " & p.StartInfo.FileName & " " & args)
         _process = p
         p.Start()
-        Dim output As New Threading.Thread(Sub() Pump(p.StandardOutput, read))
+        Dim output As New Threading.Thread(Sub() Pump(p.StandardOutput, read)) With {.IsBackground = True}
         output.Start()
         Pump(p.StandardError, read)
         output.Join()

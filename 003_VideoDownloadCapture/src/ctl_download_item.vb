@@ -639,7 +639,7 @@ Public Class ctl_download_item
                             End If
                         End If
                     Else
-                        ' With no usable reported size, size and speed come from the file on disk.
+                        ' With no reported percent (a live stream), size and speed come from the file on disk.
                         If IO.File.Exists(FullName) Then
                             Dim fi As IO.FileInfo = New IO.FileInfo(FullName)
                             Size = Tools.FormatSizeFromByte(fi.Length, 2)
