@@ -19,7 +19,11 @@ if [ "${1:-}" = test ]; then
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
   runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || status=$?
-  grep -o 'passed="[0-9]*" failed="[0-9]*"' results.xml | head -1 | sed 's/passed="\([0-9]*\)" failed="\([0-9]*\)"/\1 passed, \2 failed/'
-  exit "${status:-0}"
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || true
+  # The result is the runner's report: Mono 6.8 may abort while tearing down leftover threads after it is written.
+  summary=$(grep -o '<assembly [^>]*>' results.xml | head -1) || summary=""
+  count() { echo "$summary" | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' || echo 0; }
+  passed=$(count passed); failed=$(( $(count failed) + $(count errors) ))
+  echo "$passed passed, $failed failed"
+  [ "$passed" -gt 0 ] && [ "$failed" -eq 0 ]
 fi
