@@ -19,7 +19,11 @@ if [ "${1:-}" = test ]; then
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
   runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || true
+  run() { timeout -k 30 2400 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || true; }
+  run
+  # libgdiplus under Mono 6.8 can abort the whole process (seen: GdipDeleteFont on the finalizer thread, a double free
+  # in fontconfig); a run that ended that way, with no report, is made once more.
+  [ -f results.xml ] || { echo "The test process ended without a report; running the tests again."; run; }
   # The result is the runner's report: Mono 6.8 may abort while tearing down leftover threads after it is written.
   summary=$(grep -o '<assembly [^>]*>' results.xml | head -1) || summary=""
   count() { echo "$summary" | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' || echo 0; }
