@@ -19,15 +19,23 @@ if [ "${1:-}" = test ]; then
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* .
   runner=xunit.console.exe
   export MONO_IOMAP=all HOME="$(mktemp -d)"
-  run() { timeout -k 30 2400 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -xml results.xml || true; }
-  run
-  # libgdiplus under Mono 6.8 can abort the whole process (seen: GdipDeleteFont on the finalizer thread, a double free
-  # in fontconfig); a run that ended that way, with no report, is made once more.
-  [ -f results.xml ] || { echo "The test process ended without a report; running the tests again."; run; }
-  # The result is the runner's report: Mono 6.8 may abort while tearing down leftover threads after it is written.
-  summary=$(grep -o '<assembly [^>]*>' results.xml | head -1) || summary=""
-  count() { echo "$summary" | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' || echo 0; }
-  passed=$(count passed); failed=$(( $(count failed) + $(count errors) ))
+  # One process a test class: Mono 6.8 sometimes aborts a process (seen: a ThreadAbortException it could not make
+  # while tearing down threads, and GdipDeleteFont on the finalizer thread, a double free in fontconfig). A class
+  # whose run ended that way, with no report, is run once more.
+  passed=0; failed=0
+  for class in $(sed -n 's/^Public Class \([A-Za-z]*\).*/\1/p' ../../../*.vb); do
+    for attempt in 1 2; do
+      rm -f results.xml
+      timeout -k 30 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -class "Tests.$class" -xml results.xml || true
+      [ -f results.xml ] && break
+      echo "The $class run ended without a report."
+    done
+    summary=$(grep -o '<assembly [^>]*>' results.xml 2>/dev/null | head -1) || summary=""
+    count() { echo "$summary" | grep -o " $1=\"[0-9]*\"" | grep -o '[0-9]*' || echo 0; }
+    passed=$(( passed + $(count passed) ))
+    failed=$(( failed + $(count failed) + $(count errors) ))
+    [ -n "$summary" ] || failed=$(( failed + 1 ))
+  done
   echo "$passed passed, $failed failed"
   [ "$passed" -gt 0 ] && [ "$failed" -eq 0 ]
 fi
