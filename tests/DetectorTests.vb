@@ -46,15 +46,6 @@ Public Class DetectorTests
         End While
     End Sub
 
-    Private Function WaitFor(ByVal condition As System.Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
-        Dim till As DateTime = Now.AddSeconds(seconds)
-        While Not condition() AndAlso Now < till
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return condition()
-    End Function
-
     Private Shared Function Items(ByVal tab As VideoDownloadCapture.ctl_VideoDownload) As List(Of VideoDownloadCapture.ctl_download_item)
         Return tab.lvDownload.Items.Cast(Of VideoDownloadCapture.ctl_download_item).ToList
     End Function

@@ -85,15 +85,6 @@ Public Class DownloadTests
         End Try
     End Sub
 
-    Private Function WaitFor(ByVal condition As System.Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
-        Dim till As DateTime = Now.AddSeconds(seconds)
-        While Not condition() AndAlso Now < till
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return condition()
-    End Function
-
     Private Function Items() As List(Of VideoDownloadCapture.ctl_download_item)
         Return tab.lvDownload.Items.Cast(Of VideoDownloadCapture.ctl_download_item).ToList
     End Function

@@ -69,15 +69,6 @@ Public Class SearchTests
         Loop
     End Sub
 
-    Private Shared Function WaitFor(ByVal condition As System.Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
-        Dim till As DateTime = Now.AddSeconds(seconds)
-        While Not condition() AndAlso Now < till
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return condition()
-    End Function
-
     ''' <summary>Raises a control's event as the user's click or key does (its protected On… method).</summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(method, Flags).Invoke(c, {e})

@@ -63,15 +63,6 @@ Public Class StreamTests
         Return p
     End Function
 
-    Private Function WaitFor(ByVal condition As System.Func(Of Boolean), Optional ByVal seconds As Integer = 40) As Boolean
-        Dim till As DateTime = Now.AddSeconds(seconds)
-        While Not condition() AndAlso Now < till
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return condition()
-    End Function
-
     Private Function Add(ByVal url As String) As VideoDownloadCapture.ctl_download_item
         tab.Add2Download(GarvoVia.FromType.Download, "", url, False)
         Return tab.lvDownload.Items.Cast(Of VideoDownloadCapture.ctl_download_item).Last
