@@ -35,26 +35,29 @@ Public Class frmEditAudio
         Dim temp As String = IO.Path.Combine(Config.dirTemp, "edit" & IO.Path.GetExtension(fullName))
         Dim args As String = String.Format(Globalization.CultureInfo.InvariantCulture, "-ss {0} -t {1} -i ""{2}"" -af volume={3} -map_metadata 0 -y ""{4}""",
                                            nudFrom.Value, nudDuration.Value, fullName, nudVolume.Value / 100D, temp)
-        If RunFFmpeg(args) Then
-            IO.File.Copy(temp, fullName, True)
-            IO.File.Delete(temp)
-            DialogResult = DialogResult.OK
-        Else
-            Tools.MsgBox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(fullName)), MsgboxType.Critical, False)
-        End If
+        If RewriteFile(fullName, temp, args) Then DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Close()
     End Sub
 
-    ''' <summary>Runs ffmpeg (ZenvitorAC.dll next to the program, else ffmpeg) and tells whether it succeeded.</summary>
-    Friend Shared Function RunFFmpeg(ByVal arguments As String) As Boolean
+    ''' <summary>
+    ''' Runs ffmpeg (ZenvitorAC.dll next to the program, else ffmpeg) writing temp, then puts temp in place
+    ''' of the file; when ffmpeg fails the user is told and the file stays as it was.
+    ''' </summary>
+    Friend Shared Function RewriteFile(ByVal fullName As String, ByVal temp As String, ByVal arguments As String) As Boolean
         Dim tool As String = IO.Path.Combine(Application.StartupPath, Func.FFMpegName)
         Using p As Process = Process.Start(New ProcessStartInfo(If(IO.File.Exists(tool), tool, "ffmpeg"), "-loglevel error " & arguments) With {.UseShellExecute = False, .CreateNoWindow = True})
             p.WaitForExit()
-            Return p.ExitCode = 0
+            If p.ExitCode <> 0 Then
+                Tools.MsgBox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(fullName)), MsgboxType.Critical, False)
+                Return False
+            End If
         End Using
+        IO.File.Copy(temp, fullName, True)
+        IO.File.Delete(temp)
+        Return True
     End Function
 
 End Class

@@ -47,13 +47,7 @@ Public Class frmEditTrackInfo
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Dim temp As String = IO.Path.Combine(Config.dirTemp, "tags" & IO.Path.GetExtension(fullName))
         Dim metadata As String = String.Join(" ", Tags.Select(Function(t, i) String.Format("-metadata {0}=""{1}""", t, Boxes(i).Text.Replace("""", "'"))))
-        If frmEditAudio.RunFFmpeg(String.Format("-i ""{0}"" -map 0 -c copy -id3v2_version 3 {1} -y ""{2}""", fullName, metadata, temp)) Then
-            IO.File.Copy(temp, fullName, True)
-            IO.File.Delete(temp)
-            DialogResult = DialogResult.OK
-        Else
-            Tools.MsgBox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(fullName)), MsgboxType.Critical, False)
-        End If
+        If frmEditAudio.RewriteFile(fullName, temp, String.Format("-i ""{0}"" -map 0 -c copy -id3v2_version 3 {1} -y ""{2}""", fullName, metadata, temp)) Then DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
