@@ -204,4 +204,46 @@ Public Class ConvertTests
         Assert.Contains("-filter_complex ""[0:v]scale=1280:720,setsar=1,fps=25[v0];[1:v]scale=1280:720,setsar=1,fps=25[v1];[v0][0:a][v1][1:a]concat=n=2:v=1:a=1[v][a]"" -map ""[v]"" -map ""[a]""", VideoDownloadCapture.Converter.ConvertItem.MergeArguments(merge, "m.mp4", 0))
     End Sub
 
+    <Fact>
+    Public Sub Options_StopAndRemoveAskFirst_TheEndIsTold_CoreNumberGivesThreads()
+        Dim main = StartMain()
+        Dim stopClick = Sub() GetType(VideoDownloadCapture.frmMain).GetMethod("btnConvertStart_MyClick", Flags).Invoke(main, Nothing)
+        Dim mp4 = VideoDownloadCapture.Func.ProfileConvert.First(Function(p) p.Format = "MP4")
+        Dim options = Sub(ask As Boolean, cores As Integer)
+                          VideoDownloadCapture.Config.ConvertStopConfirm = ask : VideoDownloadCapture.Config.ConvertDeleteConfirm = ask
+                          VideoDownloadCapture.Config.ConvertFinishedPrompt = ask : VideoDownloadCapture.Config.ConvertCpuCoreNumber = cores
+                      End Sub
+        Try
+            VideoDownloadCapture.Config.ConvertOpenFolder = False
+            options(True, 2)
+            Assert.Contains(" -threads 2 ", VideoDownloadCapture.Converter.ConvertItem.PresetArguments(mp4, mp4.Preset(0)))
+            main.Add2Convert({Clip("g.mp4", "320x240")})
+            main.lvConvert.Items(0).Selected = True
+            main.btnConvertRemove.PerformClick()
+            main.convertProfile.InitSelectedProfileAndPreset("MP4", "Same as source")
+            main.StartConvert(True)
+            stopClick()
+            ' The boxes close unanswered (no Yes): the row stays, the conversion goes on to its end, which is told.
+            Assert.True(WaitFor(Function() messages.Count = 3))
+            Assert.Equal({"Are you sure you want to remove the selected files from the list?", "Are you sure you want to stop converting?", "Converting is complete."}, messages)
+            Dim item = CType(main.lvConvert.Items(0).Tag, VideoDownloadCapture.Converter.ConvertItem)
+            Assert.Equal(VideoDownloadCapture.ConvertStatus.Complete, item.Status)
+
+            options(False, 0)
+            Assert.DoesNotContain("-threads", VideoDownloadCapture.Converter.ConvertItem.PresetArguments(mp4, mp4.Preset(0)))
+            main.StartConvert(True)
+            Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.ConvertStatus.Converting))
+            stopClick()
+            Assert.Equal(VideoDownloadCapture.ConvertStatus.Waitting, item.Status)
+            Assert.True(WaitFor(Function() main.btnConvertStart.Title = "Start"))
+            Assert.Equal(VideoDownloadCapture.ConvertStatus.Complete, Convert(main, "MP4", "Same as source")(0).Status)
+            main.btnConvertRemove.PerformClick()
+            Assert.Equal({3, 0}, {messages.Count, main.lvConvert.Items.Count})
+        Finally
+            options(True, 0)
+            VideoDownloadCapture.Config.ConvertOpenFolder = True
+            main.Close()
+        End Try
+    End Sub
+
 End Class

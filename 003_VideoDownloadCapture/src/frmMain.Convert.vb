@@ -98,6 +98,7 @@ Partial Class frmMain
     End Sub
 
     Private Sub btnConvertRemove_Click(sender As Object, e As EventArgs) Handles btnConvertRemove.Click
+        If Config.ConvertDeleteConfirm AndAlso lvConvert.SelectedItems.Count > 0 AndAlso Tools.MsgBox.Show(Lang.convertDeleteConfirm, MsgboxType.Query, False) <> DialogResult.Yes Then Return
         For Each lvi As ListViewItem In lvConvert.SelectedItems
             If CType(lvi.Tag, Converter.ConvertItem).Status <> ConvertStatus.Converting Then lvi.Remove()
         Next
@@ -168,6 +169,7 @@ Partial Class frmMain
     ''' <summary>Start, or Stop while converting. The trial version shows its reminder and converts 30% of each output.</summary>
     Private Sub btnConvertStart_MyClick() Handles btnConvertStart.MyClick
         If convertThread IsNot Nothing AndAlso convertThread.IsAlive Then
+            If Config.ConvertStopConfirm AndAlso Tools.MsgBox.Show(Lang.convertStopConfirm, MsgboxType.Query, False) <> DialogResult.Yes Then Return
             convertStopped = True
             If convertCurrent IsNot Nothing Then convertCurrent.StopConverting()
             Return
@@ -181,7 +183,7 @@ Partial Class frmMain
         StartConvert(Not Reg.Registered)
     End Sub
 
-    ''' <summary>Converts every file of the list with the chosen preset, or merges them all into one.</summary>
+    ''' <summary>Converts every file of the list with the chosen preset, or merges them all into one; at the end (unless stopped) opens the folder and tells so, as Options set.</summary>
     Public Sub StartConvert(ByVal trial As Boolean)
         Dim profile = convertProfileCombobox.Profile, preset = convertProfileCombobox.Preset
         Dim ext As String = If(String.IsNullOrEmpty(preset.Extension), profile.Extension, preset.Extension)
@@ -210,7 +212,12 @@ Partial Class frmMain
                     Next
                 End If
                 convertCurrent = Nothing
-                BeginInvoke(Sub() btnConvertStart.Title = Lang.btnStart)
+                BeginInvoke(Sub()
+                                btnConvertStart.Title = Lang.btnStart
+                                If convertStopped Then Return
+                                If Config.ConvertOpenFolder Then Tools.OpenFolder(Config.ConvertPath)
+                                If Config.ConvertFinishedPrompt Then Tools.MsgBox.Show(Lang.convertFinished, MsgboxType.Information, False)
+                            End Sub)
             End Sub) With {.IsBackground = True}
         convertThread.Start()
     End Sub

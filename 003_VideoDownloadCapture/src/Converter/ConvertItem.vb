@@ -38,9 +38,9 @@ Namespace Converter
             End Select
         End Function
 
-        ''' <summary>The output options of a preset: codecs, size, frame rate, bit rates, channels, sample rate.</summary>
+        ''' <summary>The output options of a preset: codecs, size, frame rate, bit rates, channels, sample rate; and Options' CPU core number as ffmpeg's threads (0: ffmpeg's choice).</summary>
         Public Shared Function PresetArguments(ByVal profile As Profile.ProfileInfo, ByVal preset As Profile.Preset) As String
-            Dim args As String = ""
+            Dim args As String = If(Config.ConvertCpuCoreNumber > 0, " -threads " & Config.ConvertCpuCoreNumber, "")
             If profile.Format = "Audio" Then
                 args &= " -vn"
             Else

@@ -209,6 +209,9 @@ Namespace Language
         Public Shared Property optBosskeyHelp As String = "The boss key minimizes the program window at once; press it again to bring the window back."
 
         ' Convert tab
+        Public Shared Property convertStopConfirm As String = "Are you sure you want to stop converting?"
+        Public Shared Property convertDeleteConfirm As String = "Are you sure you want to remove the selected files from the list?"
+        Public Shared Property convertFinished As String = "Converting is complete."
         Public Shared Property convertTrim As String = "Trim"
         Public Shared Property convertMerge As String = "Merge into one file"
         Public Shared Property convertEditPreset As String = "Edit preset..."
