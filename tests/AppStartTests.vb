@@ -19,7 +19,22 @@ Public Class AppStartTests
         Assert.True(IO.Directory.Exists(VideoDownloadCapture.Config.DownloadPath))
 
         VideoDownloadCapture.Config.DownloadMaxCount = 5
+        ' Exit asks first (Config.ConfirmBeforeExiting): No keeps the window open, Yes closes it.
+        Dim answers As New Queue(Of String)({"No", "Yes"})
+        Dim boxes As New Timer With {.Interval = 100}
+        AddHandler boxes.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                       Dim answer = answers.Dequeue
+                                       f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                                   Next
+                               End Sub
+        boxes.Start()
+        VideoDownloadCapture.Config.ConfirmBeforeExiting = True
         main.ExitApplication(False)
+        Assert.False(main.IsDisposed)
+        main.ExitApplication(False)
+        boxes.Stop()
+        Assert.True(main.IsDisposed)
         Assert.Contains("DownloadMaxCount=5", IO.File.ReadAllText(VideoDownloadCapture.Config.fileConfig))
     End Sub
 

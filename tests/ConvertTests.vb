@@ -14,6 +14,7 @@ Public Class ConvertTests
     Public Sub New()
         IO.Directory.CreateDirectory(IO.Path.Combine(dir, "out"))
         VideoDownloadCapture.Config.UserAppDataPath = dir
+        VideoDownloadCapture.Config.ConfirmBeforeExiting = False
         VideoDownloadCapture.Func.ProfileConvert = VideoDownloadCapture.Converter.Profile.Load()
         dialogs.Start()
     End Sub

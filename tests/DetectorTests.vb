@@ -13,6 +13,7 @@ Public Class DetectorTests
 
     Public Sub New()
         Call New Random(2).NextBytes(media)
+        VideoDownloadCapture.Config.ConfirmBeforeExiting = False
         IO.Directory.CreateDirectory(root)
         baseUrl = String.Format("http://127.0.0.1:{0}/", 20000 + New Random().Next(2000))
         listener.Prefixes.Add(baseUrl)

@@ -29,6 +29,8 @@ Public Class DownloadTests
         VideoDownloadCapture.Config.fileCacheDownload = IO.Path.Combine(root, "tasks.xml")
         VideoDownloadCapture.Config.RecordAutoStart = False
         VideoDownloadCapture.Config.DownloadMaxCount = 3
+        VideoDownloadCapture.Config.DownloadAuto = True
+        VideoDownloadCapture.Config.DownloadDeleteConfirm = False
         If VideoDownloadCapture.Func.AV Is Nothing Then VideoDownloadCapture.Func.AV = New GarvoVia.GarvoVia
         tab = NewTab()
     End Sub
@@ -158,6 +160,40 @@ Public Class DownloadTests
         Assert.Equal(VideoDownloadCapture.DownloadStatus.Paused, item.Status)
         Add("c.mp4")
         Assert.Single(Items)
+    End Sub
+
+    <Fact>
+    Public Sub Auto_start_off_leaves_a_new_task_waiting_for_Start_and_Pause_and_Remove_ask_first()
+        VideoDownloadCapture.Config.DownloadAuto = False
+        VideoDownloadCapture.Config.DownloadStopConfirm = True
+        VideoDownloadCapture.Config.DownloadDeleteConfirm = True
+        Dim item = Add("d.mp4")
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Paused, item.Status)
+        item.StartDownload()
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Downloading))
+        item.Selected = True
+        ' Each question is read and answered No, then Yes.
+        Dim asked As New List(Of String), answers As New Queue(Of String)({"No", "Yes", "No", "Yes"})
+        Dim boxes As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler boxes.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                       asked.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).GetValue(f)))
+                                       Dim answer = answers.Dequeue
+                                       f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                                   Next
+                               End Sub
+        boxes.Start()
+        tab.menuPause.PerformClick()
+        Assert.Equal(VideoDownloadCapture.DownloadStatus.Downloading, item.Status)
+        tab.menuPause.PerformClick()
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Paused))
+        tab.menuRemove.PerformClick()
+        Assert.Single(Items)
+        tab.menuRemove.PerformClick()
+        boxes.Stop()
+        Assert.Empty(Items)
+        Dim pause = VideoDownloadCapture.Language.Lang.downloadPauseConfirm, remove = VideoDownloadCapture.Language.Lang.downloadRemoveConfirm
+        Assert.Equal({pause, pause, remove, remove}, asked)
     End Sub
 
     <Fact>

@@ -9,6 +9,7 @@ Public Class OptionsTests
 
     Public Sub New()
         Config.UserAppDataPath = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        Config.ConfirmBeforeExiting = False
         Dim recorder As New AudioSoundRecorder.AudioSoundRecorder()
         recorder.InitRecordingSystem()
         Func.ACA = New EvneTia.EvneTia.CoreAudio(recorder)

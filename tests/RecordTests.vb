@@ -14,6 +14,7 @@ Public Class RecordTests
 
     Public Sub New()
         VideoDownloadCapture.Config.UserAppDataPath = dir
+        VideoDownloadCapture.Config.ConfirmBeforeExiting = False
         VideoDownloadCapture.Config.Recording_OutputFolder = IO.Path.Combine(dir, "Recording")
         VideoDownloadCapture.Config.dirTemp = IO.Path.Combine(dir, "Temp")
         VideoDownloadCapture.Config.Recording_ShowHotkeyTips = False

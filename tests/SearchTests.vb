@@ -38,6 +38,7 @@ Public Class SearchTests
         tab = VideoDownloadCapture.My.MyProject.Forms.frmMain.tabDownload
         VideoDownloadCapture.Config.VideoFormatConfirm = False
         VideoDownloadCapture.Config.DownloadAuto = False
+        VideoDownloadCapture.Config.DownloadDeleteConfirm = False
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -985,10 +985,11 @@ Partial Public Class ctl_VideoDownload
                             AddHandler ctl_dl_item.onStatusChanged, AddressOf Me.onItemDownloadStatusChanged
                             ctl_dl_item.ProgressBar = smartProgressBar
                             ' Items over the concurrent limit wait with status Waitting instead of
-                            ' starting.
-                            If canStartDownloading() Then
+                            ' starting. With Config.DownloadAuto off the item stays Paused (as New
+                            ' leaves it) until Start.
+                            If Config.DownloadAuto AndAlso canStartDownloading() Then
                                 ctl_dl_item.StartDownload()
-                            Else
+                            ElseIf Config.DownloadAuto Then
                                 ctl_dl_item.Status = DownloadStatus.Waitting
                             End If
                         End With
@@ -1581,16 +1582,20 @@ Partial Public Class ctl_VideoDownload
     End Sub
 
     Private Sub menuPause_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuPause.Click
+        If Config.DownloadStopConfirm AndAlso Tools.MsgBox.Show(Lang.downloadPauseConfirm, MsgboxType.Query, False) <> DialogResult.Yes Then Exit Sub
         For Each item In SelectedDownloadItems()
             If item.Status = DownloadStatus.Downloading OrElse item.Status = DownloadStatus.Requesting OrElse item.Status = DownloadStatus.Waitting Then item.StopDownload()
         Next
     End Sub
 
     ''' <summary>
-    ''' Removes the selected tasks from the list and keeps their files on disk.
+    ''' Removes the selected tasks from the list and keeps their files on disk (asked first with
+    ''' Config.DownloadDeleteConfirm). The Delete key comes here too.
     ''' </summary>
     Private Sub menuRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuRemove.Click
-        RemoveDownloadItems(SelectedDownloadItems())
+        Dim items = SelectedDownloadItems()
+        If items.Count > 0 AndAlso Config.DownloadDeleteConfirm AndAlso Tools.MsgBox.Show(Lang.downloadRemoveConfirm, MsgboxType.Query, False) <> DialogResult.Yes Then Exit Sub
+        RemoveDownloadItems(items)
     End Sub
 
     Private Sub menuClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuClear.Click

@@ -81,6 +81,14 @@ Public Class frmMain
         Me.Close()
     End Sub
 
+    ''' <summary>With Config.ConfirmBeforeExiting, closing (title-bar close, Exit) asks first; No keeps the program open.
+    ''' The shutdown after tasks is not asked.</summary>
+    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Config.ConfirmBeforeExiting AndAlso Not m_shutdown Then
+            e.Cancel = Tools.MsgBox.Show(Lang.commExitConfirm.Replace("[#AppName#]", App.Name), MsgboxType.Query, False) <> DialogResult.Yes
+        End If
+    End Sub
+
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If m_exiting Then Return
         m_exiting = True

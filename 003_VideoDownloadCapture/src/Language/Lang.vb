@@ -82,6 +82,7 @@ Namespace Language
         Public Shared Property commDontShowAgain As String = "Don't show this again"
         Public Shared Property commDuration As String = "Duration"
         Public Shared Property commElapsedTime As String = "Elapsed Time"
+        Public Shared Property commExitConfirm As String = "Are you sure you want to exit [#AppName#]?"
         Public Shared Property commFileIncorrect As String = """[#FileName#]"" is not a valid media file."
         Public Shared Property commFileName As String = "File Name"
         Public Shared Property commFrom As String = "From"
@@ -200,8 +201,11 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
 
-        ' Download tab (issue E): the duplicate-URL refusal and the tip under the video-format button.
+        ' Download tab (issue E): the duplicate-URL refusal, the tip under the video-format button, the
+        ' Pause / Remove questions (Config.DownloadStopConfirm / DownloadDeleteConfirm).
         Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
+        Public Shared Property downloadPauseConfirm As String = "Are you sure you want to pause the selected tasks?"
+        Public Shared Property downloadRemoveConfirm As String = "Are you sure you want to remove the selected tasks from the list?"
         Public Shared Property downloadFormatTips As String = "The video quality will not be asked again. Click this button to choose it or to ask again."
         ' Options dialog (frmOptions)
         Public Shared Property optHotkeyConflict As String = "The same key is set for two hotkeys: [#Key#]"
