@@ -172,7 +172,7 @@ Public Class DownloadTests
         item.StartDownload()
         Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Downloading))
         item.Selected = True
-        ' Each question is read and answered No, then Yes.
+        ' Each question is read and answered No, then Yes; the second Remove is the Delete key.
         Dim asked As New List(Of String), answers As New Queue(Of String)({"No", "Yes", "No", "Yes"})
         Dim boxes As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler boxes.Tick, Sub()
@@ -189,7 +189,7 @@ Public Class DownloadTests
         Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Paused))
         tab.menuRemove.PerformClick()
         Assert.Single(Items)
-        tab.menuRemove.PerformClick()
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tab.lvDownload, {New KeyEventArgs(Keys.Delete)})
         boxes.Stop()
         Assert.Empty(Items)
         Dim pause = VideoDownloadCapture.Language.Lang.downloadPauseConfirm, remove = VideoDownloadCapture.Language.Lang.downloadRemoveConfirm
