@@ -66,7 +66,9 @@ Public Class AppStartTests
         Environment.SetEnvironmentVariable("COMMPRODUCT_NEWS_URL", url)
         Try
             Dim strip As New VideoDownloadCapture.ctl_get_latest_news()
-            strip.CreateControl()
+            Dim host As New Form With {.Width = 600}
+            host.Controls.Add(strip)
+            host.Show()
             strip.Init()
             Dim until = Now.AddSeconds(10)
             While Not strip.Enabled AndAlso Now < until
@@ -74,6 +76,13 @@ Public Class AppStartTests
             End While
             Assert.Equal("First news", strip.llLink.Text)
             Assert.Equal("http://127.0.0.1/1", strip.llLink.Tag)
+            ' The text is drawn on screen: its middle line crosses the letters.
+            strip.Refresh()
+            Using shot As New Bitmap(strip.llLink.Width, strip.llLink.Height), g = Graphics.FromImage(shot)
+                g.CopyFromScreen(strip.llLink.PointToScreen(Point.Empty), Point.Empty, shot.Size)
+                Assert.True(Enumerable.Range(0, shot.Width).Any(Function(x) shot.GetPixel(x, shot.Height \ 2).ToArgb <> strip.llLink.BackColor.ToArgb))
+            End Using
+            host.Close()
         Finally
             Environment.SetEnvironmentVariable("COMMPRODUCT_NEWS_URL", Nothing)
             listener.Close()

@@ -161,6 +161,37 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub F2_shows_the_rename_box_over_the_rows_and_Delete_from_disk_asks_without_a_name()
+        slow = False
+        Dim item = Add("d.mp4")
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Complete))
+        item.Selected = True
+        Dim raise = Sub(method As String, e As EventArgs) GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tab.lvDownload, {e})
+        Dim cell = item.SubItems(1).Bounds
+        raise("OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))
+        raise("OnKeyDown", New KeyEventArgs(Keys.F2))
+        Dim box = tab.lvDownload.Controls.OfType(Of TextBox).Single
+        WaitFor(Function() False, 1)
+        Using shot As New Bitmap(box.Width, box.Height), g = Graphics.FromImage(shot)
+            g.CopyFromScreen(box.PointToScreen(Point.Empty), Point.Empty, shot.Size)
+            Assert.Equal(box.BackColor.ToArgb, shot.GetPixel(box.Width - 6, box.Height \ 2).ToArgb)
+        End Using
+
+        Dim asked As String = Nothing
+        Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList
+                                        asked = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).GetValue(f))
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        tab.menuDelete.PerformClick()
+        closer.Dispose()
+        Assert.Equal("Are you sure you want to delete from the disk?", asked)
+    End Sub
+
+    <Fact>
     Public Sub Quality_dialog_keeps_one_tile_selected_and_writes_it_to_Config()
         Dim frm As New VideoDownloadCapture.frmDownloadFormat(VideoDownloadCapture.VideoFormatWebsites.Dailymotion)
         frm.Show()

@@ -126,6 +126,23 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub BossKey_SecondPressShowsTheWindowAgain()
+        Config.HotkeyBoss = "F9"
+        Dim main As New frmMain()
+        main.Show()
+        main.RegisterHotkeys()
+        Dim seen As New List(Of Boolean)
+        AddHandler main.VisibleChanged, Sub() seen.Add(main.Visible)
+        Dim m = Message.Create(main.Handle, &H100, New IntPtr(CInt(Keys.F9)), IntPtr.Zero)
+        For Each press In {1, 2}
+            GetType(frmMain).GetMethod("PreFilterMessage", Flags).Invoke(main, {m})
+        Next
+        Assert.Equal({False, True}, seen)
+        Application.RemoveMessageFilter(main)
+        main.Close()
+    End Sub
+
+    <Fact>
     Public Sub Accounts_AreSavedThroughGarvoViaAccounts()
         frm.accountVimeo.UserName = "alice"
         frm.accountVimeo.Viewpassword = "view"

@@ -105,6 +105,26 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub SearchWithoutVideos_ShowsTheReason_AndTheNextSearchLaysOutItsTiles()
+        Dim shown As String = Nothing
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                        shown = CStr(f.GetType().GetField("msgbox_text", Flags Or Reflection.BindingFlags.Static).GetValue(f))
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        tab.txtKeywords.Text = "dogs"
+        Raise(tab.btnSearch, "OnClick", EventArgs.Empty)
+        Assert.True(WaitFor(Function() Not tab.isSearching))
+        closer.Dispose()
+        Assert.Equal("No videos found", shown)
+        Dim tiles = SearchCats()
+        Assert.NotEqual(tiles(0).Location, tiles(1).Location)
+    End Sub
+
+    <Fact>
     Public Sub SearchTile_AddToDownload_ListsTheVideoUnderItsTitle()
         Dim tile = SearchCats()(1)
         Raise(tile.btnAddtoDownload, "OnClick", EventArgs.Empty)

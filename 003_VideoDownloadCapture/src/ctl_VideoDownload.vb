@@ -738,6 +738,11 @@ Partial Public Class ctl_VideoDownload
                         .Bounds = rect
                         .Text = hitinfo.Item.SubItems(1).Text
                         .Show()
+                        ' Brought to the front: Mono draws the rows in a child window over the list's own
+                        ' children, and there only a shown child added again goes on top (BringToFront
+                        ' leaves a first child where it is).
+                        lvDownload.Controls.Remove(editbox)
+                        lvDownload.Controls.Add(editbox)
                         .Focus()
                     End With
                 End With
@@ -1662,6 +1667,8 @@ Partial Public Class ctl_VideoDownload
     Private Sub lvDownload_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lvDownload.KeyDown
         If e.KeyCode = Keys.Delete Then
             menuRemove_Click(sender, e)
+        ElseIf e.KeyCode = Keys.F2 Then
+            Start_Rename()
         ElseIf e.Control AndAlso e.KeyCode = Keys.A Then
             For Each item As ListViewItem In lvDownload.Items
                 item.Selected = True
@@ -1694,7 +1701,11 @@ Partial Public Class ctl_VideoDownload
                                  Catch ex As Exception
                                      Tools.log(ex.ToString, True)
                                  End Try
-                                 Me.Invoke(DoSomething, "add_search_videos_into_panel", si)
+                                 If si IsNot Nothing AndAlso si.Entrys Is Nothing Then
+                                     Me.Invoke(DoSomething, "show_error_message", si.ErrorMessage)
+                                 Else
+                                     Me.Invoke(DoSomething, "add_search_videos_into_panel", si)
+                                 End If
                                  Me.Invoke(New MethodInvoker(AddressOf ChangeToExitSearchStatus))
                              End Sub)
         th.IsBackground = True

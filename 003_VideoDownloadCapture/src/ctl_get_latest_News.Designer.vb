@@ -45,7 +45,7 @@ Partial Class ctl_get_latest_news
         Me.llClose.TabIndex = 3
         Me.llClose.TabStop = True
         Me.llClose.Text = "x"
-        Me.llClose.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.llClose.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'llLink
         '
@@ -60,7 +60,7 @@ Partial Class ctl_get_latest_news
         Me.llLink.TabIndex = 4
         Me.llLink.TabStop = True
         Me.llLink.Text = "Video Download Capture 4.0 was released with Big improvements"
-        Me.llLink.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.llLink.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ctl_get_latest_news
         '

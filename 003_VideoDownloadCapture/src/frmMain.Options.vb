@@ -8,8 +8,11 @@ Partial Class frmMain
     ''' <summary>Each hotkey (key with its modifiers) and what it does: Start, Stop, Pause or Boss.</summary>
     Private hotkeys As New Dictionary(Of Keys, String)
 
-    ''' <summary>Raised for the Start, Stop and Pause recording hotkeys.</summary>
+    ''' <summary>Raised for each hotkey: Start, Stop, Pause and Boss.</summary>
     Public Event HotkeyPressed(ByVal action As String)
+
+    ''' <summary>Whether the boss key has hidden the window (Mono does not report an iconified window as Minimized).</summary>
+    Private bossHidden As Boolean
 
     Private Sub menuOptions_Click(sender As Object, e As EventArgs) Handles menuOptions.Click
         Using frm As New frmOptions()
@@ -42,11 +45,7 @@ Partial Class frmMain
         Dim action As String = Nothing
         If Not hotkeys.TryGetValue(CType(m.WParam.ToInt32() And &HFFFF, Keys) Or Control.ModifierKeys, action) Then Return False
         Tools.log("Hotkey: " & action, True)
-        If action = "Boss" Then
-            If Me.WindowState = FormWindowState.Minimized Then ActiveMe() Else Me.WindowState = FormWindowState.Minimized
-        Else
-            RaiseEvent HotkeyPressed(action)
-        End If
+        RaiseEvent HotkeyPressed(action)
         Return True
     End Function
 

@@ -228,7 +228,7 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The recording's time in its row, and the Start, Stop and Pause hotkeys wherever the keyboard is:
+    ''' The recording's time in its row, and the Start, Stop, Pause and Boss hotkeys wherever the keyboard is:
     ''' the timer acts when it sees a hotkey's keys go down; the main window's hotkey filter
     ''' (HotkeyPressed) acts on one it has not.
     ''' </summary>
@@ -236,7 +236,7 @@ Partial Class frmMain
         If recordingItem IsNot Nothing Then recordingItem.Duration = recordingTime.Elapsed.ToString("hh\:mm\:ss\.ff")
         Dim down As String = ""
         If Config.HotkeyEnable Then
-            For Each action As String In {"Start", "Stop", "Pause"}
+            For Each action As String In {"Start", "Stop", "Pause", "Boss"}
                 If IsHotkeyDown(RecordHotkeyOf(action)) Then down = action
             Next
         End If
@@ -253,7 +253,7 @@ Partial Class frmMain
     End Sub
 
     Private Shared Function RecordHotkeyOf(ByVal action As String) As String
-        Return If(action = "Start", Config.HotkeyStart, If(action = "Stop", Config.HotkeyStop, Config.HotkeyPause))
+        Return If(action = "Start", Config.HotkeyStart, If(action = "Stop", Config.HotkeyStop, If(action = "Pause", Config.HotkeyPause, Config.HotkeyBoss)))
     End Function
 
     Private Sub RecordHotkey(ByVal action As String)
@@ -261,6 +261,15 @@ Partial Class frmMain
             Case "Start" : StartRecording()
             Case "Stop" : StopRecording()
             Case "Pause" : PauseRecording()
+            Case "Boss"
+                ' The boss key minimizes the window; the next press shows it again (Hide, then Show maps it on X).
+                bossHidden = Not bossHidden
+                If bossHidden Then
+                    Me.WindowState = FormWindowState.Minimized
+                Else
+                    Me.Hide()
+                    ActiveMe()
+                End If
         End Select
     End Sub
 

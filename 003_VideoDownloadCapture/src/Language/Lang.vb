@@ -77,7 +77,7 @@ Namespace Language
         Public Shared Property commClearComplete As String = "Clear Completed"
         Public Shared Property commConfirmation As String = "Confirmation"
         Public Shared Property commCopiedToClipboard As String = "Copied to the clipboard."
-        Public Shared Property commDeleteFileFromDisk As String = "Are you sure you want to delete ""[#FileName#]"" from the disk?"
+        Public Shared Property commDeleteFileFromDisk As String = "Are you sure you want to delete '[#FileName#]' from the disk?"
         Public Shared Property commDeleteFromDisk As String = "Delete from Disk"
         Public Shared Property commDontShowAgain As String = "Don't show this again"
         Public Shared Property commDuration As String = "Duration"
