@@ -86,10 +86,25 @@ Partial Class frmMain
         IO.Directory.CreateDirectory(Config.dirTemp)
         Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime() & RecordingExtension(type))
         recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Config.dirTemp, IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
+        ' The speaker and microphone chosen in Options are lent to Func.ACA for this start (an empty or vanished
+        ' choice leaves its defaults, as frmOptions.SelectDevice does); its defaults come back after it.
+        Dim speakers As EvneTia.EvneTia.CoreAudio.Playback = Func.ACA.PlaybackDevice, mics As EvneTia.EvneTia.CoreAudio.Recording = Func.ACA.RecordingDevice
+        Dim defaults() As Object = {speakers.DefaultPlaybackDevice_Name, mics.MicrophoneID, mics.MicrophoneName, mics.MicrophoneChannelID}
         Try
             Dim from As RecordingFrom = Config.Recording_From
+            If If(speakers.Devices, {}).Any(Function(d) d.FullName = Config.Recording_PlaybackDevice) Then speakers.DefaultPlaybackDevice_Name = Config.Recording_PlaybackDevice
+            Dim mic As EvneTia.EvneTia.RecordingDeviceInfo = If(mics.Devices, {}).FirstOrDefault(Function(d) d.FullName & ", " & d.ChannelName = Config.Recording_RecordingDevice)
+            If mic IsNot Nothing Then
+                mics.MicrophoneID = mic.ID
+                mics.MicrophoneName = mic.FullName
+                mics.MicrophoneChannelID = mic.ChannelID
+            End If
             Func.ACA.Start(CType(from, EvneTia.EvneTia.RecordFrom))
             Func.ASR.SetRecordingMode(AudioSoundRecorder.enumRecordingModes.Progressive)
+            If Config.Recording_AudioFormat <> "" Then
+                Func.ASR.RecordingFrequency = CInt(Val(Config.Recording_AudioFormat))
+                Func.ASR.RecordingChannels = If(Config.Recording_AudioFormat.EndsWith("Mono"), 1, 2)
+            End If
             If from = RecordingFrom.DeviceSound Then
                 Func.ASR.StartFromDirectSoundDevice(Func.ACA.RecordingDevice.MicrophoneID, Func.ACA.RecordingDevice.MicrophoneChannelID, recordingSound)
             Else
@@ -106,6 +121,7 @@ Partial Class frmMain
                     .WindowHandle = hWnd
                     .CaptureMouseCursor = Config.Recording_MouseCursor
                     .FPS = Config.Recording_VideoFPS
+                    .VideoBitrate = Config.Recording_VideoBitrate
                     .AudioFileName = recordingSound
                     .Run()
                 End With
@@ -121,6 +137,11 @@ Partial Class frmMain
             Func.ACA.Stop()
             Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
             Return
+        Finally
+            speakers.DefaultPlaybackDevice_Name = defaults(0)
+            mics.MicrophoneID = defaults(1)
+            mics.MicrophoneName = defaults(2)
+            mics.MicrophoneChannelID = defaults(3)
         End Try
 
         recordingItem = New ctl_recording_item(Func.ASR, pnlRecordings, type, file)
@@ -168,10 +189,26 @@ Partial Class frmMain
             If IO.File.Exists(recordingSound) Then IO.File.Delete(recordingSound)
         End If
         Func.hasRecordedVideoOrAudio = True
+        AskRecordingName(item)
         item.RecStatus = RecordingStatus.Completed
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Enabled = False
         If Config.Recording_MinimizeWhenRecording Then ActiveMe()
+    End Sub
+
+    ''' <summary>Without Config.Recording_AutoGenerateFileName the file's name is asked for (the generated one offered).</summary>
+    Private Sub AskRecordingName(ByVal item As ctl_recording_item)
+        If Config.Recording_AutoGenerateFileName Then Return
+        Dim name As String = InputBox(Lang.commFileName, App.Name, IO.Path.GetFileNameWithoutExtension(item.FullName)).Trim()
+        If name = "" OrElse name = IO.Path.GetFileNameWithoutExtension(item.FullName) Then Return
+        Dim renamed As String = IO.Path.Combine(IO.Path.GetDirectoryName(item.FullName), name & IO.Path.GetExtension(item.FullName))
+        Try
+            IO.File.Move(item.FullName, renamed)
+            item.FullName = renamed
+            item.Title = IO.Path.GetFileName(renamed)
+        Catch ex As Exception
+            Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
+        End Try
     End Sub
 
     ''' <summary>

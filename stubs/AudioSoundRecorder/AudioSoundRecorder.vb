@@ -4,7 +4,7 @@
 ' "input|Description (Sound card)|Channel|ChannelType"), else from the list below. Capture runs ffmpeg
 ' on ASR_FFMPEG_INPUT (a moving lavfi tone where no sound server exists): the levels of that sound are
 ' raised through VUMeterValueChange and, when a path is given, written to it in the format its extension
-' names (WAV, MP3…). Pause ends a piece of the recording, Resume starts the next; Stop joins them.
+' names (WAV, MP3…) at RecordingFrequency Hz with RecordingChannels channels. Pause ends a piece of the recording, Resume starts the next; Stop joins them.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -129,6 +129,8 @@ Namespace AudioSoundRecorder
         Public Property EncodeWmaVBRQuality As UShort
         Public Property SilenceThreshold As Short
         Public Property RecordingMode As enumRecordingModes
+        Public Property RecordingFrequency As Integer = 44100
+        Public Property RecordingChannels As Short = 2
 
         ''' <summary>Reads the device list; the Core Audio enumeration starts here too.</summary>
         Public Sub InitRecordingSystem()
@@ -213,7 +215,7 @@ Namespace AudioSoundRecorder
             Dim input As String = Environment.GetEnvironmentVariable("ASR_FFMPEG_INPUT")
             If String.IsNullOrEmpty(input) Then input = "-f lavfi -i aevalsrc=0.8*sin(2*PI*440*t)*abs(sin(3*t)):s=44100:c=stereo"
             Dim output As String = "-f s16le -ac 2 -ar 44100 pipe:1"
-            If Not String.IsNullOrEmpty(target) Then output = "-ac 2 -ar 44100 -y """ & target & """ " & output
+            If Not String.IsNullOrEmpty(target) Then output = "-ac " & RecordingChannels & " -ar " & RecordingFrequency & " -y """ & target & """ " & output
             Try
                 Dim psi As New ProcessStartInfo("ffmpeg", "-loglevel error -re " & input & " " & output) With {
                     .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True, .CreateNoWindow = True}

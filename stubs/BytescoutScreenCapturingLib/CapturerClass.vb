@@ -1,6 +1,7 @@
 ' Stand-in for the screen capturing library (BytescoutScreenCapturingLib.CapturerClass, a COM library on
 ' Windows). It records the screen under X through `ffmpeg -f x11grab`: a region, the full screen or one
-' window, with the mouse cursor drawn or not, into OutputFileName (the codec follows its extension).
+' window, with the mouse cursor drawn or not, into OutputFileName (the codec follows its extension) at
+' VideoBitrate kbit/s (0: the encoder's own choice).
 ' Pause ends the current piece and Resume starts a new one in TemporaryFolder; Stop joins the pieces and
 ' puts the sound file AudioFileName (recorded alongside by the audio recorder), if any, in as the audio track.
 ' The registration name and key are kept and not checked; ffmpeg's messages go to the log file.
@@ -31,6 +32,7 @@ Namespace BytescoutScreenCapturingLib
         Public Property WindowHandle As IntPtr
         Public Property CaptureMouseCursor As Boolean = True
         Public Property FPS As Single = 15
+        Public Property VideoBitrate As Integer
         Public Property AudioFileName As String
 
         Private _logFile As String
@@ -114,6 +116,7 @@ Namespace BytescoutScreenCapturingLib
                 Case ".mp4", ".mkv", ".flv", ".mov"
                     codec = "-c:v libx264 -preset ultrafast "
             End Select
+            If VideoBitrate > 0 Then codec &= "-b:v " & VideoBitrate & "k "
             _ffmpeg = Start(String.Format("-f x11grab -draw_mouse {0} -framerate {1} {2} -vf crop=trunc(iw/2)*2:trunc(ih/2)*2 -pix_fmt yuv420p {3}-y ""{4}""",
                                           If(CaptureMouseCursor, 1, 0), FPS.ToString(Globalization.CultureInfo.InvariantCulture), input, codec, piece))
             _pieces.Add(piece)
