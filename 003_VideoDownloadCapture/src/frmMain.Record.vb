@@ -105,6 +105,8 @@ Partial Class frmMain
                 Func.ASR.RecordingFrequency = CInt(Val(Config.Recording_AudioFormat))
                 Func.ASR.RecordingChannels = If(Config.Recording_AudioFormat.EndsWith("Mono"), 1, 2)
             End If
+            Func.ASR.SkipSilence = type = RecordingType.Audio AndAlso Config.Recording_SkipSilence
+            Func.ASR.SilenceSplitMs = If(type = RecordingType.Audio AndAlso Config.Recording_AudioSplitEnable, Config.Recording_AudioSplitMilliseconds, 0)
             If from = RecordingFrom.DeviceSound Then
                 Func.ASR.StartFromDirectSoundDevice(Func.ACA.RecordingDevice.MicrophoneID, Func.ACA.RecordingDevice.MicrophoneChannelID, recordingSound)
             Else
@@ -144,6 +146,14 @@ Partial Class frmMain
             mics.MicrophoneChannelID = defaults(3)
         End Try
 
+        AddRecordingRow(type, file)
+        btnRecord.Title = Lang.btnStop
+        btnRecordPause.Enabled = True
+        If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>The row of a recording that starts now.</summary>
+    Private Sub AddRecordingRow(ByVal type As RecordingType, ByVal file As String)
         recordingItem = New ctl_recording_item(Func.ASR, pnlRecordings, type, file)
         AddHandler recordingItem.Play, AddressOf RecordingItem_Play
         AddHandler recordingItem.StopRecording, AddressOf StopRecording
@@ -155,9 +165,21 @@ Partial Class frmMain
         recordingItem.CreateControl()
         recordingItem.RecStatus = RecordingStatus.Recording
         recordingTime.Restart()
-        btnRecord.Title = Lang.btnStop
-        btnRecordPause.Enabled = True
-        If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>
+    ''' Called by the recorder's thread when the sound came back after a silence longer than
+    ''' Config.Recording_AudioSplitMilliseconds, which ended the file: the sound goes on in a new file and row.
+    ''' </summary>
+    Private Sub AudioSoundRecorder1_SilenceSplit(ByVal sender As Object, ByVal e As AudioSoundRecorder.SilenceSplitEventArgs) Handles AudioSoundRecorder1.SilenceSplit
+        Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime(True) & RecordingExtension(RecordingType.Audio))
+        e.strNextPath = file
+        BeginInvoke(Sub()
+                        If recordingItem Is Nothing Then Return
+                        recordingItem.RecStatus = RecordingStatus.Completed
+                        recordingMeter = IntPtr.Zero
+                        AddRecordingRow(RecordingType.Audio, file)
+                    End Sub)
     End Sub
 
     ''' <summary>Pauses a running recording, or resumes a paused one.</summary>

@@ -3,8 +3,12 @@
 ' named in ASR_DEVICES (lines "render|Friendly|Description|Sound card" and
 ' "input|Description (Sound card)|Channel|ChannelType"), else from the list below. Capture runs ffmpeg
 ' on ASR_FFMPEG_INPUT (a moving lavfi tone where no sound server exists): the levels of that sound are
-' raised through VUMeterValueChange and, when a path is given, written to it in the format its extension
-' names (WAV, MP3…) at RecordingFrequency Hz with RecordingChannels channels. Pause ends a piece of the recording, Resume starts the next; Stop joins them.
+' raised through VUMeterValueChange and, when a path is given, written to it by a second ffmpeg in the
+' format its extension names (WAV, MP3…) at RecordingFrequency Hz with RecordingChannels channels. Pause
+' ends a piece of the recording, Resume starts the next; Stop joins them. Silences (below -50 dB) are found
+' by ffmpeg's filters: SkipSilence leaves passages over 0.5 s out of the file (silenceremove); with
+' SilenceSplitMs a silence that long ends the file (silencedetect) and the sound after it goes to the path
+' that the SilenceSplit handler names.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -86,6 +90,11 @@ Namespace AudioSoundRecorder
         Public nOrientation As enumGraphicBarOrientations
     End Structure
 
+    Public Class SilenceSplitEventArgs
+        Inherits EventArgs
+        Public strNextPath As String = ""
+    End Class
+
     Public Class VUMeterValueChangeEventArgs
         Inherits EventArgs
         Public nPeakLeft As Short
@@ -98,8 +107,12 @@ Namespace AudioSoundRecorder
         Friend ReadOnly Render As New List(Of String())
         Friend ReadOnly Inputs As New List(Of String())
         Private ffmpeg As Process
+        Private encoder As Process
+        Private reader As Threading.Thread
 
         Public Event VUMeterValueChange(ByVal sender As Object, ByVal e As VUMeterValueChangeEventArgs)
+        ''' <summary>Raised on the recorder's thread when the sound comes back after a silence split; no path leaves it unrecorded.</summary>
+        Public Event SilenceSplit(ByVal sender As Object, ByVal e As SilenceSplitEventArgs)
 
         Public ReadOnly Property CoreAudioDevices As New CoreAudioDevicesManager(Me)
         Public ReadOnly Property GraphicBarsManager As New GraphicBarsManagerClass
@@ -131,6 +144,8 @@ Namespace AudioSoundRecorder
         Public Property RecordingMode As enumRecordingModes
         Public Property RecordingFrequency As Integer = 44100
         Public Property RecordingChannels As Short = 2
+        Public Property SkipSilence As Boolean
+        Public Property SilenceSplitMs As Integer
 
         ''' <summary>Reads the device list; the Core Audio enumeration starts here too.</summary>
         Public Sub InitRecordingSystem()
@@ -215,19 +230,54 @@ Namespace AudioSoundRecorder
             Dim input As String = Environment.GetEnvironmentVariable("ASR_FFMPEG_INPUT")
             If String.IsNullOrEmpty(input) Then input = "-f lavfi -i aevalsrc=0.8*sin(2*PI*440*t)*abs(sin(3*t)):s=44100:c=stereo"
             Dim output As String = "-f s16le -ac 2 -ar 44100 pipe:1"
-            If Not String.IsNullOrEmpty(target) Then output = "-ac " & RecordingChannels & " -ar " & RecordingFrequency & " -y """ & target & """ " & output
+            If SilenceSplitMs > 0 Then output = "-af silencedetect=n=-50dB:d=" & (SilenceSplitMs / 1000).ToString(Globalization.CultureInfo.InvariantCulture) & " " & output
             Try
-                Dim psi As New ProcessStartInfo("ffmpeg", "-loglevel error -re " & input & " " & output) With {
-                    .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True, .CreateNoWindow = True}
+                Dim psi As New ProcessStartInfo("ffmpeg", "-nostats -loglevel info -re " & input & " " & output) With {
+                    .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True, .RedirectStandardError = True, .CreateNoWindow = True}
                 ffmpeg = Process.Start(psi)
+                If Not String.IsNullOrEmpty(target) Then encoder = Encode(target)
             Catch ex As Exception
                 Return enumErrorCodes.ERR_GENERIC
             End Try
             Dim p As Process = ffmpeg
-            Dim reader As New Threading.Thread(Sub() ReadLevels(p)) With {.IsBackground = True}
+            AddHandler p.ErrorDataReceived, Sub(s, e) If ffmpeg Is p AndAlso e.Data IsNot Nothing Then Silence(e.Data)
+            p.BeginErrorReadLine()
+            reader = New Threading.Thread(Sub() ReadLevels(p)) With {.IsBackground = True}
             reader.Start()
             Return enumErrorCodes.ERR_NOERROR
         End Function
+
+        ''' <summary>An ffmpeg writing the sound it is given to path.</summary>
+        Private Function Encode(ByVal path As String) As Process
+            Dim skip As String = If(SkipSilence, "-af silenceremove=start_periods=1:start_threshold=-50dB:stop_periods=-1:stop_duration=0.5:stop_threshold=-50dB ", "")
+            Return Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -f s16le -ac 2 -ar 44100 -i pipe:0 " & skip & "-ac " & RecordingChannels & " -ar " & RecordingFrequency & " -y """ & path & """") With {
+                .UseShellExecute = False, .RedirectStandardInput = True, .CreateNoWindow = True})
+        End Function
+
+        Private Sub EndEncoder()
+            SyncLock recordPieces
+                If encoder Is Nothing Then Return
+                encoder.StandardInput.Close()
+                encoder.WaitForExit()
+                encoder = Nothing
+            End SyncLock
+        End Sub
+
+        ''' <summary>silencedetect's lines: a silence after sound ends the file; the sound after it goes to the next one.</summary>
+        Private Sub Silence(ByVal line As String)
+            If line.Contains("silence_start: ") AndAlso Val(line.Substring(line.IndexOf("silence_start: ") + 15)) > 0 Then
+                EndEncoder()
+                JoinPieces()
+            ElseIf line.Contains("silence_end: ") AndAlso encoder Is Nothing AndAlso recordPath <> "" Then
+                Dim e As New SilenceSplitEventArgs
+                RaiseEvent SilenceSplit(Me, e)
+                If e.strNextPath = "" Then Return
+                recordPath = e.strNextPath
+                SyncLock recordPieces
+                    encoder = Encode(recordPath)
+                End SyncLock
+            End If
+        End Sub
         Private recordPath As String = ""
         Private recordPaused As Boolean = False
         Private ReadOnly recordPieces As New List(Of String)
@@ -254,6 +304,11 @@ Namespace AudioSoundRecorder
         Public Function [Stop]() As enumErrorCodes
             EndCapture()
             recordPaused = False
+            JoinPieces()
+            Return enumErrorCodes.ERR_NOERROR
+        End Function
+
+        Private Sub JoinPieces()
             If recordPieces.Count > 0 Then
                 Dim list As String = recordPath & ".txt"
                 Dim joined As String = IO.Path.ChangeExtension(recordPath, "joined" & IO.Path.GetExtension(recordPath))
@@ -267,8 +322,7 @@ Namespace AudioSoundRecorder
                 IO.File.Move(joined, recordPath)
                 recordPieces.Clear()
             End If
-            Return enumErrorCodes.ERR_NOERROR
-        End Function
+        End Sub
 
         Private Sub EndCapture()
             Dim p As Process = ffmpeg
@@ -278,9 +332,11 @@ Namespace AudioSoundRecorder
                     p.StandardInput.Write("q")
                     p.StandardInput.Close()
                     If Not p.WaitForExit(3000) Then p.Kill()
+                    reader.Join(3000)
                 Catch
                 End Try
             End If
+            EndEncoder()
         End Sub
 
         Private Sub ReadLevels(ByVal p As Process)
@@ -291,7 +347,10 @@ Namespace AudioSoundRecorder
                     Dim n As Integer = 0
                     While n < buffer.Length
                         Dim r As Integer = s.Read(buffer, n, buffer.Length - n)
-                        If r <= 0 Then Return
+                        If r <= 0 Then
+                            Feed(buffer, n)
+                            Return
+                        End If
                         n += r
                     End While
                     Dim e As New VUMeterValueChangeEventArgs
@@ -300,9 +359,16 @@ Namespace AudioSoundRecorder
                         e.nPeakRight = Math.Max(e.nPeakRight, CShort(Math.Min(32767, Math.Abs(CInt(BitConverter.ToInt16(buffer, i + 2))))))
                     Next
                     If IsHandleCreated AndAlso Not IsDisposed Then BeginInvoke(Sub() RaiseEvent VUMeterValueChange(Me, e))
-                Loop While ffmpeg Is p
+                    Feed(buffer, n)
+                Loop
             Catch
             End Try
+        End Sub
+
+        Private Sub Feed(ByVal buffer As Byte(), ByVal n As Integer)
+            SyncLock recordPieces
+                If encoder IsNot Nothing Then encoder.StandardInput.BaseStream.Write(buffer, 0, n)
+            End SyncLock
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
