@@ -21,6 +21,13 @@ Public Class RecordTests
         VideoDownloadCapture.Config.Recording_AudioFilterEnable = False
         VideoDownloadCapture.Config.Recording_AudioCodec = "MP3"
         VideoDownloadCapture.Config.Recording_VideoCodec = "H.264"
+        VideoDownloadCapture.Config.Recording_AutoGenerateFileName = True
+        VideoDownloadCapture.Config.Recording_AudioSplitEnable = False
+        VideoDownloadCapture.Config.Recording_SkipSilence = False
+        VideoDownloadCapture.Config.Recording_AudioFormat = ""
+        For Each name In {"ASR_DEVICES", "ASR_FFMPEG_INPUT"}
+            Environment.SetEnvironmentVariable(name, Nothing)
+        Next
         dialogs.Start()
     End Sub
 
@@ -136,6 +143,50 @@ Public Class RecordTests
         Assert.InRange(CInt(mi.General(0).PlayTime), 2000, 5000)
         Assert.False(IO.File.Exists(dropped.FullName))
         Assert.Equal({kept}, main.pnlRecordings.Controls.Cast(Of Control)())
+    End Sub
+
+    <Fact>
+    Public Sub Options_DevicesFormatNameSilenceSplitAndVideoBitrateTakeEffect()
+        IO.Directory.CreateDirectory(dir)
+        Dim devices = IO.Path.Combine(dir, "devices"), repeaterLog = IO.Path.Combine(dir, "repeater.log")
+        IO.File.WriteAllLines(devices, {"render|Speakers (Realtek)|Speakers|Realtek", "render|Headphones (USB Audio)|Headphones|USB Audio", "render|Line 1 (Zenvitor_AudioDevice)|Line 1|Zenvitor_AudioDevice",
+                                        "input|Realtek (Realtek)|Microphone|InputChannelType_Microphone", "input|USB Audio (USB Audio)|Headset|InputChannelType_Microphone", "input|Zenvitor_AudioDevice (Zenvitor_AudioDevice)|Line 1|InputChannelType_VirtualAudioCable"})
+        Environment.SetEnvironmentVariable("ASR_DEVICES", devices)
+        Environment.SetEnvironmentVariable("ZV_REPEATER_LOG", repeaterLog)
+        ' 1 s of tone, 1.5 s of silence, again and again
+        Environment.SetEnvironmentVariable("ASR_FFMPEG_INPUT", "-f lavfi -i 'aevalsrc=if(lt(mod(t\,2.5)\,1)\,0.5*sin(2*PI*440*t)\,0):s=44100:c=stereo'")
+        VideoDownloadCapture.Config.Recording_From = VideoDownloadCapture.RecordingFrom.Both
+        VideoDownloadCapture.Config.Recording_PlaybackDevice = "Headphones (USB Audio)"
+        VideoDownloadCapture.Config.Recording_RecordingDevice = "USB Audio (USB Audio), Headset"
+        VideoDownloadCapture.Config.Recording_AudioFormat = "22050 Hz, 64 kbps, Mono"
+        VideoDownloadCapture.Config.Recording_AutoGenerateFileName = False
+        VideoDownloadCapture.Config.Recording_SkipSilence = True
+        VideoDownloadCapture.Config.Recording_AudioSplitEnable = True
+        VideoDownloadCapture.Config.Recording_AudioSplitMilliseconds = 1000
+        StartMain(Function(m) m.rbRecordAudio)
+        answers("Form") = Sub(box)
+                              box.Controls.OfType(Of TextBox)().Single().Text = "take"
+                              CType(box.AcceptButton, Button).PerformClick()
+                          End Sub
+        Record(6.5)
+
+        Dim files = main.pnlRecordings.Controls.Cast(Of VideoDownloadCapture.ctl_recording_item)().Select(Function(r) r.FullName).ToList()
+        Assert.Equal(3, files.Count)
+        Assert.Contains(IO.Path.Combine(VideoDownloadCapture.Config.Recording_OutputFolder, "take.mp3"), files)
+        For Each file In files
+            Dim mi = Media(file)
+            Assert.InRange(CInt(mi.General(0).PlayTime), 700, 1400)
+            Assert.Contains("22.05", mi.Audio(0).SamplingRateString)
+            Assert.Contains("1 channel", mi.Audio(0).Inform)
+        Next
+        Dim repeaters = IO.File.ReadAllText(repeaterLog)
+        Assert.Contains("/Output:Headphones (USB Audio) ", repeaters)
+        Assert.Contains("/Input:USB Audio (USB Audio) ", repeaters)
+
+        VideoDownloadCapture.Config.Recording_AutoGenerateFileName = True
+        VideoDownloadCapture.Config.Recording_VideoBitrate = 300
+        main.rbRecordScreen.Checked = True
+        Assert.Contains("bitrate=300 ", Media(Record(1.5).FullName).Video(0).Inform)
     End Sub
 
     <Fact>

@@ -101,10 +101,8 @@ Partial Class frmMain
             End If
             Func.ACA.Start(CType(from, EvneTia.EvneTia.RecordFrom))
             Func.ASR.SetRecordingMode(AudioSoundRecorder.enumRecordingModes.Progressive)
-            If Config.Recording_AudioFormat <> "" Then
-                Func.ASR.RecordingFrequency = CInt(Val(Config.Recording_AudioFormat))
-                Func.ASR.RecordingChannels = If(Config.Recording_AudioFormat.EndsWith("Mono"), 1, 2)
-            End If
+            Func.ASR.RecordingFrequency = If(Config.Recording_AudioFormat = "", 44100, CInt(Val(Config.Recording_AudioFormat)))
+            Func.ASR.RecordingChannels = If(Config.Recording_AudioFormat Like "*Mono", 1, 2)
             Func.ASR.SkipSilence = type = RecordingType.Audio AndAlso Config.Recording_SkipSilence
             Func.ASR.SilenceSplitMs = If(type = RecordingType.Audio AndAlso Config.Recording_AudioSplitEnable, Config.Recording_AudioSplitMilliseconds, 0)
             If from = RecordingFrom.DeviceSound Then
