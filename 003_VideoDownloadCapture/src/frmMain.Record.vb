@@ -86,10 +86,25 @@ Partial Class frmMain
         IO.Directory.CreateDirectory(Config.dirTemp)
         Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime() & RecordingExtension(type))
         recordingSound = If(type = RecordingType.Audio, file, IO.Path.Combine(Config.dirTemp, IO.Path.GetFileNameWithoutExtension(file) & ".wav"))
+        ' The speaker and microphone chosen in Options are lent to Func.ACA for this start (an empty or vanished
+        ' choice leaves its defaults, as frmOptions.SelectDevice does); its defaults come back after it.
+        Dim speakers As EvneTia.EvneTia.CoreAudio.Playback = Func.ACA.PlaybackDevice, mics As EvneTia.EvneTia.CoreAudio.Recording = Func.ACA.RecordingDevice
+        Dim defaults() As Object = {speakers.DefaultPlaybackDevice_Name, mics.MicrophoneID, mics.MicrophoneName, mics.MicrophoneChannelID}
         Try
             Dim from As RecordingFrom = Config.Recording_From
+            If If(speakers.Devices, {}).Any(Function(d) d.FullName = Config.Recording_PlaybackDevice) Then speakers.DefaultPlaybackDevice_Name = Config.Recording_PlaybackDevice
+            Dim mic As EvneTia.EvneTia.RecordingDeviceInfo = If(mics.Devices, {}).FirstOrDefault(Function(d) d.FullName & ", " & d.ChannelName = Config.Recording_RecordingDevice)
+            If mic IsNot Nothing Then
+                mics.MicrophoneID = mic.ID
+                mics.MicrophoneName = mic.FullName
+                mics.MicrophoneChannelID = mic.ChannelID
+            End If
             Func.ACA.Start(CType(from, EvneTia.EvneTia.RecordFrom))
             Func.ASR.SetRecordingMode(AudioSoundRecorder.enumRecordingModes.Progressive)
+            Func.ASR.RecordingFrequency = If(Config.Recording_AudioFormat = "", 44100, CInt(Val(Config.Recording_AudioFormat)))
+            Func.ASR.RecordingChannels = If(Config.Recording_AudioFormat Like "*Mono", 1, 2)
+            Func.ASR.SkipSilence = type = RecordingType.Audio AndAlso Config.Recording_SkipSilence
+            Func.ASR.SilenceSplitMs = If(type = RecordingType.Audio AndAlso Config.Recording_AudioSplitEnable, Config.Recording_AudioSplitMilliseconds, 0)
             If from = RecordingFrom.DeviceSound Then
                 Func.ASR.StartFromDirectSoundDevice(Func.ACA.RecordingDevice.MicrophoneID, Func.ACA.RecordingDevice.MicrophoneChannelID, recordingSound)
             Else
@@ -106,6 +121,7 @@ Partial Class frmMain
                     .WindowHandle = hWnd
                     .CaptureMouseCursor = Config.Recording_MouseCursor
                     .FPS = Config.Recording_VideoFPS
+                    .VideoBitrate = Config.Recording_VideoBitrate
                     .AudioFileName = recordingSound
                     .Run()
                 End With
@@ -121,8 +137,21 @@ Partial Class frmMain
             Func.ACA.Stop()
             Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
             Return
+        Finally
+            speakers.DefaultPlaybackDevice_Name = defaults(0)
+            mics.MicrophoneID = defaults(1)
+            mics.MicrophoneName = defaults(2)
+            mics.MicrophoneChannelID = defaults(3)
         End Try
 
+        AddRecordingRow(type, file)
+        btnRecord.Title = Lang.btnStop
+        btnRecordPause.Enabled = True
+        If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>The row of a recording that starts now.</summary>
+    Private Sub AddRecordingRow(ByVal type As RecordingType, ByVal file As String)
         recordingItem = New ctl_recording_item(Func.ASR, pnlRecordings, type, file)
         AddHandler recordingItem.Play, AddressOf RecordingItem_Play
         AddHandler recordingItem.StopRecording, AddressOf StopRecording
@@ -134,9 +163,21 @@ Partial Class frmMain
         recordingItem.CreateControl()
         recordingItem.RecStatus = RecordingStatus.Recording
         recordingTime.Restart()
-        btnRecord.Title = Lang.btnStop
-        btnRecordPause.Enabled = True
-        If Config.Recording_MinimizeWhenRecording Then Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    ''' <summary>
+    ''' Called by the recorder's thread when the sound came back after a silence longer than
+    ''' Config.Recording_AudioSplitMilliseconds, which ended the file: the sound goes on in a new file and row.
+    ''' </summary>
+    Private Sub AudioSoundRecorder1_SilenceSplit(ByVal sender As Object, ByVal e As AudioSoundRecorder.SilenceSplitEventArgs) Handles AudioSoundRecorder1.SilenceSplit
+        Dim file As String = IO.Path.Combine(Config.Recording_OutputFolder, Tools.GetAutoNameFromTime(True) & RecordingExtension(RecordingType.Audio))
+        e.strNextPath = file
+        BeginInvoke(Sub()
+                        If recordingItem Is Nothing Then Return
+                        recordingItem.RecStatus = RecordingStatus.Completed
+                        recordingMeter = IntPtr.Zero
+                        AddRecordingRow(RecordingType.Audio, file)
+                    End Sub)
     End Sub
 
     ''' <summary>Pauses a running recording, or resumes a paused one.</summary>
@@ -168,10 +209,26 @@ Partial Class frmMain
             If IO.File.Exists(recordingSound) Then IO.File.Delete(recordingSound)
         End If
         Func.hasRecordedVideoOrAudio = True
+        AskRecordingName(item)
         item.RecStatus = RecordingStatus.Completed
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Enabled = False
         If Config.Recording_MinimizeWhenRecording Then ActiveMe()
+    End Sub
+
+    ''' <summary>Without Config.Recording_AutoGenerateFileName the file's name is asked for (the generated one offered).</summary>
+    Private Sub AskRecordingName(ByVal item As ctl_recording_item)
+        If Config.Recording_AutoGenerateFileName Then Return
+        Dim name As String = InputBox(Lang.commFileName, App.Name, IO.Path.GetFileNameWithoutExtension(item.FullName)).Trim()
+        If name = "" OrElse name = IO.Path.GetFileNameWithoutExtension(item.FullName) Then Return
+        Dim renamed As String = IO.Path.Combine(IO.Path.GetDirectoryName(item.FullName), name & IO.Path.GetExtension(item.FullName))
+        Try
+            IO.File.Move(item.FullName, renamed)
+            item.FullName = renamed
+            item.Title = IO.Path.GetFileName(renamed)
+        Catch ex As Exception
+            Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
+        End Try
     End Sub
 
     ''' <summary>
