@@ -98,11 +98,11 @@ Public Class AppStartTests
     End Sub
 
     <Fact>
-    Public Sub Tools_EncDropsLeadingZerosOfBytes_CheckFolderPathEndsWithOneBackslash()
+    Public Sub Tools_EncDropsLeadingZerosOfBytes_CheckFolderPathEndsWithOneSeparator()
         ' MD5("abc") = 90 01 50 98 3c…: each byte is written without its leading zero.
         Assert.Equal("90150983cd24fb0d6963f7d28e17f72", VideoDownloadCapture.Tools.Enc("abc"))
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-        Assert.Equal(folder & "\", VideoDownloadCapture.Tools.CheckFolderPath(folder))
+        Assert.Equal(folder & IO.Path.DirectorySeparatorChar, VideoDownloadCapture.Tools.CheckFolderPath(folder))
         Assert.Equal(folder & "\", VideoDownloadCapture.Tools.CheckFolderPath(folder & "\"))
         Assert.True(IO.Directory.Exists(folder))
     End Sub

@@ -111,6 +111,8 @@ Public Class DetectorTests
         Dim main = VideoDownloadCapture.My.MyProject.Forms.frmMain
         main.Show()
         Dim tab = main.tabDownload
+        Dim stray = IO.Path.Combine(Environment.CurrentDirectory, "mp4_clip.flv")  ' what rtmpsrv's own rtmpdump writes
+        IO.File.Delete(stray)
         Try
             GetType(VideoDownloadCapture.ctl_VideoDownload).GetMethod("llAdvancedRecorder_LinkClicked", Flags).Invoke(tab, {Nothing, Nothing})
             Dim help = IO.File.ReadAllText(IO.Path.Combine(VideoDownloadCapture.Config.dirWebResource, "help.html"))
@@ -138,6 +140,7 @@ Public Class DetectorTests
             main.frmBrowser.Close()
             Assert.Null(main.frmBrowser)
             Assert.True(WaitFor(Function() Process.GetProcessesByName(VideoDownloadCapture.Func.RTMPSrv).Length = 0))
+            Assert.False(IO.File.Exists(stray))
         Finally
             VideoDownloadCapture.Config.RecordRTMPDuration = 0
             If main.frmBrowser IsNot Nothing Then main.frmBrowser.Close()

@@ -101,6 +101,9 @@ Public Class DownloadTests
         Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Complete), item.DownloadLog.ToString)
         Assert.Equal(media, IO.File.ReadAllBytes(item.FullName))
         Assert.False(IO.File.Exists(item.TempName))
+        item.SubItems(1).Text = "renamed"
+        item.ChangeFileName()
+        Assert.Equal(IO.Path.Combine(VideoDownloadCapture.Config.DownloadPath, "renamed.mp4"), item.FullName)
 
         tab.SaveDownloadTask(False)
         tab = NewTab()

@@ -50,7 +50,8 @@ Public Class MediaTests
         Dim frm As New frmiTunes()
         frm.Show()
         frm.AddFiles(Mp4())
-        Dim drop As New DataObject(DataFormats.FileDrop, New String() {wmv})
+        ' Named as a download's FullName is made, which ffmpeg is handed as it is.
+        Dim drop As New DataObject(DataFormats.FileDrop, New String() {Tools.CheckFolderPath(Folder) & "talk.wmv"})
         frm.GetType().GetMethod("ListView_Convert_DragDrop", Flags).Invoke(frm, {frm, New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)})
         Dim reminders = 0
         Dim clicker As New Timer With {.Interval = 200}
@@ -163,6 +164,10 @@ Public Class MediaTests
         cat.StandardInput.Close()
         Assert.Equal({"pause ", "seek 25 1", "mute 1", "volume 40 1"}, cat.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries))
         cat.WaitForExit()
+        Dim ended = Process.Start(New ProcessStartInfo("true") With {.UseShellExecute = False, .RedirectStandardInput = True})
+        ended.WaitForExit()
+        mp.GetType().GetField("p", Flags).SetValue(mp, ended)
+        mp.Quit()  ' the player has ended by itself (its clip is over): dropped
     End Sub
 
 End Class

@@ -135,9 +135,9 @@ Partial Public Module Tools
 #End Region
 
 #Region " Files "
-    ''' <summary>The folder path ending with a backslash; the folder is made if it is missing.</summary>
+    ''' <summary>The folder path ending with a separator; the folder is made if it is missing.</summary>
     Public Function CheckFolderPath(ByVal folder As String) As String
-        If Not (folder.EndsWith("\") OrElse folder.EndsWith("/")) Then folder &= "\"
+        If Not (folder.EndsWith("\") OrElse folder.EndsWith("/")) Then folder &= IO.Path.DirectorySeparatorChar
         Try
             IO.Directory.CreateDirectory(folder)
         Catch ex As Exception

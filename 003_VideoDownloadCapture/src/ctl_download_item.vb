@@ -543,7 +543,7 @@ Public Class ctl_download_item
         If oldFullName <> oldFileName Then
             ' This is set before the move, so it stays True even when the move fails.
             Me.Renamed = True
-            newFileName = IO.Directory.GetParent(FullName).ToString + "\" + oldFullName + ext
+            newFileName = IO.Path.Combine(IO.Directory.GetParent(FullName).ToString, oldFullName + ext)
             If IO.File.Exists(FullName) Then
                 If MoveFile(Me.FullName, newFileName) Then
                     FullName = newFileName

@@ -239,8 +239,8 @@ Public Class Mplayer
     End Sub
 
     Private Sub WriteCommand(ByVal command As String)
-        ' Commands sent before Play, or after the process is cleared, are silently dropped.
-        If p IsNot Nothing Then
+        ' Commands sent before Play, or after the process has exited or is cleared, are silently dropped.
+        If p IsNot Nothing AndAlso Not p.HasExited Then
             p.StandardInput.WriteLine(command)
             ' Flushed so the player gets each command at once instead of when the buffer fills.
             p.StandardInput.Flush()
