@@ -13,7 +13,6 @@ Public Class DetectorTests
 
     Public Sub New()
         Call New Random(2).NextBytes(media)
-        VideoDownloadCapture.Config.ConfirmBeforeExiting = False
         IO.Directory.CreateDirectory(root)
         baseUrl = String.Format("http://127.0.0.1:{0}/", 20000 + New Random().Next(2000))
         listener.Prefixes.Add(baseUrl)
@@ -111,6 +110,7 @@ Public Class DetectorTests
     Public Sub Advanced_recorder_shows_help_turns_rtmpsrv_lines_into_items_drops_short_streams_and_ends_rtmpsrv()
         Dim main = VideoDownloadCapture.My.MyProject.Forms.frmMain
         main.Show()
+        VideoDownloadCapture.Config.ConfirmBeforeExiting = False  ' after Load, which reads config.ini
         Dim tab = main.tabDownload
         Dim stray = IO.Path.Combine(Environment.CurrentDirectory, "mp4_clip.flv")  ' what rtmpsrv's own rtmpdump writes
         IO.File.Delete(stray)
