@@ -169,7 +169,7 @@ Public Class RecordTests
                               box.Controls.OfType(Of TextBox)().Single().Text = "take"
                               CType(box.AcceptButton, Button).PerformClick()
                           End Sub
-        Record(6.5)
+        Record(7.2)
 
         Dim files = main.pnlRecordings.Controls.Cast(Of VideoDownloadCapture.ctl_recording_item)().Select(Function(r) r.FullName).ToList()
         Assert.Equal(3, files.Count)
