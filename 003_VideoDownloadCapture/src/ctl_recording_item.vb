@@ -260,21 +260,7 @@ Public Class ctl_recording_item
     Private Sub HideTxtTitle()
 
         If isShowedRename Then
-            'rename
-            Dim NewFullName As String = System.IO.Path.Combine(Config.Recording_OutputFolder, txtTitle.Text & System.IO.Path.GetExtension(FullName))
-
-            ' This is a case-sensitive string comparison. If the move fails, FullName and the
-            ' label keep the old name.
-            If NewFullName <> FullName Then
-                Try
-                    File.Move(FullName, NewFullName)
-                    lblTitle.Text = System.IO.Path.GetFileName(NewFullName)
-                    FullName = NewFullName
-                Catch ex As Exception
-                    Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
-                End Try
-
-            End If
+            RenameTo(txtTitle.Text)
             ' The flag is cleared whether or not the move worked. This makes later calls from
             ' Enter, LostFocus or Selected do nothing.
             isShowedRename = False
@@ -283,6 +269,25 @@ Public Class ctl_recording_item
         lblTitle.Visible = True
         txtTitle.Visible = False
 
+    End Sub
+
+    ''' <summary>Renames the file to name (in the output folder, its extension kept); the title follows.</summary>
+    Friend Sub RenameTo(ByVal name As String)
+        'rename
+        Dim NewFullName As String = System.IO.Path.Combine(Config.Recording_OutputFolder, name & System.IO.Path.GetExtension(FullName))
+
+        ' This is a case-sensitive string comparison. If the move fails, FullName and the
+        ' label keep the old name.
+        If NewFullName <> FullName Then
+            Try
+                File.Move(FullName, NewFullName)
+                lblTitle.Text = System.IO.Path.GetFileName(NewFullName)
+                FullName = NewFullName
+            Catch ex As Exception
+                Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
+            End Try
+
+        End If
     End Sub
 
     Private Sub txtTitle_KeyDown(sender As Object, e As KeyEventArgs) Handles txtTitle.KeyDown

@@ -220,15 +220,7 @@ Partial Class frmMain
     Private Sub AskRecordingName(ByVal item As ctl_recording_item)
         If Config.Recording_AutoGenerateFileName Then Return
         Dim name As String = InputBox(Lang.commFileName, App.Name, IO.Path.GetFileNameWithoutExtension(item.FullName)).Trim()
-        If name = "" OrElse name = IO.Path.GetFileNameWithoutExtension(item.FullName) Then Return
-        Dim renamed As String = IO.Path.Combine(IO.Path.GetDirectoryName(item.FullName), name & IO.Path.GetExtension(item.FullName))
-        Try
-            IO.File.Move(item.FullName, renamed)
-            item.FullName = renamed
-            item.Title = IO.Path.GetFileName(renamed)
-        Catch ex As Exception
-            Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
-        End Try
+        If name <> "" Then item.RenameTo(name)
     End Sub
 
     ''' <summary>
