@@ -103,9 +103,13 @@ Public Class RecordTests
     End Sub
 
     <Fact>
-    Public Sub FullScreen_GivesVideoOfTheScreenSize()
+    Public Sub FullScreen_GivesVideoOfTheScreenSize_MinimizedWindowIsShownAgainAtStop()
         StartMain(Function(m) m.rbRecordScreen)
+        VideoDownloadCapture.Config.Recording_MinimizeWhenRecording = True
+        Dim seen As New List(Of Boolean)
+        AddHandler main.VisibleChanged, Sub() seen.Add(main.Visible)
         Dim row = Record(1.5)
+        Assert.Equal({False, True}, seen)
         Dim mi = Media(row.FullName)
         Assert.Equal({Screen.PrimaryScreen.Bounds.Width.ToString(), Screen.PrimaryScreen.Bounds.Height.ToString()}, {mi.Video(0).Width, mi.Video(0).Height})
     End Sub

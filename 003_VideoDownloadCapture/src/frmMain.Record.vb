@@ -311,12 +311,11 @@ Partial Class frmMain
             Case "Stop" : StopRecording()
             Case "Pause" : PauseRecording()
             Case "Boss"
-                ' The boss key minimizes the window; the next press shows it again (Hide, then Show maps it on X).
+                ' The boss key minimizes the window; the next press shows it again.
                 bossHidden = Not bossHidden
                 If bossHidden Then
                     Me.WindowState = FormWindowState.Minimized
                 Else
-                    Me.Hide()
                     ActiveMe()
                 End If
         End Select
