@@ -1,4 +1,4 @@
-﻿Imports Fiddler
+Imports Fiddler
 Imports Microsoft.Win32
 Imports System.Windows.Forms
 Imports System.Security

@@ -170,8 +170,7 @@ Partial Class frmMain
     Private Sub btnConvertStart_MyClick() Handles btnConvertStart.MyClick
         If convertThread IsNot Nothing AndAlso convertThread.IsAlive Then
             If Config.ConvertStopConfirm AndAlso Tools.MsgBox.Show(Lang.convertStopConfirm, MsgboxType.Query, False) <> DialogResult.Yes Then Return
-            convertStopped = True
-            If convertCurrent IsNot Nothing Then convertCurrent.StopConverting()
+            StopConvertTab()
             Return
         End If
         If lvConvert.Items.Count = 0 OrElse convertProfileCombobox.Preset Is Nothing Then Return
@@ -222,7 +221,7 @@ Partial Class frmMain
         convertThread.Start()
     End Sub
 
-    ''' <summary>Ends a running conversion (the program is closing).</summary>
+    ''' <summary>Ends a running conversion (Stop, or the program is closing).</summary>
     Private Sub StopConvertTab()
         convertStopped = True
         If convertCurrent IsNot Nothing Then convertCurrent.StopConverting()
