@@ -22,11 +22,14 @@ if [ "${1:-}" = test ]; then
   # One process a test class: Mono 6.8 sometimes aborts a process (seen: a ThreadAbortException it could not make
   # while tearing down threads, and GdipDeleteFont on the finalizer thread, a double free in fontconfig). A class
   # whose run ended that way, with no report, is run once more.
-  passed=0; failed=0
+  passed=0; failed=0; display=99
   for class in $(sed -n 's/^Public Class \([A-Za-z]*\).*/\1/p' ../../../*.vb); do
     for attempt in 1 2; do
       rm -f results.xml
-      timeout -k 30 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -class "Tests.$class" -xml results.xml || true
+      # Each run starts at a display number of its own: the X server of the run before may still be closing
+      # (once seen: "Could not open display" for a whole class).
+      display=$(( display + 1 ))
+      timeout -k 30 1200 xvfb-run -a -n "$display" -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -noshadow -noappdomain -parallel none -class "Tests.$class" -xml results.xml || true
       [ -f results.xml ] && break
       echo "The $class run ended without a report."
     done

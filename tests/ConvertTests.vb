@@ -8,6 +8,7 @@ Public Class ConvertTests
     Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
     Private ReadOnly dir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
     Private ReadOnly messages As New List(Of String)
+    Private ReadOnly boxes As New HashSet(Of Form)
     Private WithEvents dialogs As New Timer With {.Interval = 100}
     Private onPresetEdit As Action(Of VideoDownloadCapture.frmPresetEdit)
 
@@ -23,11 +24,12 @@ Public Class ConvertTests
         dialogs.Dispose()
     End Sub
 
-    ''' <summary>Answers the preset editor with onPresetEdit; records and closes message boxes.</summary>
+    ''' <summary>Answers the preset editor with onPresetEdit; records each message box once and closes it (a box under
+    ''' another one, such as the stop question when the end is told, is closed only once the one above it is).</summary>
     Private Sub dialogs_Tick(sender As Object, e As EventArgs) Handles dialogs.Tick
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
-                messages.Add(CStr(f.GetType().GetField("msgbox_text", Flags Or Reflection.BindingFlags.Static).GetValue(f)))
+                If boxes.Add(f) Then messages.Add(CStr(f.GetType().GetField("msgbox_text", Flags Or Reflection.BindingFlags.Static).GetValue(f)))
                 f.Close()
             ElseIf TypeOf f Is VideoDownloadCapture.frmPresetEdit AndAlso f.Modal AndAlso onPresetEdit IsNot Nothing Then
                 Dim act = onPresetEdit
@@ -225,7 +227,7 @@ Public Class ConvertTests
             main.StartConvert(True)
             stopClick()
             ' The boxes close unanswered (no Yes): the row stays, the conversion goes on to its end, which is told.
-            Assert.True(WaitFor(Function() messages.Count = 3))
+            Assert.True(WaitFor(Function() messages.Count = 3), String.Join(" | ", messages))
             Assert.Equal({"Are you sure you want to remove the selected files from the list?", "Are you sure you want to stop converting?", "Converting is complete."}, messages)
             Dim item = CType(main.lvConvert.Items(0).Tag, VideoDownloadCapture.Converter.ConvertItem)
             Assert.Equal(VideoDownloadCapture.ConvertStatus.Complete, item.Status)
