@@ -213,7 +213,11 @@ Partial Class frmMain
         item.RecStatus = RecordingStatus.Completed
         btnRecord.Title = Lang.btnStart
         btnRecordPause.Enabled = False
-        If Config.Recording_MinimizeWhenRecording Then ActiveMe()
+        If Config.Recording_MinimizeWhenRecording Then
+            ' Hide, then Show maps the window again on X, where Mono does not report an iconified window as Minimized.
+            Me.Hide()
+            ActiveMe()
+        End If
     End Sub
 
     ''' <summary>Without Config.Recording_AutoGenerateFileName the file's name is asked for (the generated one offered).</summary>
@@ -311,11 +315,12 @@ Partial Class frmMain
             Case "Stop" : StopRecording()
             Case "Pause" : PauseRecording()
             Case "Boss"
-                ' The boss key minimizes the window; the next press shows it again.
+                ' The boss key minimizes the window; the next press shows it again (Hide, then Show maps it on X).
                 bossHidden = Not bossHidden
                 If bossHidden Then
                     Me.WindowState = FormWindowState.Minimized
                 Else
+                    Me.Hide()
                     ActiveMe()
                 End If
         End Select

@@ -67,8 +67,6 @@ Public Class frmMain
 
     ''' <summary>Brings the window to the front, restored if it was minimized.</summary>
     Public Sub ActiveMe()
-        ' Hide, then Show maps the window again on X, where Mono does not report an iconified window as Minimized.
-        Me.Hide()
         Me.Show()
         If Me.WindowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Normal
