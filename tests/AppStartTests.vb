@@ -23,9 +23,8 @@ Public Class AppStartTests
         Dim answers As New Queue(Of String)({"No", "Yes"})
         Dim boxes As New Timer With {.Interval = 100}
         AddHandler boxes.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                       Dim answer = answers.Dequeue
-                                       f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                                   For Each f In MessageBoxes()
+                                       AnswerBox(f, answers.Dequeue)
                                    Next
                                End Sub
         boxes.Start()

@@ -29,7 +29,7 @@ Public Class ConvertTests
     Private Sub dialogs_Tick(sender As Object, e As EventArgs) Handles dialogs.Tick
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
-                If boxes.Add(f) Then messages.Add(CStr(f.GetType().GetField("msgbox_text", Flags Or Reflection.BindingFlags.Static).GetValue(f)))
+                If boxes.Add(f) Then messages.Add(MessageOf(f))
                 f.Close()
             ElseIf TypeOf f Is VideoDownloadCapture.frmPresetEdit AndAlso f.Modal AndAlso onPresetEdit IsNot Nothing Then
                 Dim act = onPresetEdit

@@ -179,10 +179,9 @@ Public Class DownloadTests
         Dim asked As New List(Of String), answers As New Queue(Of String)({"No", "Yes", "No", "Yes"})
         Dim boxes As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler boxes.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                       asked.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).GetValue(f)))
-                                       Dim answer = answers.Dequeue
-                                       f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                                   For Each f In MessageBoxes()
+                                       asked.Add(MessageOf(f))
+                                       AnswerBox(f, answers.Dequeue)
                                    Next
                                End Sub
         boxes.Start()
@@ -219,8 +218,8 @@ Public Class DownloadTests
         Dim asked As String = Nothing
         Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList
-                                        asked = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).GetValue(f))
+                                    For Each f In MessageBoxes()
+                                        asked = MessageOf(f)
                                         f.Close()
                                     Next
                                 End Sub

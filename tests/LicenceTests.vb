@@ -16,8 +16,8 @@ Public Class LicenceTests
 
     ''' <summary>Records and closes each message box that the program opens.</summary>
     Private Sub closer_Tick(sender As Object, e As EventArgs) Handles closer.Tick
-        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-            messages.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
+        For Each f In MessageBoxes()
+            messages.Add(MessageOf(f))
             f.Close()
         Next
     End Sub

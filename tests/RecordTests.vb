@@ -222,7 +222,7 @@ Public Class RecordTests
         Assert.Equal(IO.Path.GetFileName(row.FullName), player.Text)
         player.Dispose()
 
-        answers("MessageBoxForm") = Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()
+        answers("MessageBoxForm") = Sub(box) AnswerBox(box, "Yes")
         row.RemoveToolStripMenuItem.PerformClick()
         Assert.False(IO.File.Exists(row.FullName))
         Assert.Empty(main.pnlRecordings.Controls)

@@ -110,8 +110,8 @@ Public Class SearchTests
         Dim shown As String = Nothing
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
-                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                                        shown = CStr(f.GetType().GetField("msgbox_text", Flags Or Reflection.BindingFlags.Static).GetValue(f))
+                                    For Each f In MessageBoxes()
+                                        shown = MessageOf(f)
                                         f.Close()
                                     Next
                                 End Sub
