@@ -124,6 +124,19 @@ Public Class EvneTiaTests
     End Sub
 
     <Fact>
+    Public Sub ARecordingDeviceNamedWithoutParentheses_LeavesTheOthersListed()
+        DevicesFile("render|Speakers (Realtek High Definition Audio)|Speakers|Realtek High Definition Audio",
+                    "render|Line 1 (Zenvitor_AudioDevice)|Line 1|Zenvitor_AudioDevice",
+                    "input|Webcam Microphone|Microphone|InputChannelType_Microphone",
+                    "input|Zenvitor_AudioDevice (Zenvitor_AudioDevice)|Line 1|InputChannelType_VirtualAudioCable")
+        Dim asr As New AudioSoundRecorder.AudioSoundRecorder
+        asr.InitRecordingSystem()
+        Dim aca As New CoreAudio(asr)
+        Assert.True(aca.RecordingDevice.HasMicrophone)
+        Assert.Equal(1, aca.RecordingDevice.VirtualRecordingDevice_ID)
+    End Sub
+
+    <Fact>
     Public Sub OnlyTheFirstVirtualPairCounts_AndVirtualDefaultFallsBackToFirstRealDevice()
         DevicesFile("render|Line 2 (Zenvitor_AudioDevice B)|Line 2|Zenvitor_AudioDevice B",
                     "render|Headphones (USB)|Headphones|USB",

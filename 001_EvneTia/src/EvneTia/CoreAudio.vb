@@ -302,8 +302,13 @@ Namespace EvneTia
                                                 Dim StartIndex As Integer = .FullName.LastIndexOf("(") + 1
                                                 Dim length As Integer = .FullName.LastIndexOf(")") - StartIndex
 
-                                                .SoundCard = .FullName.Substring(StartIndex, length).Trim()
-                                                .Description = .FullName.Replace(String.Format("({0})", .SoundCard), "").Trim()
+                                                If length >= 0 Then
+                                                    .SoundCard = .FullName.Substring(StartIndex, length).Trim()
+                                                    .Description = .FullName.Replace(String.Format("({0})", .SoundCard), "").Trim()
+                                                Else
+                                                    .SoundCard = .FullName
+                                                    .Description = .FullName
+                                                End If
                                             End If
 
                                             If .SoundCard.Contains(ZenvitorAudioDevice) Then
@@ -645,7 +650,7 @@ Namespace EvneTia
                 Tools.Log("[DefaultDevice] [getDefaultPlaybackDevice] Use WaveLib")
                 ' Fallback that uses the name of WaveLib's default mixer device; it returns ""
                 ' when the mixer lists no devices.
-                Dim MyMixer As New WaveLib.AudioMixer.Mixer(WaveLib.AudioMixer.MixerType.Recording)
+                Dim MyMixer As New WaveLib.AudioMixer.Mixer(WaveLib.AudioMixer.MixerType.Playback)
                 If MyMixer.Devices.Count > 0 Then
                     Return MyMixer.Devices(MyMixer.DeviceIdDefault).ToString()
                 Else
@@ -662,6 +667,7 @@ Namespace EvneTia
                             RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Multimedia\Sound Mapper")
 
                             If (RegistryKey IsNot Nothing) Then
+                                RegistryKey.Close()
                                 ' The SoundMapper key already exists,
                                 ' so retrieve its Value.
                                 result = My.Computer.Registry.GetValue(xpRegisterKeySoundMapper, xpRegisterKeyNamePlayback, "")
@@ -677,7 +683,10 @@ Namespace EvneTia
                                 ' When the Sound Mapper key is missing, it is created and
                                 ' filled with the found device and PreferredOnly = 1, so later
                                 ' reads find a value.
-                                Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Multimedia\Sound Mapper")
+                                Dim CreatedKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Multimedia\Sound Mapper")
+                                If CreatedKey IsNot Nothing Then
+                                    CreatedKey.Close()
+                                End If
 
                                 Tools.Log("[DefaultDevice] [getDefaultPlaybackDevice] Use WaveLib")
                                 result = getXPDefaultDeviceUseWaveLib()
@@ -694,6 +703,7 @@ Namespace EvneTia
                         Dim cntDefaultDevice As Short = 0
                         ' The Multimedia role is read as the current default; DefaultGet fills
                         ' in its device index.
+                        ASR.CoreAudioDevices.Enum(enumCoreAudioDeviceStates.DeviceState_Active)
                         ASR.CoreAudioDevices.DefaultGet(enumCoreAudioDataFlows.DataFlow_Render, enumCoreAudioRoles.Role_Multimedia, cntDefaultDevice)
                         result = Tools.TrimByByte(ASR.CoreAudioDevices.DescGet(enumCoreAudioDataFlows.DataFlow_Render, cntDefaultDevice, enumCoreAudioDeviceNames.DeviceName_Friendly).Trim())
                     End If
@@ -800,7 +810,12 @@ Namespace EvneTia
                         result = DefaultDevice.toRealPlaybackDevice(PlaybackDevice)
                 End Select
 
-                ' This overwrites the switch result, so only the repeater outcome is returned.
+                If result = False Then
+                    DefaultDevice.toRealPlaybackDevice(PlaybackDevice)
+                    Return False
+                End If
+
+                ' Once the switch succeeded, only the repeater outcome is returned.
                 ' Any failure puts the real speakers back as default.
                 result = AudioRepeater.Start(RecordFrom, Me.AudioRepeaterArgs, RecordingDevice, PlaybackDevice)
                 If result = False Then
