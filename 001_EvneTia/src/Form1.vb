@@ -99,8 +99,8 @@ Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button1.Click
         With AudioSoundRecorder1
             'Create VU Meter
-            m_hWndVuMeterLeft = CreateVuMeter(Me.labelVuMeterLeft)
-            m_hWndVuMeterRight = CreateVuMeter(Me.labelVuMeterRight)
+            If m_hWndVuMeterLeft = IntPtr.Zero Then m_hWndVuMeterLeft = CreateVuMeter(Me.labelVuMeterLeft)
+            If m_hWndVuMeterRight = IntPtr.Zero Then m_hWndVuMeterRight = CreateVuMeter(Me.labelVuMeterRight)
 
             .SetRecordingMode(AudioSoundRecorder.enumRecordingModes.Progressive)
             .EncodeFormatForRecording = AudioSoundRecorder.enumEncodingFormats.WAV
@@ -120,6 +120,9 @@ Public Class Form1
             If cbRecordFromMicrophone.Checked = True And cbRecordFromSystemSound.Checked = True Then        'Record from Playback and Microphone.
                 aca.Start(RecordFrom.BothSystemAndDevice)
                 errcd = .StartFromDirectSoundDevice(aca.RecordingDevice.VirtualRecordingDevice_ID, aca.RecordingDevice.VirtualRecordingDevice_Channel_ID, "")
+            End If
+            If errcd <> 0 Then
+                Debug("Recording could not be started: " & errcd.ToString())
             End If
         End With
     End Sub
