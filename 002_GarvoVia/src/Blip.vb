@@ -46,6 +46,14 @@ Module Blip
 
             Dim api_url As String = String.Format("http://blip.tv/rss/flash/{0}", video_id)
             strPage = EasyHttp.Send(api_url)
+            If strPage = "" Then
+                vInfo.errInfo = ErrorMsg
+                Return vInfo
+            End If
+            If strPage.StartsWith("Exception") Then
+                vInfo.errInfo = strPage
+                Return vInfo
+            End If
 
             Dim urlVideo As String = ""
 
