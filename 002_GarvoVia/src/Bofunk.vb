@@ -20,8 +20,8 @@ Module Bofunk
             Dim video_urlTmp, filenameTmp As String
             filenameTmp = ""
 
-            ' The file name is read only inside this download-and-previews branch. With previews
-            ' off, or from another caller, filenameTmp stays "" and the generic error is returned.
+            ' The file name is read here when previews are shown. Otherwise it is read from the
+            ' thumbnail link below, so every caller can build the video address.
             If Func.from = FromType.Download Then
 
                 Dim title As String = Tools.getTitle(str)
@@ -38,6 +38,14 @@ Module Bofunk
                         filenameTmp = image_urlTmp.Substring(image_urlTmp.LastIndexOf("/") + 1)
                         filenameTmp = System.IO.Path.GetFileNameWithoutExtension(filenameTmp)
                     End If
+                End If
+            End If
+
+            If filenameTmp = "" Then
+                Dim thumbTmp As String = Tools.regGet(str, "thumb.*http.*jpg", True).Replace("'", "")
+                If thumbTmp <> "" Then
+                    thumbTmp = thumbTmp.Substring(thumbTmp.IndexOf("=") + 1).Trim()
+                    filenameTmp = System.IO.Path.GetFileNameWithoutExtension(thumbTmp.Substring(thumbTmp.LastIndexOf("/") + 1))
                 End If
             End If
 
