@@ -32,15 +32,15 @@ Module BullshitWorld
                 If GarvoVia.ShowImage Then
                     Dim image_urlTmp As String
                     image_urlTmp = "http://www.bullshitworld.com" + url_part.Replace(".flv", ".jpg")
-                    If image_urlTmp <> "" Then
+                    If url_part <> "" Then
                         vi.urlImage = image_urlTmp
                         vi.Image = Tools.GetImage(image_urlTmp)
                     End If
                 End If
             End If
 
-            url_part = "http://www.bullshitworld.com" + url_part
             If url_part <> "" Then
+                url_part = "http://www.bullshitworld.com" + url_part
                 vi.urlVideo = url_part.Trim
                 Return vi
             End If
