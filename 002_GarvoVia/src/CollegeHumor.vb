@@ -44,8 +44,10 @@ Class CollegeHumor
                 If Not (json_video(key:="youtubeId") Is Nothing) Then
                     Dim youtube_id_tmp As String
                     youtube_id_tmp = CType(json_video(key:="youtubeId"), String)
-                    Dim youtube_url As String = String.Format("http://www.youtube.com?v={0}", youtube_id_tmp)
-                    Return YouTube.GetInfo(youtube_url)
+                    If Not String.IsNullOrEmpty(youtube_id_tmp) Then
+                        Dim youtube_url As String = String.Format("http://www.youtube.com?v={0}", youtube_id_tmp)
+                        Return YouTube.GetInfo(youtube_url)
+                    End If
                 End If
             Catch ex As Exception
 
