@@ -25,10 +25,9 @@ Module CraveOnline
                 Return vi
             End If
 
-            Dim ms As New IO.MemoryStream(System.Text.Encoding.Default.GetBytes(str))
             Dim xmldoc As New XmlDocument
             xmldoc.XmlResolver = Nothing
-            xmldoc.Load(ms)
+            xmldoc.LoadXml(str)
             Dim node As XmlNode
             ' Only the first item is read. If the feed has no item, node is Nothing, the With
             ' block throws, and the exception message becomes the error.
