@@ -64,7 +64,7 @@ Public Class Dailymotion
             ' the loop below.
             If Tools.regGet(html, "(ld|sd|hq|hd|hd720|hd1080)URL", True) <> "" Then
                 Dim s As String = Tools.UrlDecode(Tools.regGet(html, "flashvars\s+=[\s\S]+?\}", True))
-                urls = Tools.regGetAll(s, """(ld|sd|hq|hd720|hd1080)URL"":""http.*?""")
+                urls = Tools.regGetAll(s, """(ld|sd|hq|hd|hd720|hd1080)URL"":""http.*?""")
             End If
             ' The HTML5 player JSON is read only when no flashvars links were found.
             If urls Is Nothing OrElse urls.Count = 0 Then
