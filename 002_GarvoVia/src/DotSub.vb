@@ -23,8 +23,8 @@ Module DotSub
                     Dim imgUrl As String = Tools.regGet(urlContents, "image_src.*""", True).Replace("""", "")
                     ' Keeps the text after the first "=" and prefixes the site host. If there is
                     ' no "=", IndexOf returns -1 and the whole match is kept.
-                    imgUrl = "http://dotsub.com" & imgUrl.Substring(imgUrl.IndexOf("=") + 1)
                     If imgUrl <> "" Then
+                        imgUrl = "http://dotsub.com" & imgUrl.Substring(imgUrl.IndexOf("=") + 1)
                         result.urlImage = imgUrl
                         result.Image = Tools.GetImage(imgUrl)
                     End If
