@@ -21,6 +21,7 @@ Public Class flvdotcn
             ' Preference order, best first. The outer loop walks this list, so the first listed
             ' quality found among the service's entries wins.
             Dim qualities As String() = New String() {"单段_高清_MP4", "单段_高清_FLV", "单段_标清_MP4", "分段_超清_MP4", "分段_高清_MP4", "分段_高清_FLV", "分段_标清_MP4", "分段_标清_FLV", "单段_高清_M3U8", "单段_标清_M3U8"}
+            Dim matched As Boolean = False
             For Each itm In qualities
                 For Each fileInfo As String In fileInfos
                     Dim quality As String = Tools.regGet(fileInfo, "<span class=""quality"">.*?</span>", True)
@@ -48,12 +49,12 @@ Public Class flvdotcn
                                 info.ism3u8 = True
                             End If
                         End If
+                        matched = True
                         Exit For
                     End If
                 Next
-                ' The search stops only once a single-file link is set. A segmented match leaves
-                ' urlVideo empty, so later qualities are still checked.
-                If Not info.urlVideo = "" Then
+                ' The search stops once any match is set, whether single-file or segmented.
+                If matched Then
                     Exit For
                 End If
             Next
@@ -72,12 +73,14 @@ Public Class flvdotcn
         Dim TotalFileSize As Long = 0
         Try
             For Each itm As String In urls
-                Dim tnum As String = EasyHttp.GetWebResponse(itm, Nothing).ContentLength
-                If IsNumeric(tnum) Then
-                    TotalFileSize = TotalFileSize + tnum
-                Else
-                    Return 0
-                End If
+                Using res = EasyHttp.GetWebResponse(itm, Nothing)
+                    Dim tnum As String = res.ContentLength
+                    If IsNumeric(tnum) AndAlso CLng(tnum) >= 0 Then
+                        TotalFileSize = TotalFileSize + tnum
+                    Else
+                        Return 0
+                    End If
+                End Using
             Next
         Catch ex As Exception
         End Try
@@ -329,12 +332,14 @@ Public Class FLVCDHelper
         Try
             If host.Contains("tudou.com") Then
                 For Each url As String In urls
-                    Dim tnum As String = EasyHttp.GetWebResponse(url, Nothing).ContentLength
-                    If IsNumeric(tnum) Then
-                        TotalFileSize = TotalFileSize + tnum
-                    Else
-                        Return 0
-                    End If
+                    Using res = EasyHttp.GetWebResponse(url, Nothing)
+                        Dim tnum As String = res.ContentLength
+                        If IsNumeric(tnum) AndAlso CLng(tnum) >= 0 Then
+                            TotalFileSize = TotalFileSize + tnum
+                        Else
+                            Return 0
+                        End If
+                    End Using
                 Next
             End If
         Catch ex As Exception
@@ -372,6 +377,7 @@ Public Class FLVCDHelper
             Dim _res = EasyHttp.GetWebResponse(v2href, Nothing)
             If Not _res Is Nothing Then
                 Dim _url As String = _res.ResponseUri.ToString
+                _res.Close()
                 Return _url
             End If
         ElseIf host.Contains("tudou.com") Then
