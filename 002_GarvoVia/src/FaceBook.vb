@@ -157,7 +157,10 @@ Public Class FaceBook
         Public Shared Function getVideoUrlFromHtml(ByVal html As String) As String
             Dim url As String
 
-            url = regGet(html, "hd_src|sd_src", True)
+            url = ""
+            Dim title As String = ""
+            Dim image_url As String = ""
+            FaceBook._real_extract("", html, title, image_url, url)
 
             Return url
         End Function
