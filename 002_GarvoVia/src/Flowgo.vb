@@ -61,7 +61,7 @@ Module flowgo
             End If
 
             If Not video_url = "" Then
-                info.urlVideo = UrlDecode(video_url)
+                info.urlVideo = video_url
                 Return info
             End If
 
