@@ -4,14 +4,17 @@ Public Class Form1
 
     Dim av As GarvoVia
     Dim VideoType As New GarvoVia
+    Dim strURL As String
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Button1.Enabled = False
         picImage.Image = Nothing
         rtbFlv.Clear()
         rtbPic.Clear()
         rtbTitle.Clear()
+        strURL = txtURL.Text
+        lblProgress.Text = "获取中..."
         Dim t As New Threading.Thread(AddressOf LoadVideo)
         t.Start()
-        lblProgress.Text = "获取中..."
     End Sub
 
 
@@ -19,22 +22,26 @@ Public Class Form1
 
         Dim vi As VideoInfo
 
-        vi = av.GetInfo(txtURL.Text)
-        picImage.Image = vi.Image
-        rtbFlv.Text = vi.urlVideo
-        rtbPic.Text = vi.urlImage
-        rtbTitle.Text = vi.Title
-        lblProgress.Text = "完成"
-        ' On error, the failure text replaces the completed status and the video address.
-        If vi.errInfo <> "" Then
-            lblProgress.Text = "获取失败"
-            rtbFlv.Text = vi.errInfo
-        End If
+        vi = av.GetInfo(strURL)
+        Me.Invoke(New System.Windows.Forms.MethodInvoker(
+            Sub()
+                picImage.Image = vi.Image
+                rtbFlv.Text = vi.urlVideo
+                rtbPic.Text = vi.urlImage
+                rtbTitle.Text = vi.Title
+                lblProgress.Text = "完成"
+                ' On error, the failure text replaces the completed status and the video address.
+                If vi.errInfo <> "" Then
+                    lblProgress.Text = "获取失败"
+                    rtbFlv.Text = vi.errInfo
+                End If
+                Button1.Enabled = True
+            End Sub))
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' LoadVideo runs on a worker thread and sets controls directly, so the cross-thread check
-        ' is turned off.
+        ' LoadVideo runs on a worker thread and updates controls through Invoke; the cross-thread
+        ' check is turned off.
         Control.CheckForIllegalCrossThreadCalls = False
         av = New GarvoVia
         Dim n As Int16
