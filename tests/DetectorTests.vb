@@ -107,6 +107,14 @@ Public Class DetectorTests
     End Sub
 
     <Fact>
+    Public Sub Record_filter_knows_m2v_and_excludes_a_listed_type_named_by_the_content_type_or_the_address()
+        Dim check = Function(url As String, type As String, exclude As String) GarvoVia.GarvoVia.CheckCanRecordContentType(url, type, "2048", 1, exclude <> "", exclude)
+        Assert.True(check("http://media.test/a.m2v", "application/octet-stream", ""))
+        Assert.False(check("http://media.test/a.swf", "application/x-shockwave-flash", "swf"))
+        Assert.False(check("http://media.test/a.flv", "application/octet-stream", "flv"))
+    End Sub
+
+    <Fact>
     Public Sub Advanced_recorder_shows_help_turns_rtmpsrv_lines_into_items_drops_short_streams_and_ends_rtmpsrv()
         Dim main = VideoDownloadCapture.My.MyProject.Forms.frmMain
         main.Show()

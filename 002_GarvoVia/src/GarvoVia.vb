@@ -839,8 +839,8 @@ Public Class GarvoVia
         ".h.264",
         ".dat",
         ".wmv",
-        "m1v",
-        "m2v",
+        ".m1v",
+        ".m2v",
         ".asf",
         ".vob",
         ".psp",
@@ -1158,6 +1158,7 @@ Public Class GarvoVia
                     If vi.SegmentVideoUrls Is Nothing Then
 
                         If Not vi.urlVideo = "" AndAlso EasyHttp.isValideVideoUrl(vi.urlVideo, "", "") Then
+                            Return vi
                         Else
                             Dim log As String = vi.getLogs
                             vi = YouTubeDLHelper.GetInfo(url)
@@ -1807,6 +1808,7 @@ Public Class GarvoVia
                     Dim m3u8url As String = VideoUrl
                     VideoUrl = Tools.regGet(resJSON, """url"":""http.*?m3u8""", True).Replace("\", "")
                     VideoUrl = Tools.regGet(VideoUrl, """http.*?m3u8""", True).Replace("""", "").Trim
+                    If VideoUrl = "" Then VideoUrl = m3u8url
 
                 End If
                 Return VideoUrl
@@ -1921,7 +1923,7 @@ Public Class GarvoVia
                             Dim excludeList() As String = exclude_type.Split(",")
                             If Not extname = "" Then
                                 For Each item In excludeList
-                                    If extname = item.ToLower.Trim Then
+                                    If extname.Trim("."c) = item.ToLower.Trim.Trim("."c) Then
                                         result = False
                                         Exit For
                                     End If
