@@ -35,9 +35,10 @@ Module Google
             Next
             Dim urlImage As String = UrlDecode(regGet(httpContent, "thumbnailUrl.*'")).Replace("'", "").Replace("thumbnailUrl\x3d", "")
             If Not urlImage = "" Then
-                ' If no backslash is left, IndexOf gives -1 and Substring throws. The Catch then
-                ' reports it as an exception.
-                urlImage = urlImage.Substring(0, urlImage.IndexOf("\"))
+                ' If no backslash is left, the whole link is kept as it is.
+                If urlImage.IndexOf("\") >= 0 Then
+                    urlImage = urlImage.Substring(0, urlImage.IndexOf("\"))
+                End If
                 videoInfo.urlImage = urlImage
                 videoInfo.Image = GetImage(urlImage)
             End If
