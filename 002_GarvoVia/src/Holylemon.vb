@@ -20,7 +20,7 @@ Module Holylemon
                 ' dropped. Example: "a-b--123.html" gives "a-b".
                 Dim title As String = url.Substring(url.LastIndexOf("/") + 1)
                 If title <> "" Then
-                    title = title.Substring(0, title.LastIndexOf("."))
+                    If title.Contains(".") Then title = title.Substring(0, title.LastIndexOf("."))
                     If title.Contains("--") Then
                         title = RemoveInvalidChars(title.Substring(0, title.LastIndexOf("--")))
                     End If
