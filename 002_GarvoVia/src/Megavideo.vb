@@ -24,6 +24,7 @@ Module Megavideo
                 emu_s & "&hd_un=" & emu_un & "&hd_k1=" & emu_k1 & "&hd_k2=" & emu_k2
             Dim response2 = EasyHttp.Send(apiUrl2).Replace("#", "")
             Dim flv As String = response2
+            If flv.StartsWith("Exception") Then flv = ""
             ' response3 is only checked for an empty or "Exception" reply. Otherwise execution
             ' continues with flv still empty.
             If flv = "" Then
