@@ -163,7 +163,7 @@ Class Narutoget
             Return videoUrl
         End If
 
-        Return videoUrl
+        Return ""
     End Function
 
 End Class
