@@ -35,7 +35,7 @@ Module PlentyofVideos
 
            
             ' Only wmv links are searched for, so the extension is set to wmv to match.
-            Dim videourl As String = regGet(Html, "http.*wmv", True)
+            Dim videourl As String = regGet(Html, "http[^""'\s<>]*wmv", True)
             If videourl <> "" Then
                 vi.ExtName = "wmv"
                 vi.urlVideo = videourl.Trim()
