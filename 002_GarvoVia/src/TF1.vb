@@ -49,6 +49,7 @@ Module TF1
 
             Dim myHttpWebResponse As System.Net.HttpWebResponse = myHttpWebRequest.GetResponse
             realUrl = myHttpWebResponse.ResponseUri.ToString
+            myHttpWebResponse.Close()
 
             If realUrl = "" Then
                 info.errInfo = ErrorMsg
