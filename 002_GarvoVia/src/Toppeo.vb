@@ -14,14 +14,15 @@ Module Toppeo
             Dim videoURL As String = regGet(html, "http.*flv", True).Replace(" ", "%20")
             If videoURL = "" Then videoinfo.errInfo = ErrorMsg : Return videoinfo
             Dim fileName As String = videoURL.Substring(videoURL.LastIndexOf("/") + 1)
-            Dim urlImage = "http://www.toppeo.com" + regGet(html, "/files/.*jpg", True).Replace(" ", "%20")
+            Dim urlImage As String = regGet(html, "/files/.*jpg", True).Replace(" ", "%20")
+            If urlImage <> "" Then urlImage = "http://www.toppeo.com" + urlImage
             ' The title and thumbnail are only filled in for downloads.
             If from = FromType.Download Then
                 If ShowImage AndAlso urlImage <> "" Then videoinfo.urlImage = urlImage : videoinfo.Image = GetImage(urlImage)
                 If title <> "" Then videoinfo.Title = title
             End If
             If videoURL <> "" Then
-                videoinfo.urlVideo = UrlDecode(videoURL)
+                videoinfo.urlVideo = Uri.UnescapeDataString(videoURL).Replace(" ", "%20")
                 Return videoinfo
             End If
             videoinfo.errInfo = ErrorMsg
