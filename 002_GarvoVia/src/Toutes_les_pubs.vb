@@ -3,7 +3,7 @@ Module Toutes_les_pubs
         Dim videoinfo As New VideoInfo
         Try
             ' The scheme is added so that New Uri below accepts an address typed without it.
-            If Not url.StartsWith("http://") Then url = "http://" & url
+            If Not url.StartsWith("http://") AndAlso Not url.StartsWith("https://") Then url = "http://" & url
             Dim html As String = EasyHttp.Send(url)
             If html = "" Then videoinfo.errInfo = ErrorMsg : Return videoinfo
             If html.StartsWith("Exception") Then videoinfo.errInfo = html : Return videoinfo
