@@ -2,7 +2,7 @@ Imports System.Web
 
 Public Class Utils
     Public Shared Function GetParentUriString(uri As Uri) As String
-        Return uri.AbsoluteUri.Remove(uri.AbsoluteUri.Length - uri.Segments(uri.Segments.Length - 1).Length - uri.Query.Length)
+        Return uri.AbsoluteUri.Remove(uri.AbsoluteUri.Length - uri.Segments(uri.Segments.Length - 1).Length - uri.Query.Length - uri.Fragment.Length)
     End Function
 
     Public Class INI
