@@ -166,6 +166,7 @@ Public Class VideoInfo
                     Dim response As Net.HttpWebResponse = EasyHttp.GetWebResponse(url, Nothing)
                     If response Is Nothing Then
                         sb.Append(String.Format("{0} -> {1} ,{2}, {3} ", idx, "error", "could not get response", url))
+                        queryLog = sb.ToString()
                         Return 0
                     End If
                     If response.StatusCode = Net.HttpStatusCode.OK Then
@@ -174,6 +175,7 @@ Public Class VideoInfo
                     Else
                         sb.Append(String.Format("{0} -> {1} ,{2}:{3}, {4} ", idx, "error", response.StatusCode, response.StatusDescription, url))
                     End If
+                    response.Close()
                     sb.Append(vbCrLf)
                     idx += 1
                 Next
