@@ -32,7 +32,7 @@ Friend Class Wideo
                 vInfo.errInfo = Func.ErrorMsg
                 Return vInfo
             End If
-            Dim post As String = String.Format("playerKey={0}&language_code=fr&player_type=kp&request_verbose=false&sig={1}", "", "")
+            Dim post As String = String.Format("playerKey={0}&language_code=fr&player_type=kp&request_verbose=false&sig={1}", playerKey, sig)
             Dim url1 As String = "http://api.kewego.com/config/getStreamInit/"
             result = EasyHttp.Send(url1, post, EasyHttp.HTTPMethod.POST)
 
@@ -52,8 +52,9 @@ Friend Class Wideo
             node = xml.SelectSingleNode("/kewego_response/message")
             Dim urlVideo As String = Tools.UrlDecode(node("videoStream").InnerText.Trim)
             ' The extension is read from the part before "?". For example, ".../clip.mp4?x=1"
-            ' gives "mp4". An address without "?" makes Substring throw.
-            Dim ext As String = urlVideo.Substring(0, urlVideo.LastIndexOf("?"))
+            ' gives "mp4". An address without "?" is read whole.
+            Dim ext As String = urlVideo
+            If ext.Contains("?") Then ext = ext.Substring(0, ext.LastIndexOf("?"))
             ext = ext.Substring(ext.LastIndexOf(".") + 1).Trim
             If urlVideo <> "" Then
                 vInfo.ExtName = ext
