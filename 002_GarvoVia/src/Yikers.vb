@@ -21,10 +21,9 @@ Module Yikers
             End If
 
 
-            Dim stream As New MemoryStream(System.Text.Encoding.Default.GetBytes(Html))
             Dim doc As New XmlDocument()
             doc.XmlResolver = Nothing
-            doc.Load(stream)
+            doc.LoadXml(Html)
             ' Only the video entry whose crypId equals the id is used, and flv8 gives the link.
             ' With no match the lookup fails.
             Dim nodes As XmlNodeList = doc.SelectNodes("/flvplayer/video_playlist/video")
@@ -44,7 +43,8 @@ Module Yikers
             ' extension. This replaces the title read from the XML.
             If from = FromType.Download Then
                 txt = url.Substring(url.LastIndexOf("/") + 1)
-                txt = RemoveInvalidChars(txt.Substring(0, txt.LastIndexOf(".")))
+                If txt.LastIndexOf(".") >= 0 Then txt = txt.Substring(0, txt.LastIndexOf("."))
+                txt = RemoveInvalidChars(txt)
                 If txt <> "" Then
                     vi.Title = txt
                 End If
