@@ -36,7 +36,9 @@ Public Class YouTubeDLHelper
         Try
             If File.Exists(exeFile) Then
                 Dim arguments As String = "--version"
-                Dim myProcess As New Process
+                SyncLock versionLock
+                VersionOutput = ""
+                Using myProcess As New Process
                 With myProcess.StartInfo
                     .FileName = exeFile
                     .UseShellExecute = False
@@ -55,12 +57,14 @@ Public Class YouTubeDLHelper
                     .BeginErrorReadLine()
                     .WaitForExit()
                 End With
+                End Using
                 VersionOutput = Tools.regGet(VersionOutput, "[\d\.]+", True)
                 If VersionOutput <> "" Then
                     Dim retStr = VersionOutput.Split(".")
                     Dim verStr = retStr(0) + retStr(1) + retStr(2)
                     Return UInteger.Parse(verStr)
                 End If
+                End SyncLock
             End If
         Catch ex As Exception
 
@@ -71,6 +75,7 @@ Public Class YouTubeDLHelper
 
     Private Shared CurrentVersion As UInteger = 0
     Public Shared VersionOutput As String = ""
+    Private Shared ReadOnly versionLock As New Object
     Public Shared Sub Update()
         Dim updateThread As New Thread(AddressOf _update)
         updateThread.Start()
@@ -116,17 +121,19 @@ Public Class YouTubeDLHelper
 
     Private Shared Sub DownloadUpdateFile()
         Try
-            Dim wc As New WebClient
-            updateTempFile = System.IO.Path.GetTempFileName() + ".exe"
-            wc.DownloadFile(updateUrl, updateTempFile)
+            Using wc As New WebClient
+                updateTempFile = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName() + ".exe")
+                wc.DownloadFile(updateUrl, updateTempFile)
+            End Using
 
             Dim ver As UInteger = GetVersion(updateTempFile)
             If ver > CurrentVersion Then
                 Try
-                    File.Copy(updateTempFile, commDirFile)
+                    File.Copy(updateTempFile, commDirFile, True)
                     commFileVersion = ver
+                    File.Delete(updateTempFile)
                 Catch ex As Exception
-                    File.Copy(updateTempFile, commDirUpdateFile)
+                    File.Copy(updateTempFile, commDirUpdateFile, True)
                     updateTimer = New Timers.Timer()
                     updateTimer.Interval = 3000
                     AddHandler updateTimer.Elapsed, New System.Timers.ElapsedEventHandler(AddressOf updateTimerTicker)
@@ -146,6 +153,9 @@ Public Class YouTubeDLHelper
             End If
             File.Move(updateTempFile, commDirFile)
             updateTimer.Stop()
+            commFileVersion = 0
+            appFileVersion = 0
+            File.Delete(commDirUpdateFile)
         Catch ex As Exception
         End Try
     End Sub
@@ -169,7 +179,7 @@ Public Class YouTubeDLHelper
         Dim vi As New VideoInfo()
         vi.urlSource = url
         Try
-            vi.cookiePath = System.IO.Path.GetTempFileName() + ".txt"
+            vi.cookiePath = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName() + ".txt")
 
 
             Dim argument As String
@@ -236,7 +246,10 @@ Public Class YouTubeDLHelper
 
 
             argument = String.Format(" --dump-json --no-playlist ""{0}"" --cookies ""{1}"" {2}", EscapeArgument(url), vi.cookiePath, userNameArgument)
-            Dim myProcess As New Process
+            Dim output As String = Nothing
+            SyncLock getInfoLock
+            jsonOutput = Nothing
+            Using myProcess As New Process
             With myProcess.StartInfo
                 .FileName = YouTubeDLFile
                 .UseShellExecute = False
@@ -255,9 +268,12 @@ Public Class YouTubeDLHelper
                 .BeginErrorReadLine()
                 .WaitForExit()
             End With
+            End Using
+            output = jsonOutput
+            End SyncLock
 
             vi.addLogs("video helper support...")
-            Dim json As String = Tools.regGet(jsonOutput, "\{.*\}", True)
+            Dim json As String = Tools.regGet(output, "\{.*\}", True)
             If json <> "" Then
                 Dim jsonObj As JObject = JObject.Parse(json)
                 If jsonObj IsNot Nothing Then
@@ -336,22 +352,28 @@ Public Class YouTubeDLHelper
 
                 End If
             Else
-                vi.errInfo = jsonOutput
+                vi.errInfo = output
             End If
         Catch ex As Exception
-
+            vi.errInfo = ex.Message
         End Try
         Return vi
     End Function
     Private Shared jsonOutput As String = Nothing
+    Private Shared ReadOnly getInfoLock As New Object
+    Private Shared ReadOnly jsonOutputLock As New Object
 
     Private Shared Sub GetDumpJsonOutputDataHandler(ByVal sendingProcess As Object, ByVal outLine As DataReceivedEventArgs)
         If Not String.IsNullOrEmpty(outLine.Data) Then
             Dim row As String = outLine.Data.ToString.Trim
+            SyncLock jsonOutputLock
+            If row.StartsWith("{") OrElse jsonOutput Is Nothing OrElse Not jsonOutput.StartsWith("{") Then
             jsonOutput = row
             jsonOutput = jsonOutput.Replace("youtube_dl", "ZenvitorDownloder")
             jsonOutput = jsonOutput.Replace("please report this issue on https://yt-dl.org/bug . Make sure you are using the latest version; type  youtube-dl -U  to update. Be sure to call youtube-dl with the --verbose flag and include its complete output.", "")
             jsonOutput = jsonOutput.Replace("https://yt-dl.org/bug", "http://www.vendor.example/support")
+            End If
+            End SyncLock
 
         End If
 
