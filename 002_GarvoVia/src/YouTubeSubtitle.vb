@@ -21,7 +21,11 @@ Public Class YouTubeSubtitle
         ' A reply starting with "Exception" is treated as a failed request.
         If Not (str_sub = "" OrElse str_sub.StartsWith("Exception")) Then
             Dim xml As New Xml.XmlDocument()
-            xml.Load(Tools.GetStreamFromString(str_sub))
+            Try
+                xml.Load(Tools.GetStreamFromString(str_sub))
+            Catch ex As Xml.XmlException
+                Return Nothing
+            End Try
             Dim listNode As Xml.XmlNodeList = xml.SelectNodes("/transcript_list/track")
             If listNode.Count > 0 Then
                 For Each subNode As Xml.XmlNode In listNode
@@ -44,7 +48,7 @@ Public Class YouTubeSubtitle
         End If
         If Not (sub_array Is Nothing OrElse sub_array.Length <= 0) Then
             For Each sa As subtitleInfo In sub_array
-                Dim surl As String = String.Format("http://www.youtube.com/api/timedtext?lang={0}&v={1}&fmt={2}&name={3}", sa.code, videoID, "srt", sa.name)
+                Dim surl As String = String.Format("http://www.youtube.com/api/timedtext?lang={0}&v={1}&fmt={2}&name={3}", sa.code, videoID, "srt", Uri.EscapeDataString(sa.name))
                 sa.subUrl = surl
                 ' One request per track. The reply is stored unchecked, so it may be failure text
                 ' rather than subtitles.
