@@ -83,13 +83,13 @@ Public Class ZenvitorMP3
                         For Each s As String In regArray
                             s = Tools.regGet(s, "\d+", True)
                             If IsNumeric(s) Then
-                                If Not slp.ContainsKey(s) Then
-                                    slp.Add(s, s)
+                                If Not slp.ContainsKey(CInt(s)) Then
+                                    slp.Add(CInt(s), s)
                                 End If
                             End If
                         Next
                         If slp.Count > 0 Then
-                            ' Keys are strings, so the last one is the greatest in string order.
+                            ' Keys are numbers, so the last one is the greatest page number.
                             Dim pcount As Integer = CInt(slp.GetByIndex(slp.Keys.Count - 1))
                             If pagenumber = pcount Then
                                 E_Search = True
