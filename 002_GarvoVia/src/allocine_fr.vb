@@ -9,8 +9,9 @@ Public Class allocine_fr
             id_1 = Tools.regGet(id_1, "\d+")
             id_2 = Tools.regGet(id_2, "\d+")
 
-            ' If either ID is missing, an empty VideoInfo is returned with no errInfo.
+            ' If either ID is missing, a VideoInfo carrying only errInfo is returned.
             If id_1 = "" Or id_2 = "" Then
+                vInfo.errInfo = ErrorMsg
                 Return vInfo
             End If
             Dim video_url As String = String.Format("http://www.allocine.fr/ws/AcVisiondata.ashx?media={0}&ref={1}&typeref=film", id_1, id_2)
