@@ -130,11 +130,14 @@ Public Class b9dm
 
             If webResponse.StatusCode = HttpStatusCode.OK Then
                 size += webResponse.ContentLength
+                webResponse.Close()
             Else
+                webResponse.Close()
                 Dim webResponse2 As HttpWebResponse = EasyHttp.GetWebResponse(v)
                 If webResponse2 IsNot Nothing AndAlso webResponse2.StatusCode = HttpStatusCode.OK Then
                     size += webResponse2.ContentLength
                 End If
+                If webResponse2 IsNot Nothing Then webResponse2.Close()
             End If
 
         Next
