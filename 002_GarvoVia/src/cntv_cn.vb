@@ -131,6 +131,11 @@ Public Class cntv_cn
                 End If
             Next
 
+            If urls Is Nothing Then
+                info.errInfo = ErrorMsg
+                Return info
+            End If
+
             info.SegmentVideoUrls = urls
 
             ' urlVideo is only set when the hd set holds a single chapter. Multi-part videos are
