@@ -64,7 +64,7 @@ Class cspanVideo
                 Dim xmlUrl As String = String.Format("http://www.c-span.org//common/services/flashXml.php?programid={0}", videoId)
                 Dim xmlHtml As String = EasyHttp.Send(xmlUrl).Trim()
                 If xmlHtml <> "" Then
-                    Dim m3u8Url As String = Tools.regGet(xmlHtml, "mp4:.*?mp4").Replace("mp4:", "")
+                    urlVideo = Tools.regGet(xmlHtml, "mp4:.*?mp4").Replace("mp4:", "")
                 End If
             End If
 
