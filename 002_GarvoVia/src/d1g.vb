@@ -23,7 +23,7 @@ Public Class d1g
 
             Dim videoInfo As String = Tools.regGet(Tools.regGet(html, "var\s+videoFile[\s\=].*", True), "'.*'", True)
             Dim type As String = Tools.regGet(videoInfo, "'[\s\+]+fileType[\s\+]+'", True)
-            Dim urlVideo As String = videoInfo.Replace(type, "mp4").Replace("'", "").Replace("""", "").Trim
+            Dim urlVideo As String = If(String.IsNullOrEmpty(type), videoInfo, videoInfo.Replace(type, "mp4")).Replace("'", "").Replace("""", "").Trim
             If urlVideo <> "" Then
                 vi.urlVideo = Tools.UrlDecode(urlVideo)
                 Return vi
