@@ -71,11 +71,12 @@ Module Metacafe
                 Dim res = EasyHttp.GetWebResponse(urlswf)
                 If res IsNot Nothing Then
                     Dim rtn = Tools.UrlDecode(res.ResponseUri.ToString())
+                    res.Close()
                     If rtn <> "" Then
                         videoUrl = Tools.getUrl(Tools.regGet(rtn, """mediaURL"":""http.*?""").Replace("\", "").Trim())
                         Dim titleTmp = Tools.RemoveInvalidChars(Tools.regGet(rtn, "title=.*?&").Replace("title=", "").Replace("&", "").Trim())
-                        ' Replaces any title found earlier, even with an empty string.
-                        vi.Title = titleTmp
+                        ' Replaces any title found earlier, unless the new one is empty.
+                        If titleTmp <> "" Then vi.Title = titleTmp
                     End If
                 End If
             End If
