@@ -38,7 +38,7 @@ Module Min5
                 ' makes String.Replace throw, which ends in the outer Catch.
                 Dim videoUrl2 As String = videoUrl.Replace(playlist, playlist + "_1")
                 Dim videoUrl3 As String = videoUrl.Replace(playlist, playlist + "_2")
-                Dim res As HttpWebResponse
+                Dim res As HttpWebResponse = Nothing
                 Try
                     res = EasyHttp.GetWebResponse(videoUrl3)
                     ' "_2" is returned only on a 202 status. Any other status or a failed
@@ -50,6 +50,8 @@ Module Min5
                     End If
                 Catch exx As Exception
 
+                Finally
+                    If res IsNot Nothing Then res.Close()
                 End Try
                 vi.urlVideo = videoUrl2
                 Return vi
