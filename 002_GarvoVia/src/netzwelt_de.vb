@@ -11,9 +11,10 @@ Public Class netzwelt_de
         Dim info As New VideoInfo
 
         Try
-            ' The first run of 4 to 10 digits in the page address is the video ID; an ID of 84762
-            ' gives the XML file 84762.xml.
+            ' The first run of 4 to 10 digits in the page address is the video ID, else the page's
+            ' id_rough value is; an ID of 84762 gives the XML file 84762.xml.
             Dim id = regGet(url, "\d{4,10}")
+            If (id = "") Then id = regGet(regGet(Send(url), "id_rough=""\d{4,10}"""), "\d{4,10}")
             ' Without an ID the info is returned with neither address nor errInfo.
             If (id = "") Then Return info
             Dim xmlUrl As String = String.Format("http://www.netzwelt.de/xml/video/{0}.xml", id)
@@ -22,7 +23,7 @@ Public Class netzwelt_de
             Dim image As String = regGet(html, "http[\/\:\w\.\&]+.jpg")
             Dim vUrl As String
             ' The address is the text between the first <url> and </url> tags.
-            vUrl = copyBetween(html, "<url>", "</url>").Replace("&amp;", "")
+            vUrl = copyBetween(html, "<url>", "</url>").Replace("&amp;", "&")
             If (ShowImage) Then
                 If image <> "" Then
                     info.urlImage = image
