@@ -12,9 +12,10 @@ Public Class nhkorjp
             Dim html As String
             ' WebClient is used so the page can be decoded as Shift-JIS; a failed download throws
             ' into the catch instead of returning "Exception" text.
-            Dim wc As WebClient = New WebClient
-            wc.Encoding = Encoding.GetEncoding("shift-jis")
-            html = wc.DownloadString(url)
+            Using wc As WebClient = New WebClient
+                wc.Encoding = Encoding.GetEncoding("shift-jis")
+                html = wc.DownloadString(url)
+            End Using
             If (html = "") Then
                 info.errInfo = ErrorMsg
                 Return info
