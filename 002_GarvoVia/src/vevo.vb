@@ -109,6 +109,7 @@ Public Class vevo
                 If pageUri.AbsolutePath.StartsWith("/watch") Then
                     If pageUri.Segments.Length >= 5 Then
                         title = Tools.RemoveInvalidChars(String.Format("{0} - {1} - {2}", pageUri.Segments(2), pageUri.Segments(3), pageUri.Segments(4)))
+                        info.Title = title
                     End If
                 End If
                 'statusCode=2
