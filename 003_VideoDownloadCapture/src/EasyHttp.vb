@@ -27,10 +27,10 @@ Public Class EasyHttp
             ' one call only.
             UserAgent = "Mozilla/5.0 (Windows NT 6.1; rv:32.0) Gecko/20100101 Firefox/32.0"
         End With
-        ' A body is sent only for POST with data and no caller content type; in every other case
-        ' no body is written.
-        If Method = HTTPMethod.HTTP_POST AndAlso PostData <> "" AndAlso ContentType = "" Then
-            ContentType = "application/x-www-form-urlencoded"
+        ' A body is sent only for POST with data; when no content type is given, form encoding
+        ' is used. In every other case no body is written.
+        If Method = HTTPMethod.HTTP_POST AndAlso PostData <> "" Then
+            If ContentType = "" Then ContentType = "application/x-www-form-urlencoded"
             ' ASCII encoding turns characters outside ASCII into '?'.
             sdata = Encoding.GetBytes(PostData)
             With Request
