@@ -44,6 +44,7 @@ Public Class SearchItem
                 If _image_url <> "" Then
                     ''new thread
                     Dim oThread As New Thread(AddressOf LoadPic)
+                    oThread.IsBackground = True
                     oThread.Start()
                 End If
             End If
@@ -90,7 +91,11 @@ Public Class SearchItem
             ' Runs on the worker thread started in the constructor. On any failure the error is
             ' logged, and the designer placeholder and a Nothing Image property remain.
             _image = Tools.GetImageFromUrl(_image_url)
-            picImage.Image = _image
+            If picImage.InvokeRequired Then
+                picImage.BeginInvoke(New Action(Sub() picImage.Image = _image))
+            Else
+                picImage.Image = _image
+            End If
         Catch ex As Exception
             Tools.log(ex.ToString, True)
         End Try
