@@ -16,6 +16,10 @@ Public Class SystemOperation
     Private Shared Function GetCurrentProcess() As IntPtr
     End Function
 
+    <DllImport("kernel32.dll", SetLastError:=True)>
+    Private Shared Function CloseHandle(ByVal h As IntPtr) As Boolean
+    End Function
+
     Private Const SE_PRIVILEGE_ENABLED As Integer = &H2
     Private Const TOKEN_QUERY As Integer = &H8
     Private Const TOKEN_ADJUST_PRIVILEGES As Integer = &H20
@@ -65,6 +69,7 @@ Public Class SystemOperation
         b = AdjustTokenPrivileges(htok, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
         ' Without EWX_FORCE, running applications may hold up the shutdown.
         b = ExitWindowsEx(EWX_SHUTDOWN, 0)
+        If htok <> IntPtr.Zero Then CloseHandle(htok)
     End Sub
 
     ''' <summary>
@@ -82,6 +87,7 @@ Public Class SystemOperation
         b = LookupPrivilegeValue(Nothing, SE_SHUTDOWN_NAME, tp.Luid)
         b = AdjustTokenPrivileges(htok, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
         b = ExitWindowsEx(EWX_REBOOT, 0)
+        If htok <> IntPtr.Zero Then CloseHandle(htok)
     End Sub
 
 
