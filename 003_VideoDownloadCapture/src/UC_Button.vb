@@ -159,6 +159,7 @@ Public Class UC_Button
         ' bottom.
         Dim pe As Pen = New Pen(fore_color, 2)
         mGraphics.DrawRectangle(pe, New Rectangle(0, 0, Me.Width, Me.Height))
+        pe.Dispose()
 
     End Sub
 
