@@ -215,6 +215,7 @@ Public Class UC_Screen_ResizeControl
 
             ' Top moves first and Height shrinks by the same amount, which keeps the bottom edge
             ' fixed.
+            If Y > Me.Height - Me.MinimumSize.Height Then Y = Me.Height - Me.MinimumSize.Height
             Me.Top = Me.Top + Y
             Me.Height = Me.Height - Y
             If Me.Height > Me.ParentPanel.Height Then Me.Height = Me.ParentPanel.Height
@@ -242,6 +243,7 @@ Public Class UC_Screen_ResizeControl
             If Me.Width = Me.MinimumSize.Width And X >= 0 Then
                 Exit Sub
             End If
+            If X > Me.Width - Me.MinimumSize.Width Then X = Me.Width - Me.MinimumSize.Width
             Me.Left = Me.Left + X
             Me.Width = Me.Width - X
             If Me.Width > Me.ParentPanel.Width Then Me.Width = Me.ParentPanel.Width
@@ -335,9 +337,11 @@ Public Class UC_Screen_ResizeControl
             If Me.Height = Me.MinimumSize.Height And Y >= 0 Then
                 Exit Sub
             End If
+            If Y > Me.Height - Me.MinimumSize.Height Then Y = Me.Height - Me.MinimumSize.Height
             Me.Top = Me.Top + Y
             Me.Height = Me.Height - Y
 
+            If X > Me.Width - Me.MinimumSize.Width Then X = Me.Width - Me.MinimumSize.Width
             Me.Left = Me.Left + X
             Me.Width = Me.Width - X
             ' No Re_Size is raised here during the drag. The Resize handler still raises it
@@ -372,6 +376,7 @@ Public Class UC_Screen_ResizeControl
                 Me.Height = Me.Height - (Me.Top - downLimit)
             End If
 
+            If X > Me.Width - Me.MinimumSize.Width Then X = Me.Width - Me.MinimumSize.Width
             Me.Left = Me.Left + X
             Me.Width = Me.Width - X
             Me.Height = Me.Height + Y
@@ -412,6 +417,7 @@ Public Class UC_Screen_ResizeControl
                 Exit Sub
             End If
 
+            If Y > Me.Height - Me.MinimumSize.Height Then Y = Me.Height - Me.MinimumSize.Height
             Me.Top = Me.Top + Y
             Me.Height = Me.Height - Y
 
