@@ -18,6 +18,8 @@ Public Class Update_AMV_Header
             myStream.Close()
         Catch ex As Exception
             log(ex.ToString, True)
+            If myStream IsNot Nothing Then myStream.Close()
+            Throw
         End Try
     End Sub
 
@@ -33,6 +35,7 @@ Public Class Update_AMV_Header
             myStream.Flush()
         Catch ex As Exception
             log(ex.ToString, True)
+            Throw
         End Try
     End Sub
 End Class
