@@ -30,6 +30,7 @@ Public Class Mplayer
     End Enum
     Public Property LogOutputData As Text.StringBuilder
     Private p As Process = Nothing
+    Private ReadOnly log_lock As New Object
     Private player_path As String = Application.StartupPath + "\ZenvitorPlayer.dll"
     Private player_handle As IntPtr
     Public Property full_name As String = String.Empty
@@ -79,7 +80,7 @@ Public Class Mplayer
 
             Dim EffectStr = ""
             If Effect.Enabled Then
-                EffectStr = String.Format(" -contrast {0} -brightness {1} -saturation {2} -delay {3}", Effect.Contrast, Effect.Brightness, Effect.Saturation, Effect.AudioDelay)
+                EffectStr = String.Format(Globalization.CultureInfo.InvariantCulture, " -contrast {0} -brightness {1} -saturation {2} -delay {3}", Effect.Contrast, Effect.Brightness, Effect.Saturation, Effect.AudioDelay)
             End If
 
             Dim CropStr = ""
@@ -99,16 +100,16 @@ Public Class Mplayer
                     If Subtitle.SubtitleFile <> "" Then
                         Dim filename = Subtitle.SubtitleFile.Replace("\", "/")
                         ' Encoding is appended to "cp", so 1252 becomes -subcp cp1252.
-                        SubTitleStr = String.Format(" -subfont-autoscale 3 -sub ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", filename, font_path, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
+                        SubTitleStr = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -sub ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", filename, font_path, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
                     Else
                         SubTitleStr = String.Format(" -font ""{0}"" -subcp cp{1} ", Subtitle.FontPath.Replace("\", "/"), Subtitle.Encoding)
                     End If
                 Else '固定字幕+内存字幕
-                    SubTitleStr = String.Format(" -subfont-autoscale 3 -sid ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", Subtitle.SubtitleID, font_path, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
+                    SubTitleStr = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -sid ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", Subtitle.SubtitleID, font_path, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
                 End If
             Else
                 ' With subtitles disabled, the font and code page are still passed.
-                SubTitleStr = String.Format(" -subfont-autoscale 3 -font ""{0}"" -subcp cp{1} -subfont-text-scale {2} ", font_path, Subtitle.Encoding, Subtitle.Size)
+                SubTitleStr = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -font ""{0}"" -subcp cp{1} -subfont-text-scale {2} ", font_path, Subtitle.Encoding, Subtitle.Size)
             End If
 
             Dim Source_argument = player_basic_args.Replace("{wid}", player_handle.ToString).Replace("{file}", """" + full_name + """").Replace("{vo}", getVO()).Replace("{volume}", Volume)
@@ -136,7 +137,10 @@ Public Class Mplayer
     ''' </summary>
     Public Sub Play()
         Try
-            LogOutputData.Append(player_arguments + vbCrLf)
+            SyncLock log_lock
+                LogOutputData.Append(player_arguments + vbCrLf)
+            End SyncLock
+            ReleaseProcess()
             p = New Process
             With p.StartInfo
                 .FileName = player_path
@@ -177,7 +181,9 @@ Public Class Mplayer
                 ' Lines starting with "A:" are left out of the log. Every other stdout and stderr
                 ' line is appended.
                 If Tools.regGet(output, "^A:") = "" Then
-                    LogOutputData.Append(output + vbCrLf)
+                    SyncLock log_lock
+                        LogOutputData.Append(output + vbCrLf)
+                    End SyncLock
                 End If
                 If Tools.regGet(output, "\*\*\*[\s\w\'\.]+\*\*\*") <> "" Then
                     ' Only a file name like shot0001.png is parsed from the line, so it is
@@ -201,9 +207,23 @@ Public Class Mplayer
     ''' </summary>
     Private Sub WriteCommand(command As String)
         If p IsNot Nothing Then
-            p.StandardInput.WriteLine(command)
-            p.StandardInput.Flush()
+            Try
+                p.StandardInput.WriteLine(command)
+                p.StandardInput.Flush()
+            Catch ex As IO.IOException
+                log(ex.ToString, True)
+            End Try
         End If
+    End Sub
+    Private Sub ReleaseProcess()
+        If p Is Nothing Then Return
+        Try
+            If Not p.HasExited Then p.Kill()
+        Catch ex As Exception
+            log(ex.ToString, True)
+        End Try
+        p.Dispose()
+        p = Nothing
     End Sub
     Private Sub KillMplayer()
         Try
@@ -211,6 +231,7 @@ Public Class Mplayer
             If p IsNot Nothing Then
                 ' MplayerHasExited is raised below even when there was no process to kill.
                 If Not p.HasExited Then p.Kill()
+                p.Dispose()
             End If
             p = Nothing
             RaiseEvent MplayerHasExited()
@@ -227,7 +248,7 @@ Public Class Mplayer
         Dim percent = value / total * 100
         seekAsPercent = True
         If seekAsPercent Then
-            WriteCommand((String.Format("seek {0} {1}", percent, 1)))
+            WriteCommand((String.Format(Globalization.CultureInfo.InvariantCulture, "seek {0} {1}", percent, 1)))
         Else
             WriteCommand((String.Format("seek {0} {1}", value, 2)))
         End If
@@ -262,7 +283,7 @@ Public Class Mplayer
         Catch ex As Exception
             log(ex.ToString, True)
         Finally '防止mplayer自己已退出，但Stop中出现错误无法杀进程
-            KillMplayer()
+            If p IsNot Nothing Then KillMplayer()
         End Try
     End Sub
     Public Sub Quit()
@@ -311,7 +332,7 @@ Public Class Mplayer
     End Sub
 
     Public Sub SetAudioDelay(secs As Double)
-        WriteCommand(String.Format("audio_delay {0} 1", secs))
+        WriteCommand(String.Format(Globalization.CultureInfo.InvariantCulture, "audio_delay {0} 1", secs))
         If PlayStatus = MediaStatus.Paused Then
             PlayStatus = MediaStatus.Playing
         End If
