@@ -20,10 +20,11 @@ Public Class commMain
         Dim g As Graphics = e.Graphics
         g.SmoothingMode = SmoothingMode.HighQuality
         g.Clear(colorBack)
-        Dim p As New Pen(colorBorder, 1)
+        Using p As New Pen(colorBorder, 1)
         ' DrawRectangle covers Width+1 by Height+1 pixels, so the pen width is subtracted to keep
         ' the right and bottom edges inside the panel.
         g.DrawRectangle(p, New Rectangle(0, 0, Me.Width - p.Width, Me.Height - p.Width))
+        End Using
     End Sub
 
 End Class
