@@ -118,6 +118,8 @@ Public Class commform
         End If
 
         If _ShowMinButton = True And _ShowMaxButton = True Then
+            ' Min sits left of max 6 px apart, as the designer places them: 461-17-6 = 438.
+            btnMin.Left = btnMax.Left - btnMin.Width - 6
             lblTitle.Width = btnMin.Left - lblTitle.Left - 5
         End If
 
