@@ -60,8 +60,8 @@ Public Class ctl_account
     End Property
 
     Public Sub ChangeLanguage()
-        llShowPass.Text = Lang.optShowPassword
-        llShowViewPass.Text = Lang.optShowPassword
+        llShowPass.Text = If(txtPass.PasswordChar = ControlChars.NullChar, Lang.optHidePassword, Lang.optShowPassword)
+        llShowViewPass.Text = If(txtViewPass.PasswordChar = ControlChars.NullChar, Lang.optHidePassword, Lang.optShowPassword)
         Me.lblLogin.Text = Lang.optLogin & ":"
         Me.lblPass.Text = Lang.optPassword & ":"
 
