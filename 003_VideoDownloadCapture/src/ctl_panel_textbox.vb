@@ -36,17 +36,20 @@ Public Class ctl_panel_textbox
         Dim darkGray = New Pen(Color.FromArgb(233, 233, 233))
         Dim rectDarkGray = New Rectangle(3, 3, Me.Width - 7, Me.Height - 7)
         mgraphics.DrawRectangle(darkGray, rectDarkGray)
+        white.Dispose() : lightGray.Dispose() : gray.Dispose() : darkGray.Dispose()
         
         '(布局)
         '修补阴影
-        mgraphics.DrawLine(New Pen(Color.FromArgb(240, 240, 240)), 3, Me.Height - 3, 4, Me.Height - 3)
-        ' These lines repaint the lower and right edges of the frames lighter than the top and
-        ' left.
-        mgraphics.DrawLine(New Pen(Color.White), 4, Me.Height - 3, Me.Width - 3, Me.Height - 3)
-        mgraphics.DrawLine(New Pen(Color.FromArgb(248, 248, 248)), 4, Me.Height - 4, Me.Width - 4, Me.Height - 4)
-        mgraphics.DrawLine(New Pen(Color.White), Me.Width - 3, 4, Me.Width - 3, Me.Height - 3)
-        mgraphics.DrawLine(New Pen(Color.FromArgb(248, 248, 248)), Me.Width - 4, 4, Me.Width - 4, Me.Height - 3)
-        mgraphics.DrawLine(New Pen(Color.FromArgb(240, 240, 240)), Me.Width - 3, 3, Me.Width - 3, 4)
+        Using p240 As New Pen(Color.FromArgb(240, 240, 240)), p248 As New Pen(Color.FromArgb(248, 248, 248))
+            mgraphics.DrawLine(p240, 3, Me.Height - 3, 4, Me.Height - 3)
+            ' These lines repaint the lower and right edges of the frames lighter than the top and
+            ' left.
+            mgraphics.DrawLine(Pens.White, 4, Me.Height - 3, Me.Width - 3, Me.Height - 3)
+            mgraphics.DrawLine(p248, 4, Me.Height - 4, Me.Width - 4, Me.Height - 4)
+            mgraphics.DrawLine(Pens.White, Me.Width - 3, 4, Me.Width - 3, Me.Height - 3)
+            mgraphics.DrawLine(p248, Me.Width - 4, 4, Me.Width - 4, Me.Height - 3)
+            mgraphics.DrawLine(p240, Me.Width - 3, 3, Me.Width - 3, 4)
+        End Using
 
     End Sub
 
