@@ -165,6 +165,18 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
+    Public Sub HoveringAProfileWithFewerPresets_LeavesOnlyItsCards()
+        Dim ctl As New VideoDownloadCapture.ctl_profile()
+        ctl.LoadProfile(VideoDownloadCapture.Func.ProfileConvert)
+        For Each profileFormat In {"Audio", "3GP"}
+            Dim pro = VideoDownloadCapture.Func.ProfileConvert.First(Function(p) p.Format = profileFormat)
+            GetType(VideoDownloadCapture.ctl_profile).GetMethod("profileleft_MouseHovered", Flags).Invoke(ctl, {Nothing, pro})
+        Next
+        Dim cards = ctl.PanelRight.Controls.Cast(Of VideoDownloadCapture.ctl_profile_right)()
+        Assert.Equal(VideoDownloadCapture.Func.ProfileConvert.First(Function(p) p.Format = "3GP").Preset, cards.Select(Function(c) c.Preset))
+    End Sub
+
+    <Fact>
     Public Sub PresetEditor_ShowsUnitsRefusesATakenName_SavesBareNumbers()
         Dim mp4 = VideoDownloadCapture.Func.ProfileConvert.First(Function(p) p.Format = "MP4")
         Dim pre As New VideoDownloadCapture.Converter.Profile.Preset With {.Extension = "mp4", .VideoCodec = "H264", .AudioCodec = "AAC", .VideoBitRate = "777"}

@@ -125,24 +125,26 @@ Public Class ctl_profile
                             llAddPreset.Enabled = True
                         End If
                         CurrentProfileInfo = pro
-                        totalPreset = pro.Preset.Length
+                        totalPreset = If(pro.Preset Is Nothing, 0, pro.Preset.Length)
                         index = 0
                         ' Surplus cards are removed first so the remaining ones can be refilled in
                         ' place.
                         If totalControlCard > totalPreset Then
                             Try
                                 For i As Integer = 0 To totalControlCard - totalPreset - 1
-                                    If i < .Controls.Count Then
-                                        .Controls.Remove(.Controls(i))
+                                    If totalPreset < .Controls.Count Then
+                                        Dim surplusCard As Control = .Controls(totalPreset)
+                                        .Controls.Remove(surplusCard)
+                                        surplusCard.Dispose()
                                     End If
                                 Next
                             Catch ex As Exception
-                                .Controls.Clear()
+                                ClearPresetCards()
                             End Try
                         End If
 
                         Try
-                            Dim arr As Integer = pro.Preset.Length - 1
+                            Dim arr As Integer = totalPreset - 1
                             ' Presets are written from last to first, so Controls(0) holds the
                             ' last preset. Reused cards are also cleared of any old selection.
                             For i As Integer = arr To 0 Step -1
@@ -163,8 +165,8 @@ Public Class ctl_profile
                                 End If
                             Next
                         Catch ex As Exception
-                            .Controls.Clear()
-                            Dim arr1 As Integer = pro.Preset.Length - 1
+                            ClearPresetCards()
+                            Dim arr1 As Integer = totalPreset - 1
                             For i As Integer = arr1 To 0 Step -1
                                 Dim preset As Converter.Profile.Preset = pro.Preset(i)
                                 Dim ctlProfilePreset As ctl_profile_right = New ctl_profile_right(pro, pro.Preset(i))
@@ -182,6 +184,14 @@ Public Class ctl_profile
                 .ResumeLayout()
             End With
         End If
+    End Sub
+    Private Sub ClearPresetCards()
+        Dim cards(PanelRight.Controls.Count - 1) As Control
+        PanelRight.Controls.CopyTo(cards, 0)
+        PanelRight.Controls.Clear()
+        For Each card As Control In cards
+            card.Dispose()
+        Next
     End Sub
     Private Sub PresetClick(ByVal Profile As Converter.Profile.ProfileInfo, ByVal Preset As Converter.Profile.Preset)
         RaiseEvent PresetRightClick(Profile, Preset)
@@ -209,6 +219,8 @@ Public Class ctl_profile
             Next
 
             sender.Profile.Preset = _newPresets
+            ' The card is disposed once its own click has returned.
+            If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf sender.Dispose)) Else sender.Dispose()
             Converter.Profile.SaveCustomPreset()
         End With
 
@@ -237,7 +249,7 @@ Public Class ctl_profile
         With New frmPresetEdit(CurrentProfileInfo, pre, True)
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim newPreset As Converter.Profile.Preset = .Preset
-                Dim oldLenght As Integer = CurrentProfileInfo.Preset.Length
+                Dim oldLenght As Integer = If(CurrentProfileInfo.Preset Is Nothing, 0, CurrentProfileInfo.Preset.Length)
                 ' Grows the array by one. With 3 presets, oldLenght is 3 and the new preset goes
                 ' at index 3.
                 ReDim Preserve CurrentProfileInfo.Preset(oldLenght)
