@@ -318,13 +318,15 @@ Public Class ctl_recording_item
         Dim result As System.Windows.Forms.DialogResult = Tools.MsgBox.Show(Lang.commDeleteFileFromDisk.Replace("[#FileName#]", System.IO.Path.GetFileName(FullName)), MsgboxType.Query, False)
         If result = System.Windows.Forms.DialogResult.Yes Then
             Try
-                ' Listeners hear about the delete before the file is removed. Errors from either
-                ' step are swallowed.
+                ' Listeners hear about the delete before the file is removed. If either step
+                ' fails, the error is shown and the row stays.
                 RaiseEvent Delete(Me.FullName)
                 If File.Exists(FullName) Then
                     File.Delete(FullName)
                 End If
             Catch ex As Exception
+                Tools.MsgBox.Show(ex.Message, MsgboxType.Critical, False)
+                Exit Sub
 
             End Try
 
