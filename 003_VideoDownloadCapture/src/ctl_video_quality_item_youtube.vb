@@ -75,6 +75,7 @@ Public Class ctl_video_quality_item_youtube
                 .AutoEllipsis = True
                 Dim g As Graphics = Me.CreateGraphics()
                 Dim x As SizeF = g.MeasureString(.Name, Me.Font)
+                g.Dispose()
                 ' Keeps the buttons a fixed distance from the tile's right edge when it resizes.
                 .Anchor = AnchorStyles.Right
                 ' "/" yields a Double rounded to even on assignment: (33 - 18) / 2 = 7.5 becomes
@@ -104,7 +105,9 @@ Public Class ctl_video_quality_item_youtube
         ' Walks backwards so RemoveAt does not shift unvisited indexes.
         For i As Integer = Me.Controls.Count - 1 To 0 Step -1
             If Me.Controls(i).Name.Contains("RadioButton") Then
+                Dim removed As Control = Me.Controls(i)
                 Me.Controls.RemoveAt(i)
+                removed.Dispose()
             End If
         Next
 
