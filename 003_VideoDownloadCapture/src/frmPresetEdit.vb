@@ -292,7 +292,7 @@ Public Class frmPresetEdit
         presetT.AudioSimpleRate = Me.cbbAudioSampleRate.Text.Replace("Hz", "").Trim
         presetT.AudioBitRate = Me.cbbAudioBitrate.Text.Replace("Kbps", "").Trim
         'Check DVD
-        If Me.ProfileInfo.Format = "DVD" And Me.Preset.PresetName.Contains("DVD") Then
+        If Me.ProfileInfo.Format = "DVD" And Me.cbDVDfolder.Visible Then
             presetT.dvdCreateForder = Me.cbDVDfolder.Checked
             presetT.dvdCreateISO = Me.cbDVDiso.Checked
         End If
