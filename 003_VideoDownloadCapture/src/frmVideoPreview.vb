@@ -83,7 +83,7 @@ Public Class frmVideoPreview
     Dim DoSomething As New delegateDoSomething(AddressOf Do_Something)
 
     ''' <summary>
-    ''' Runs on the UI thread via Invoke; exceptions here are discarded.
+    ''' Runs on the UI thread via Invoke; exceptions here are logged.
     ''' </summary>
     Private Sub Do_Something(ByVal ActionType As String, ByVal Args As Object)
         Try
@@ -179,6 +179,7 @@ Public Class frmVideoPreview
             End Select
 
         Catch ex As Exception
+            log(ex.ToString, True)
         End Try
     End Sub
 
@@ -189,8 +190,8 @@ Public Class frmVideoPreview
     Private Sub LoadHTML()
         Try
             If Me.CurrentYouTubeEntry IsNot Nothing Then
-                Me.Text = Me.CurrentYouTubeEntry.Title
-                Commform1.Title = Me.CurrentYouTubeEntry.Title
+                Me.Invoke(New MethodInvoker(Sub() Me.Text = Me.CurrentYouTubeEntry.Title))
+                Me.Invoke(New MethodInvoker(Sub() Commform1.Title = Me.CurrentYouTubeEntry.Title))
 
                 Me.CurrentPlayVideoID = CurrentYouTubeEntry.VideoID
                 Me.CurrentPlayVideoTitle = CurrentYouTubeEntry.Title
@@ -215,6 +216,7 @@ Public Class frmVideoPreview
                 End If
             End If
         Catch ex As Exception
+            log(ex.ToString, True)
         End Try
     End Sub
 
