@@ -8,6 +8,9 @@ Public Class frmWebbrowser
     <Runtime.InteropServices.DllImport("Ws2_32.dll", EntryPoint:="recv")> _
     Private Shared Function recv(ByVal socketHandle As IntPtr, ByVal buf As IntPtr, ByVal count As Integer, ByVal socketFlags As Integer) As Integer
     End Function
+    <Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="FreeLibrary")> _
+    Private Shared Function FreeLibrary(ByVal hModule As IntPtr) As Boolean
+    End Function
 
     Private quick_start_url As String = ""
     Private quick_start_show_url As String = "help"
@@ -161,7 +164,7 @@ Public Class frmWebbrowser
             ' EasyHook reads 0 as the calling thread. The UI thread's own connects are therefore
             ' not redirected.
             CreateConnHook.ThreadACL.SetExclusiveACL(New Integer() {0})
-            EasyHook.NativeAPI.CloseHandle(hLib)
+            FreeLibrary(hLib)
         
         Catch ex As Exception
             log(ex.ToString, True)
@@ -169,6 +172,10 @@ Public Class frmWebbrowser
     End Sub
     Private Sub frmRTMP_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If CreateConnHook IsNot Nothing Then
+                CreateConnHook.Dispose()
+                CreateConnHook = Nothing
+            End If
             If RtmpProcess IsNot Nothing Then
                 If Not RtmpProcess.HasExited Then
                     RtmpProcess.Kill()

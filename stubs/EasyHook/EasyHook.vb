@@ -34,6 +34,9 @@ Namespace EasyHook
         Public Shared Function Create(targetProc As IntPtr, newProc As [Delegate], callback As Object) As LocalHook
             Return New LocalHook(newProc, callback)
         End Function
+
+        Public Sub Dispose()
+        End Sub
     End Class
 
     Public Class HookAccessControl
