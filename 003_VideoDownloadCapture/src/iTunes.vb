@@ -104,12 +104,17 @@ Public Class iTunes
         End Sub
 
         Sub StopConverting()
-            If ffmpegProcess IsNot Nothing Then
-                ' Only a process still running is killed; the item goes back to waiting.
-                If ffmpegProcess.HasExited = False Then
-                    ffmpegProcess.Kill()
-                    Item.Status = iTunesStatus.Waitting
-                End If
+            Dim proc As Process = ffmpegProcess
+            If proc IsNot Nothing Then
+                Try
+                    ' Only a process still running is killed; the item goes back to waiting.
+                    If proc.HasExited = False Then
+                        proc.Kill()
+                        Item.Status = iTunesStatus.Waitting
+                    End If
+                Catch ex As InvalidOperationException
+                    ' The conversion ended and the process was closed meanwhile; nothing to stop.
+                End Try
 
             End If
         End Sub
