@@ -30,11 +30,10 @@ Module StupidVideos
             ' Every "&" is removed so stray ampersands in the feed cannot break XML parsing.
             Html = EasyHttp.Send(xml, "", EasyHttp.HTTPMethod.GET, "", Nothing, "", "", "application/x-www-form-urlencoded").Replace("&", "")
 
-            Dim stream As New MemoryStream(System.Text.Encoding.Default.GetBytes(Html))
             Dim doc As New XmlDocument()
             ' With no resolver, external DTDs and entities are not fetched while loading.
             doc.XmlResolver = Nothing
-            doc.Load(stream)
+            doc.LoadXml(Html)
             Dim nodes As XmlNodeList = doc.SelectNodes("/rss/channel/item")
             ' Only the item whose guid equals the id supplies the title and thumbnail. If none
             ' matches, they stay unset, but the video link is still built.

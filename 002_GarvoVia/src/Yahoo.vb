@@ -46,9 +46,8 @@ Module Yahoo
             Dim strVideoInfo As String = EasyHttp.Send(strVideoInfoUrl)
             ' The playlist text is turned back into bytes with the system's ANSI code page before
             ' XML parsing.
-            Dim ms As New MemoryStream(System.Text.Encoding.Default.GetBytes(strVideoInfo))
             Dim xml As New XmlDocument
-            xml.Load(ms)
+            xml.LoadXml(strVideoInfo)
             Dim xmlList As XmlNodeList = xml.SelectNodes("/DATA/SEQUENCE-ITEM")
             Dim app, fullpath As String
             app = "" : fullpath = ""
