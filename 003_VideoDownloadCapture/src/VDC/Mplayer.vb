@@ -85,7 +85,7 @@ Public Class Mplayer
             '-sws 软件缩放器选项 -sws <0-9>
             Dim imageFilterArgs As String = ""
             If Effect.Enabled Then
-                imageFilterArgs = String.Format(" -contrast {0} -brightness {1} -saturation {2} -delay {3}", Effect.Contrast, Effect.Brightness, Effect.Saturation, Effect.AudioDelay)
+                imageFilterArgs = String.Format(Globalization.CultureInfo.InvariantCulture, " -contrast {0} -brightness {1} -saturation {2} -delay {3}", Effect.Contrast, Effect.Brightness, Effect.Saturation, Effect.AudioDelay)
             End If
 
             '############################裁剪######################################
@@ -107,18 +107,18 @@ Public Class Mplayer
                 If Not Subtitle.UseSubtitleID Then
                     If Subtitle.SubtitleFile <> "" Then
                         Dim SubtitleFile As String = Subtitle.SubtitleFile.Replace("\", "/")
-                        subtitleArgs = String.Format(" -subfont-autoscale 3 -sub ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", SubtitleFile, FontPath, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
+                        subtitleArgs = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -sub ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", SubtitleFile, FontPath, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
                     Else
                         subtitleArgs = String.Format(" -font ""{0}"" -subcp cp{1} ", Subtitle.FontPath.Replace("\", "/"), Subtitle.Encoding)
                     End If
                 Else
-                    subtitleArgs = String.Format(" -subfont-autoscale 3 -sid ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", Subtitle.SubtitleID, FontPath, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
+                    subtitleArgs = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -sid ""{0}"" -font ""{1}"" -subcp cp{2} -subfont-text-scale {3} -subdelay {4} -subpos {5}", Subtitle.SubtitleID, FontPath, Subtitle.Encoding, Subtitle.Size, Subtitle.Delay, Subtitle.Pos)
                 End If
             Else
                 ' When subtitles are disabled, the font, encoding and scale are still passed so
                 ' the text looks the same if subtitles are shown later through OpenSubtitle or
                 ' SetSubtitleID.
-                subtitleArgs = String.Format(" -subfont-autoscale 3 -font ""{0}"" -subcp cp{1} -subfont-text-scale {2} ", FontPath, Subtitle.Encoding, Subtitle.Size)
+                subtitleArgs = String.Format(Globalization.CultureInfo.InvariantCulture, " -subfont-autoscale 3 -font ""{0}"" -subcp cp{1} -subfont-text-scale {2} ", FontPath, Subtitle.Encoding, Subtitle.Size)
             End If
             '-slang: Specify the preferred subtitle language.  -slang chi,eng,jpn -> select chi if available, 
             '-subcp: Sets the encoding of the subtitle character set. It can correctly display Chinese, Japanese and Korean characters. You have to select the right one or set -subcp [UTF-8] if your sub is encoded with UTF-8
@@ -171,7 +171,9 @@ Public Class Mplayer
     End Sub
     Public Sub Play()
         Try
-            LogOutputData.Append(player_arguments & vbCrLf)
+            SyncLock LogOutputData
+                LogOutputData.Append(player_arguments & vbCrLf)
+            End SyncLock
             p = New Process()
             With p.StartInfo
                 .FileName = player_path
@@ -216,7 +218,9 @@ Public Class Mplayer
                 '处理记录日志 start
                 If Tools.regGet(line, "^A:") = "" Then '过滤
                     '去掉音频数据
-                    LogOutputData.Append(line & vbCrLf)
+                    SyncLock LogOutputData
+                        LogOutputData.Append(line & vbCrLf)
+                    End SyncLock
                 End If
                 '处理记录日志 end
                 If Tools.regGet(line, "\*\*\*[\s\w\'\.]+\*\*\*") <> "" Then
@@ -252,6 +256,7 @@ Public Class Mplayer
         Try
             If p IsNot Nothing Then
                 If Not p.HasExited Then p.Kill()
+                p.Dispose()
             End If
             p = Nothing
             RaiseEvent MplayerHasExited()
@@ -267,7 +272,7 @@ Public Class Mplayer
         Dim reform As Double = value / total * 100
         seekAsPercent = True
         If seekAsPercent Then
-            WriteCommand(String.Format("seek {0} {1}", reform, 1))
+            WriteCommand(String.Format(Globalization.CultureInfo.InvariantCulture, "seek {0} {1}", reform, 1))
         Else
             WriteCommand(String.Format("seek {0} {1}", value, 2))
         End If
@@ -299,9 +304,8 @@ Public Class Mplayer
         Catch ex As Exception
             Tools.log(ex.ToString, True)
         Finally
-            ' Runs even if writing "stop" throws. On the normal path KillMplayer runs twice, so
-            ' MplayerHasExited listeners can receive it twice for one Stop.
-            KillMplayer()
+            ' Runs even if writing "stop" throws; on the normal path the process is already gone.
+            If p IsNot Nothing Then KillMplayer()
         End Try
 
 
@@ -350,7 +354,7 @@ Public Class Mplayer
         End If
     End Sub
     Public Sub SetAudioDelay(secs As Double)
-        WriteCommand(String.Format("audio_delay {0} 1", secs))
+        WriteCommand(String.Format(Globalization.CultureInfo.InvariantCulture, "audio_delay {0} 1", secs))
         If PlayStatus = MediaStatus.Paused Then
             PlayStatus = MediaStatus.Playing
         End If
