@@ -152,7 +152,7 @@ Public Class Config
     Public Shared Property AudioRepeater_Priority As EvneTia.EvneTia.AudioRepeaterArgs.Priority = EvneTia.EvneTia.AudioRepeaterArgs.Priority.Normal
 #End Region
 
-#Region " Record tab (issue K): the choices of the Record panel "
+#Region " Record tab: the choices of the Record panel "
     ''' <summary>What is recorded: 0 a region, 1 the full screen, 2 a window, 3 sound only.</summary>
     Public Shared Property Recording_Mode As Integer = 0
     Public Shared Property Recording_Region As Rectangle = New Rectangle(100, 100, 640, 480)

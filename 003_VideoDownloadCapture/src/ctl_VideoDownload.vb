@@ -1777,7 +1777,7 @@ Partial Public Class ctl_VideoDownload
 #End Region
 
 
-#Region "Recorder (issue H)"
+#Region "Recorder"
     Public Sub StopRecord()
         Try
             If Fiddler.FiddlerApplication.IsStarted Then

@@ -201,7 +201,7 @@ Namespace Language
         Public Shared Property recordTipsHotkey_Stop As String = "Press [#F7#] to stop recording"
         Public Shared Property RTMPDesc As String = "Record streaming (RTMP) videos that the video detector can't catch"
 
-        ' Download tab (issue E): the duplicate-URL refusal, the tip under the video-format button, the
+        ' Download tab: the duplicate-URL refusal, the tip under the video-format button, the
         ' Pause / Remove questions (Config.DownloadStopConfirm / DownloadDeleteConfirm).
         Public Shared Property downloadUrlExists As String = "This URL is already in the download list."
         Public Shared Property downloadPauseConfirm As String = "Are you sure you want to pause the selected tasks?"
