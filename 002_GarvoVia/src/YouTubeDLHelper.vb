@@ -37,33 +37,33 @@ Public Class YouTubeDLHelper
             If File.Exists(exeFile) Then
                 Dim arguments As String = "--version"
                 SyncLock versionLock
-                VersionOutput = ""
-                Using myProcess As New Process
-                With myProcess.StartInfo
-                    .FileName = exeFile
-                    .UseShellExecute = False
-                    .RedirectStandardOutput = True
-                    .RedirectStandardError = True
-                    .CreateNoWindow = True
-                    .Arguments = arguments
-                    .WorkingDirectory = Application.StartupPath
-                End With
-                With myProcess
-                    AddHandler .OutputDataReceived, AddressOf GetVersionOutputDataHandler
-                    AddHandler .ErrorDataReceived, AddressOf GetVersionOutputDataHandler
-                    .Start()
-                    .PriorityClass = ProcessPriorityClass.High
-                    .BeginOutputReadLine()
-                    .BeginErrorReadLine()
-                    .WaitForExit()
-                End With
-                End Using
-                VersionOutput = Tools.regGet(VersionOutput, "[\d\.]+", True)
-                If VersionOutput <> "" Then
-                    Dim retStr = VersionOutput.Split(".")
-                    Dim verStr = retStr(0) + retStr(1) + retStr(2)
-                    Return UInteger.Parse(verStr)
-                End If
+                    VersionOutput = ""
+                    Using myProcess As New Process
+                        With myProcess.StartInfo
+                            .FileName = exeFile
+                            .UseShellExecute = False
+                            .RedirectStandardOutput = True
+                            .RedirectStandardError = True
+                            .CreateNoWindow = True
+                            .Arguments = arguments
+                            .WorkingDirectory = Application.StartupPath
+                        End With
+                        With myProcess
+                            AddHandler .OutputDataReceived, AddressOf GetVersionOutputDataHandler
+                            AddHandler .ErrorDataReceived, AddressOf GetVersionOutputDataHandler
+                            .Start()
+                            .PriorityClass = ProcessPriorityClass.High
+                            .BeginOutputReadLine()
+                            .BeginErrorReadLine()
+                            .WaitForExit()
+                        End With
+                    End Using
+                    VersionOutput = Tools.regGet(VersionOutput, "[\d\.]+", True)
+                    If VersionOutput <> "" Then
+                        Dim retStr = VersionOutput.Split(".")
+                        Dim verStr = retStr(0) + retStr(1) + retStr(2)
+                        Return UInteger.Parse(verStr)
+                    End If
                 End SyncLock
             End If
         Catch ex As Exception
@@ -248,28 +248,28 @@ Public Class YouTubeDLHelper
             argument = String.Format(" --dump-json --no-playlist ""{0}"" --cookies ""{1}"" {2}", EscapeArgument(url), vi.cookiePath, userNameArgument)
             Dim output As String = Nothing
             SyncLock getInfoLock
-            jsonOutput = Nothing
-            Using myProcess As New Process
-            With myProcess.StartInfo
-                .FileName = YouTubeDLFile
-                .UseShellExecute = False
-                .RedirectStandardOutput = True
-                .RedirectStandardError = True
-                .CreateNoWindow = True
-                .Arguments = argument
-                .WorkingDirectory = Application.StartupPath
-            End With
-            With myProcess
-                AddHandler .OutputDataReceived, AddressOf GetDumpJsonOutputDataHandler
-                AddHandler .ErrorDataReceived, AddressOf GetDumpJsonOutputDataHandler
-                .Start()
-                .PriorityClass = ProcessPriorityClass.High
-                .BeginOutputReadLine()
-                .BeginErrorReadLine()
-                .WaitForExit()
-            End With
-            End Using
-            output = jsonOutput
+                jsonOutput = Nothing
+                Using myProcess As New Process
+                    With myProcess.StartInfo
+                        .FileName = YouTubeDLFile
+                        .UseShellExecute = False
+                        .RedirectStandardOutput = True
+                        .RedirectStandardError = True
+                        .CreateNoWindow = True
+                        .Arguments = argument
+                        .WorkingDirectory = Application.StartupPath
+                    End With
+                    With myProcess
+                        AddHandler .OutputDataReceived, AddressOf GetDumpJsonOutputDataHandler
+                        AddHandler .ErrorDataReceived, AddressOf GetDumpJsonOutputDataHandler
+                        .Start()
+                        .PriorityClass = ProcessPriorityClass.High
+                        .BeginOutputReadLine()
+                        .BeginErrorReadLine()
+                        .WaitForExit()
+                    End With
+                End Using
+                output = jsonOutput
             End SyncLock
 
             vi.addLogs("video helper support...")
@@ -367,12 +367,12 @@ Public Class YouTubeDLHelper
         If Not String.IsNullOrEmpty(outLine.Data) Then
             Dim row As String = outLine.Data.ToString.Trim
             SyncLock jsonOutputLock
-            If row.StartsWith("{") OrElse jsonOutput Is Nothing OrElse Not jsonOutput.StartsWith("{") Then
-            jsonOutput = row
-            jsonOutput = jsonOutput.Replace("youtube_dl", "ZenvitorDownloder")
-            jsonOutput = jsonOutput.Replace("please report this issue on https://yt-dl.org/bug . Make sure you are using the latest version; type  youtube-dl -U  to update. Be sure to call youtube-dl with the --verbose flag and include its complete output.", "")
-            jsonOutput = jsonOutput.Replace("https://yt-dl.org/bug", "http://www.vendor.example/support")
-            End If
+                If row.StartsWith("{") OrElse jsonOutput Is Nothing OrElse Not jsonOutput.StartsWith("{") Then
+                    jsonOutput = row
+                    jsonOutput = jsonOutput.Replace("youtube_dl", "ZenvitorDownloder")
+                    jsonOutput = jsonOutput.Replace("please report this issue on https://yt-dl.org/bug . Make sure you are using the latest version; type  youtube-dl -U  to update. Be sure to call youtube-dl with the --verbose flag and include its complete output.", "")
+                    jsonOutput = jsonOutput.Replace("https://yt-dl.org/bug", "http://www.vendor.example/support")
+                End If
             End SyncLock
 
         End If

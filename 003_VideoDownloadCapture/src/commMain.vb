@@ -21,9 +21,9 @@ Public Class commMain
         g.SmoothingMode = SmoothingMode.HighQuality
         g.Clear(colorBack)
         Using p As New Pen(colorBorder, 1)
-        ' DrawRectangle covers Width+1 by Height+1 pixels, so the pen width is subtracted to keep
-        ' the right and bottom edges inside the panel.
-        g.DrawRectangle(p, New Rectangle(0, 0, Me.Width - p.Width, Me.Height - p.Width))
+            ' DrawRectangle covers Width+1 by Height+1 pixels, so the pen width is subtracted to keep
+            ' the right and bottom edges inside the panel.
+            g.DrawRectangle(p, New Rectangle(0, 0, Me.Width - p.Width, Me.Height - p.Width))
         End Using
     End Sub
 
