@@ -69,7 +69,7 @@ Public Class flvdotcn
     ''' <summary>
     ''' If any length is not numeric, the result is 0. An exception keeps the sum gathered so far.
     ''' </summary>
-    Private Shared Function getSegSize(ByVal urls As ArrayList) As Long
+    Friend Shared Function getSegSize(ByVal urls As ArrayList) As Long
         Dim TotalFileSize As Long = 0
         Try
             For Each itm As String In urls
@@ -328,23 +328,8 @@ Public Class FLVCDHelper
     ''' Sizes are only requested for Tudou links. Every other host gets 0.
     ''' </summary>
     Private Shared Function getSegSize(ByVal host As String, ByVal urls As ArrayList, ByVal webpage As String) As Long
-        Dim TotalFileSize As Long = 0
-        Try
-            If host.Contains("tudou.com") Then
-                For Each url As String In urls
-                    Using res = EasyHttp.GetWebResponse(url, Nothing)
-                        Dim tnum As String = res.ContentLength
-                        If IsNumeric(tnum) AndAlso CLng(tnum) >= 0 Then
-                            TotalFileSize = TotalFileSize + tnum
-                        Else
-                            Return 0
-                        End If
-                    End Using
-                Next
-            End If
-        Catch ex As Exception
-        End Try
-        Return TotalFileSize
+        If host.Contains("tudou.com") Then Return flvdotcn.getSegSize(urls)
+        Return 0
     End Function
 
     Private Shared Function getVideoURL(ByVal host As String, ByVal item As String, ByVal segmentItems As ArrayList) As String
