@@ -10,9 +10,6 @@ Namespace EasyHook
         Public Shared Function LoadLibrary(fileName As String) As IntPtr
             Return IntPtr.Zero
         End Function
-
-        Public Shared Sub CloseHandle(handle As IntPtr)
-        End Sub
     End Class
 
     Public Class LocalHook
