@@ -132,6 +132,19 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub Renaming_a_running_download_moves_its_temp_file_and_it_completes_under_the_new_name()
+        Dim item = Add("running.mp4")
+        Assert.True(WaitFor(Function() item.DownloadBytes > 100000))
+        item.SubItems(1).Text = "renamed while running"
+        item.ChangeFileName()
+        slow = False
+        Assert.True(WaitFor(Function() item.Status = VideoDownloadCapture.DownloadStatus.Complete), item.DownloadLog.ToString)
+        Dim renamed As String = IO.Path.Combine(VideoDownloadCapture.Config.DownloadPath, "renamed while running.mp4")
+        Assert.Equal(renamed, item.FullName)
+        Assert.Equal(media, IO.File.ReadAllBytes(renamed))
+    End Sub
+
+    <Fact>
     Public Sub Duplicate_url_is_refused_and_over_the_limit_items_wait_then_start()
         VideoDownloadCapture.Config.DownloadMaxCount = 1
         Dim first = Add("a.mp4")

@@ -554,7 +554,7 @@ Public Class ctl_download_item
                 Dim tempNewName As String = newFileName + ".temp"
                 If MoveFile(TempName, tempNewName) Then
                     TempName = tempNewName
-                    FullName = TempName.Substring(0, TempName.LastIndexOf("."))
+                    _fullName = TempName.Substring(0, TempName.LastIndexOf("."))
                 Else
                     _needDetectChangeFileName = True
                 End If
