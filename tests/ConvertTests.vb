@@ -105,6 +105,12 @@ Public Class ConvertTests
         bar.ChangeValue(50)
         Assert.Equal(50, bar.Value)
         Assert.True(bar.btnMark.Left > bar.picTrackBar.Left)
+        ' A click centres the marker on the clicked point and keeps it inside the track.
+        Dim click = Sub(x As Integer) GetType(VideoDownloadCapture.ctl_trimbar).GetMethod("picTrackBar_MouseDown", Flags).Invoke(bar, {bar.picTrackBar, New MouseEventArgs(MouseButtons.Left, 1, x, 2, 0)})
+        click(bar.picTrackBar.Width \ 2)
+        Assert.Equal(50, bar.Value)
+        click(bar.picTrackBar.Width)
+        Assert.Equal(bar.Max, bar.Value)
 
         Dim main = StartMain()
         Try
