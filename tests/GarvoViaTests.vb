@@ -97,6 +97,12 @@ Public Class GarvoViaTests
     Public Sub CopyBetween_TakesTheTextBetweenMarkers()
         Assert.Equal("middle", GarvoVia.Tools.copyBetween("abc[s]middle[e]xyz", "[s]", "[e]"))
         Assert.Equal("middle[e]xyz", GarvoVia.Tools.copyBetween("abc[s]middle[e]xyz", "[s]", "[x]"))
+        Assert.Equal("", GarvoVia.Tools.copyBetween("abc middle[e]xyz", "[s]", "[e]"))
+    End Sub
+
+    <Fact>
+    Public Sub ConvertUnicodeToString_DecodesHexEscapes_AndLeavesOtherBackslashesAlone()
+        Assert.Equal("C:\users上海", GarvoVia.Tools.convertUnicodeToString("C:\users\u4e0a\u6d77"))
     End Sub
 
     <Fact>

@@ -103,7 +103,7 @@ Public Class Tools
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function convertUnicodeToString(ByVal content As String)
-        Return Regex.Replace(content, "\\u(?<Value>[a-zA-Z0-9]{4})", Function(m As Match)
+        Return Regex.Replace(content, "\\u(?<Value>[0-9a-fA-F]{4})", Function(m As Match)
                                                                          Return ChrW(Int32.Parse(m.Groups("Value").Value, Globalization.NumberStyles.HexNumber)).ToString()
                                                                      End Function)
     End Function
@@ -378,10 +378,12 @@ Public Class Tools
             Dim fromIndex As Integer, toIndex As Integer
             Dim result As String
             ' copyBetween("id=42;x", "id=", ";") gives "42". If _to is missing, the copy runs to
-            ' the end of the text. CRLF pairs are removed, and any exception returns "".
+            ' the end of the text. If _from is missing, "" is returned. CRLF pairs are removed, and
+            ' any exception returns "".
             content = content.Trim()
             fromIndex = 0
             toIndex = content.Length
+            If _from <> "" AndAlso content.IndexOf(_from) = -1 Then Return ""
             If _from <> "" Then fromIndex = content.IndexOf(_from) + _from.Length
             If _to <> "" Then
                 toIndex = content.IndexOf(_to, fromIndex)
