@@ -125,6 +125,11 @@ Public Class YouTubeDLHelper
                 updateTempFile = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName() + ".exe")
                 wc.DownloadFile(updateUrl, updateTempFile)
             End Using
+            ' A file whose MD5 differs from the one the update answer gave is deleted unrun.
+            If Not BitConverter.ToString(System.Security.Cryptography.MD5.Create().ComputeHash(File.ReadAllBytes(updateTempFile))).Replace("-", "").Equals(updateMD5, StringComparison.OrdinalIgnoreCase) Then
+                File.Delete(updateTempFile)
+                Exit Sub
+            End If
 
             Dim ver As UInteger = GetVersion(updateTempFile)
             If ver > CurrentVersion Then
