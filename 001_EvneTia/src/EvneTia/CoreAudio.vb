@@ -580,6 +580,7 @@ Namespace EvneTia
 
                                 Tools.Log("[AudioRepeater] [Start] Args_SystemSound => " & Args_SystemSound)
                                 proID1 = Shell(Args_SystemSound, AppWinStyle.Hide, False)
+                                Process.GetProcessById(proID1).WaitForInputIdle(3000)
                                 Tools.Log("[AudioRepeater] [Start] proID => " & proID1.ToString())
                                 lastArgs = Args_SystemSound
                             End If
@@ -596,9 +597,12 @@ Namespace EvneTia
                                 Tools.Log("[AudioRepeater] [Start] Args_Microphone => " & Args_Microphone)
                                 ' System sound is started first and the microphone second.
                                 ' Shell with Wait = False returns at once with the new process
-                                ' ID and does not wait for the repeater to initialise.
+                                ' ID; WaitForInputIdle then waits, up to 3 seconds, until the
+                                ' repeater has initialised and shown any error dialog.
                                 proID1 = Shell(Args_SystemSound, AppWinStyle.Hide, False)
+                                Process.GetProcessById(proID1).WaitForInputIdle(3000)
                                 proID2 = Shell(Args_Microphone, AppWinStyle.Hide, False)
+                                Process.GetProcessById(proID2).WaitForInputIdle(3000)
                                 Tools.Log("[AudioRepeater] [Start] proID1 =>" & proID1.ToString())
                                 Tools.Log("[AudioRepeater] [Start] proID2 => " & proID2.ToString())
 
@@ -607,8 +611,8 @@ Namespace EvneTia
 
                     End Select
 
-                    ' Success is judged right after the launch: a repeater must exist, and no
-                    ' error dialog of the kinds checked below may be open.
+                    ' Success is judged once the launched repeaters have initialised: a repeater
+                    ' must exist, and no error dialog of the kinds checked below may be open.
                     RepeaterRunning = checkIsRunning()
                     Tools.Log("[AudioRepeater] [Start] Running => " & RepeaterRunning.ToString())
                     If RepeaterRunning Then
