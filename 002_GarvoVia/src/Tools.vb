@@ -383,8 +383,11 @@ Public Class Tools
             content = content.Trim()
             fromIndex = 0
             toIndex = content.Length
-            If _from <> "" AndAlso content.IndexOf(_from) = -1 Then Return ""
-            If _from <> "" Then fromIndex = content.IndexOf(_from) + _from.Length
+            If _from <> "" Then
+                fromIndex = content.IndexOf(_from)
+                If fromIndex = -1 Then Return ""
+                fromIndex += _from.Length
+            End If
             If _to <> "" Then
                 toIndex = content.IndexOf(_to, fromIndex)
                 If toIndex = -1 Then
