@@ -406,9 +406,10 @@ Partial Public Class ctl_trimbar
     Private Sub picTrackBar_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTrackBar.MouseDown, picTrakbarTracked.MouseDown
         ' e.X is relative to whichever bar was clicked. Both bars start at the same Left, so the
         ' offset means the same for either.
-        btnMark.Left = CInt(picTrackBar.Left + e.X - btnMark.Width / 2)
-        If btnMark.Left <= picTrackBar.Left Then btnMark.Left = picTrackBar.Left
-        If btnMark.Left >= (picTrackBar.Left + picTrackBar.Width - btnMark.Width) Then btnMark.Left = (picTrackBar.Left + picTrackBar.Width - btnMark.Width)
+        Dim w As Integer = CInt(picTrackBar.Left + e.X - btnMark.Width / 2)
+        If w <= picTrackBar.Left Then w = picTrackBar.Left
+        If w >= (picTrackBar.Left + picTrackBar.Width - btnMark.Width) Then w = (picTrackBar.Left + picTrackBar.Width - btnMark.Width)
+        btnMark.Left = w
         picTrakbarTracked.Width = btnMark.Left - picTrakbarTracked.Left
         Pos2Value()
         ' A click moves the marker without a drag, so ValueChanging (from Pos2Value) and
